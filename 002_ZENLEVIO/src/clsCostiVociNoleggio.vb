@@ -1,0 +1,44 @@
+Imports ns.nsDB
+Imports nsServer
+
+''' <summary>
+''' Cost items for rentals. Each "nome" may appear only once in the whole table.
+''' </summary>
+Public Class clsCostiVociNoleggio : Implements nsServer.iOpCustomTabUno
+
+    Public Sub elimina(par As nsServer.clsFunzioniCustom.clsEliminaPar, ris As nsServer.clsFunzioniCustom.clsEliminaRis, dati As clsDati) Implements nsServer.iOpCustomTabUno.elimina
+
+    End Sub
+
+    Public Sub elimina2(par As nsServer.clsFunzioniCustom.clsEliminaPar, ris As nsServer.clsFunzioniCustom.clsEliminaRis, dati As clsDati) Implements nsServer.iOpCustomTabUno.elimina2
+
+    End Sub
+
+    Public Sub eliminaAfter(par As nsServer.clsFunzioniCustom.clsEliminaPar, ris As nsServer.clsFunzioniCustom.clsEliminaRis, dati As clsDati) Implements nsServer.iOpCustomTabUno.eliminaAfter
+
+    End Sub
+
+    Public Sub infoTabella(par As nsServer.clsFunzioniCustom.clsInfoTabellaPar, ris As nsServer.clsFunzioniCustom.clsInfoTabellaRis, dati As clsDati) Implements nsServer.iOpCustomTabUno.infoTabella
+        ' "nome" is required, since duplicates are checked on it alone.
+        ris.lstCampiObbligatori.Add("nome")
+    End Sub
+
+    Public Sub salva(par As nsServer.clsFunzioniCustom.clsSalvaPar, ris As nsServer.clsFunzioniCustom.clsSalvaRis, dati As clsDati) Implements nsServer.iOpCustomTabUno.salva
+        ' "id<>" leaves the record itself out, so an edit that keeps its own name is accepted. The
+        ' query runs in the caller's transaction par.t.
+        Dim cmd As New SqlClient.SqlCommand("Select count(*) from costiVociNoleggio where id<>" & dati.id & " and nome=@nome", par.t.Connection, par.t)
+        cmd.Parameters.Add("@nome", SqlDbType.VarChar).Value = dati.record("nome")
+        Dim conta = db.fnExeScalar(cmd)
+        ' Any match blocks the save with an error on "nome".
+        If conta > 0 Then ris.lstCampiErrori.Add(dati.id, "nome", "Esiste già questa voce")
+    End Sub
+
+    Public Sub salva2(par As nsServer.clsFunzioniCustom.clsSalvaPar, ris As nsServer.clsFunzioniCustom.clsSalvaRis, dati As clsDati) Implements nsServer.iOpCustomTabUno.salva2
+
+    End Sub
+
+    Public Sub salvaAfter(par As nsServer.clsFunzioniCustom.clsSalvaPar, ris As nsServer.clsFunzioniCustom.clsSalvaRis, dati As clsDati) Implements nsServer.iOpCustomTabUno.salvaAfter
+
+    End Sub
+
+End Class
