@@ -22,13 +22,13 @@ Public Module _Appoggio
     Private Sub leggiFileRic(cartellaIniziale As DirectoryInfo, cartellaCorrente As DirectoryInfo, delLeggiFile As delLeggiFile, delLeggiCartella As delLeggiCartella, lstRis As List(Of clsFileInfo))
         For Each fi As FileInfo In cartellaCorrente.GetFiles
             Dim relativePath As String = fi.FullName.Substring(cartellaIniziale.FullName.Length)
-            If relativePath.StartsWith("\") Then relativePath = relativePath.Substring(1)
+            If relativePath.StartsWith(IO.Path.DirectorySeparatorChar) Then relativePath = relativePath.Substring(1)
             If Not IsNothing(delLeggiFile) AndAlso Not delLeggiFile(fi, relativePath) Then Continue For
             lstRis.Add(New clsFileInfo(relativePath, fi.LastWriteTime))
         Next
         For Each di As DirectoryInfo In cartellaCorrente.GetDirectories
             Dim relativePath As String = di.FullName.Substring(cartellaIniziale.FullName.Length)
-            If relativePath.StartsWith("\") Then relativePath = relativePath.Substring(1)
+            If relativePath.StartsWith(IO.Path.DirectorySeparatorChar) Then relativePath = relativePath.Substring(1)
             If Not IsNothing(delLeggiCartella) AndAlso Not delLeggiCartella(di, relativePath) Then Continue For
             leggiFileRic(cartellaIniziale, di, delLeggiFile, delLeggiCartella, lstRis)
         Next
