@@ -32,11 +32,11 @@ Public Class clsSettingsGest
 
     Public Sub save(key As String, obj As nsControls.iSettings) Implements nsControls.iSettingsGest.save
         If ndUser.isPrg Then
-            Dim ris() As Byte = obj.get_settings(True)
+            Dim ris() As Byte = obj.settings(True)
             _mdb.write("valore", "settings", "chiave", key, ris)
 
         Else
-            Dim ris() As Byte = obj.get_settings(False)
+            Dim ris() As Byte = obj.settings(False)
             Dim cmd As New SqlClient.SqlCommand("Select id from _Settings where id_users=@id_users and chiave=@chiave")
             cmd.Parameters.AddWithValue("@id_users", ndUser.id)
             cmd.Parameters.AddWithValue("@chiave", key)
@@ -63,14 +63,14 @@ Public Class clsSettingsGest
     Public Sub load(key As String, obj As nsControls.iSettings, Optional onlyAdmin As Boolean = False) Implements nsControls.iSettingsGest.load
         ' Local defaults are always applied first, so a per-user layout loaded next overrides
         ' them.
-        obj.set_settings(True, _mdb.read("valore", "settings", "chiave", key))
+        obj.settings(True) = _mdb.read("valore", "settings", "chiave", key)
 
         ' Developers and onlyAdmin callers get only the local defaults.
         If Not (onlyAdmin OrElse ndUser.isPrg) Then
             Dim cmd As New SqlClient.SqlCommand("select valore from _Settings where id_users=@id_users and chiave=@chiave")
             cmd.Parameters.AddWithValue("@id_users", ndUser.id)
             cmd.Parameters.AddWithValue("@chiave", key)
-            obj.set_settings(False, _db.fnExeScalar(cmd))
+            obj.settings(False) = _db.fnExeScalar(cmd)
         End If
     End Sub
 

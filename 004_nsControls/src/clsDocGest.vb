@@ -1,4 +1,4 @@
-Imports ns = ns.nsOffice
+Imports nsO = ns.nsOffice
 
 Public MustInherit Class clsDocGest
     Public Class clsRetrieveDocRis
@@ -170,7 +170,7 @@ Public MustInherit Class clsDocGest
                 Dim attendiWord As Boolean = False
                 ' The stored value is compared with True, so it must convert to Boolean.
                 If Not IsNothing(_lstPar) AndAlso _lstPar.ContainsKey("attendiWord") AndAlso _lstPar("attendiWord") = True Then attendiWord = True
-                Dim prevTimer As Double = Timer
+                Dim prevTimer As Double = DateAndTime.Timer
                 If attendiWord OrElse isFileInUse(_fileName) Then
                     _tipoRilevamento = enTipoRilevamento.fileUnlocked
                     _threadControl.Invoke(New delOpenFrm(AddressOf onOpenFrm))
@@ -194,7 +194,7 @@ Public MustInherit Class clsDocGest
                 ' gave up the file or exited at once. The end of use then cannot be detected, so
                 ' the user confirms it with a button. A wait that spans midnight gives a negative
                 ' difference and also lands here.
-                If Timer - prevTimer < 0.5 Then
+                If DateAndTime.Timer - prevTimer < 0.5 Then
                     _tipoRilevamento = enTipoRilevamento.manualButtonClick
                     ' This closes the automatic waiting window and clears read-only without
                     ' raising evClosed, before the manual window replaces it.
@@ -321,7 +321,7 @@ Public MustInherit Class clsDocGest
             t.Start()
         End Sub
 
-        Private _WordDoc As ns.clsWordDoc
+        Private _WordDoc As nsO.clsWordDoc
 
         Private Sub fnOpenDoc()
             Try
@@ -332,7 +332,7 @@ Public MustInherit Class clsDocGest
                     Throw New System.IO.IOException("File " & _fileName & " utilizzato da un altro processo")
                 End If
                 _inUse = False
-                Dim WordApp As ns.clsWordApp = New ns.clsWordApp(False)
+                Dim WordApp As nsO.clsWordApp = New nsO.clsWordApp(False)
                 ' Word opens the file itself, so there is no Process object and the details are
                 ' fixed.
                 _WordDoc = WordApp.fnOpenDoc(_fileName, False)
@@ -377,7 +377,7 @@ Public MustInherit Class clsDocGest
         ''' Starts True so ndWordDoc waits for the worker's lock check instead of reading too early.
         ''' </summary>
         Private _inUse As Boolean = True
-        Public ReadOnly Property ndWordDoc As ns.clsWordDoc
+        Public ReadOnly Property ndWordDoc As nsO.clsWordDoc
             Get
                 ' Up to 100 tries of 100 ms, about ten seconds, for the lock check to pass. After
                 ' that the wait for _WordDoc has no limit.

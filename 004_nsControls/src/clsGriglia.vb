@@ -171,7 +171,7 @@ Public Class clsGriglia
             ''' <returns></returns>
             ''' <remarks></remarks>
             Public Function add(ByVal colName As String) As SortOrder
-                For Each orderBy In _lstOrderBy
+                For Each orderBy As clsOrderBy In _lstOrderBy
                     If orderBy.colName.Equals(colName, StringComparison.OrdinalIgnoreCase) Then
                         orderBy.crescente = Not orderBy.crescente
                         Return fnSortOrder(orderBy.crescente)
@@ -517,7 +517,7 @@ Public Class clsGriglia
     ''' </summary>
     Private Sub _dataSource_evDataSync(ByVal sender As Object, ByVal e As clsDataSyncEventArgs) Handles _dataSource.evDataSync
         Select Case e.type
-            Case enDataSyncType.added
+            Case enDataSyncType.created
                 _view.setNumRows(ndDataSource.getNumRows())
             Case enDataSyncType.deleted
                 _view.fnInvalidate(-1)
@@ -602,7 +602,7 @@ Public Class clsGriglia
                 lstForm.Add("-")
             End If
             Dim lstFormatApp As Boolean = True
-            For Each iForm As iFormat In ndFormatGest.item(typeCol)
+            For Each iForm As iFormat In ndFormatGest.lstFormat(typeCol)
                 ' A single separator goes before the first format with an id above 1000000,
                 ' splitting the two id ranges. This relies on ndFormatGest.item returning them
                 ' in that order.
@@ -625,7 +625,7 @@ Public Class clsGriglia
             Exit Sub
         End If
         Dim type As enTypeCategory = _dataSource.lstColInfo(colName).typeCategory
-        For Each iformat In ndFormatGest.item(type)
+        For Each iformat In ndFormatGest.lstFormat(type)
             If iformat.descr = format Then
                 If Not s.lstFormat.ContainsKey(colName) Then
                     s.lstFormat.Add(colName, iformat.id)
@@ -642,9 +642,9 @@ Public Class clsGriglia
     ''' </summary>
     Friend Sub setColVisibility(ByVal colName As String, ByVal colVisibility As enColVisibility)
         Select Case colVisibility
-            Case enColVisibility.hidden
+            Case enColVisibility.disable
                 s.lstColDisable.Add(colName, System.DBNull.Value)
-            Case enColVisibility.visible
+            Case enColVisibility.show
                 If s.lstColDisable.ContainsKey(colName) Then
                     s.lstColDisable.Remove(colName)
                 End If

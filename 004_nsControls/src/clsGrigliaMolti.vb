@@ -684,7 +684,7 @@ Public Class clsGrigliaMolti
             End If
 
             hasItems = True
-            For Each f As iFormat In Me.ndFormatGest.item(typeCategory)
+            For Each f As iFormat In Me.ndFormatGest.lstFormat(typeCategory)
                 ' A single separator goes before the first format whose id is above 1000000.
                 ' hasItems keeps it from repeating.
                 If f.id > 1000000 AndAlso hasItems Then
@@ -1229,7 +1229,7 @@ Public Class clsGrigliaMolti
             s.lstFormat.Remove(colName)
         Else
             typeCategory = getTypeCategory(colName)
-            For Each f As iFormat In Me.ndFormatGest.item(typeCategory)
+            For Each f As iFormat In Me.ndFormatGest.lstFormat(typeCategory)
                 ' Formats are matched by description. If two share a description, the last one's
                 ' id is kept.
                 If f.descr = format Then

@@ -37,6 +37,7 @@ Public Interface iDataSource
     Sub setOrderBy(lstOrderBy As List(Of clsOrderBy))
 
     Event evRefreshEnd(sender As Object, e As clsEsitoQry)
+    Event evDataSync As evDataSyncEventHandler
 
     Function getDistinctValues(colName As String) As HashSet(Of Object)
     Function getDistinctValues(colName As String, filtro As delDataSourceFiltro) As HashSet(Of Object)

@@ -115,7 +115,7 @@ Partial Public Class ndComboBox_OLD
     ''' </summary>
     ''' <remarks>Per informazioni sull'uso di motivo per differenziare l'aggiornamento 
     ''' dell'aspetto guarda il commento alla sub fnAggiornaStatoControlloSingolo</remarks>
-    Public Overrides Sub fnAggiornaAspetto(ByVal motivo As ndControlloSingolo.enAggiornaAspetto)
+    Public Overrides Sub fnAggiornaAspetto(ByVal motivo As enAggiornaAspetto)
         If ndStato.flag.obbligatorio Then
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Bold)
         Else

@@ -93,7 +93,7 @@ Public Class ndDocManagerMolti
     End Sub
 
 
-    Sub setValoriIniziali() Implements iCtlAssociatoMolti.setValoriIniziali
+    Sub setValoriIniziali() Implements iCtlAssociato.setValoriIniziali
         ' The snapshot table is kept only when records exist. Cell formatting reads it only when
         ' the snapshot is non-empty.
         If _s.ds.dati.lstTabelleMolti(ndNomeTabella).lstRecord.Count > 0 Then

@@ -551,7 +551,7 @@ Public Class ndGriglia
         Me.setInitialPosition()
     End Sub
 
-    Public Function getRowState(ByVal rowIndex As Integer) As fnConstants.enRowState Implements IGriglia.getRowState
+    Friend Function getRowState(ByVal rowIndex As Integer) As enRowState Implements IGriglia.getRowState
         Dim row As Integer = rowIndex + 2
         ' editRow is returned only when the current row has uncommitted changes.
         If row = NewRowIndex Then Return enRowState.newRow

@@ -812,13 +812,13 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
     ''' </summary>
     Private Sub fnRaiseEvent(ByVal evento As IGrigliaMolti.enEvento, ByVal par As Object) Implements IGrigliaMolti.fnRaiseEvent
         Select Case evento
-            Case IGrigliaMolti.enEvento.evDeletedRow
+            Case IGrigliaMolti.enEvento.deletedRow
                 RaiseEvent evDeletedRow(par)
-            Case IGrigliaMolti.enEvento.evSetCursor
+            Case IGrigliaMolti.enEvento.setCursor
                 RaiseEvent evSetCursor(par)
-            Case IGrigliaMolti.enEvento.evOrderByCompare
+            Case IGrigliaMolti.enEvento.orderByCompare
                 RaiseEvent evOrderByCompare(par)
-            Case IGrigliaMolti.enEvento.evCellEmptyValueNeeded
+            Case IGrigliaMolti.enEvento.cellEmptyValueNeeded
                 RaiseEvent evCellEmptyValueNeeded(par)
         End Select
     End Sub

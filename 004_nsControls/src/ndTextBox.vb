@@ -102,7 +102,7 @@ Public Class ndTextBox
         End Set
     End Property
 
-    Public Overrides Sub fnAggiornaAspetto(motivo As nsCore.enAggiornaAspetto)
+    Public Overrides Sub fnAggiornaAspetto(motivo As enAggiornaAspetto)
         If ndStato.flag.obbligatorio Then
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Bold)
         Else
@@ -192,7 +192,7 @@ Public Class ndTextBox
     ''' <summary>
     ''' The base conversion runs first, and an internal error from it stops all further handling.
     ''' </summary>
-    Protected Overrides Sub unFormattaCampo(ByRef err As nsCore.clsErrore, ByRef value As Object)
+    Protected Overrides Sub unFormattaCampo(ByRef err As clsErrore, ByRef value As Object)
         MyBase.unFormattaCampo(err, value)
 
         If Not IsNothing(err) AndAlso err.tipo = enTipoErrore.interno Then

@@ -1,0 +1,3 @@
+''' <summary>Extensions of the server's rules; the rule classes import it.</summary>
+Public Module Estensioni
+End Module
