@@ -3,4 +3,7 @@
 ''' </summary>
 Public Class toolStripExt
     Inherits ToolStrip
+    Public Sub New()
+        MyBase.New()
+    End Sub
 End Class

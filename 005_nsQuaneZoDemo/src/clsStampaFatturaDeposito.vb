@@ -25,13 +25,13 @@ Public Class clsStampaFatturaDeposito
         _idDocumenti = idDocumenti
     End Sub
     Public Sub fnFillTemplate(ByVal doc As ns.nsOffice.clsWordDoc) Implements clsDocGest.IPrintPublishViewWordDoc.fnFillTemplate
-        Dim dr As DataRow = modAvvio.db.fnExeDR("Select F.*,P.pagamento from fatture F left join pagamenti P on F.id_Pagamenti=P.id where F.id=" & _id)
+        Dim dr As DataRow = nsClient.modAvvio.db.fnExeDR("Select F.*,P.pagamento from fatture F left join pagamenti P on F.id_Pagamenti=P.id where F.id=" & _id)
         'Rendo pubblico il datarow, motivo: alcune informazioni mi servono in altri eventi o per calcoli, inoltre mi facilita il debug
         Me.dr = dr
-        Dim dr_Dep As Object = modAvvio.db.fnExeDR("Select D.*,MD.motivo as motivoDeposito,L.value as tipoVeicoloDescr,L2.value as tipoDepositoDesc from depositi D left join veicoli V on D.id_veicoli=V.id left join motiviDeposito MD on MD.id=D.id_motiviDeposito left join _list L on L.namelist='tipoVeicolo' and L.code=D.tipoVeicolo left join _list L2 on L2.nameList='tipoDeposito' and D.tipoDeposito=L2.code where D.id=" & dr("id_Depositi"))
+        Dim dr_Dep As Object = nsClient.modAvvio.db.fnExeDR("Select D.*,MD.motivo as motivoDeposito,L.value as tipoVeicoloDescr,L2.value as tipoDepositoDesc from depositi D left join veicoli V on D.id_veicoli=V.id left join motiviDeposito MD on MD.id=D.id_motiviDeposito left join _list L on L.namelist='tipoVeicolo' and L.code=D.tipoVeicolo left join _list L2 on L2.nameList='tipoDeposito' and D.tipoDeposito=L2.code where D.id=" & dr("id_Depositi"))
         ' A missing owner id becomes -1 so the query stays valid; an empty result is handled
         ' further down by the IsNothing check.
-        Dim dr_Prop As Object = modAvvio.db.fnExeDR("Select C.* from clienti C where C.id=" & ns._object.nvl(dr_Dep("id_Clienti__Prop"), -1))
+        Dim dr_Prop As Object = nsClient.modAvvio.db.fnExeDR("Select C.* from clienti C where C.id=" & ns._object.nvl(dr_Dep("id_Clienti__Prop"), -1))
         'ESEMPIO DI TAG
         'tag con inclusi nome_tavola,id, campo_database
 
@@ -95,7 +95,7 @@ Public Class clsStampaFatturaDeposito
 
         'Replace tabella dei costi
         Dim tableCosti As clsWordTable = doc.fnFindTable("$costi$")
-        For Each drChild As DataRow In modAvvio.db.fnExeDT("Select FR.* from fatture_righe FR where FR.id_Padre=" & dr("id") & " order by FR.nRiga").rows
+        For Each drChild As DataRow In nsClient.modAvvio.db.fnExeDT("Select FR.* from fatture_righe FR where FR.id_Padre=" & dr("id") & " order by FR.nRiga").rows
             Dim ndRow As clsWordTableRow = tableCosti.fnAddRow
             ndRow.ndCell(1).ndText = drChild("descrizione__R")
             ndRow.ndCell(2).ndText = drChild("um__R")
@@ -118,7 +118,7 @@ Public Class clsStampaFatturaDeposito
             fraseSequestro &= " (data prelievo " & CDate(dr_Dep("InizioDepositoDataOra")).ToString("dd/MM/yyyy") & ")"
             ' Only a quote document that is not cancelled and belongs to this deposit counts;
             ' 1/1/1900 marks that none was found.
-            Dim dPreventivo As Date = ns._object.nvl(modAvvio.db.fnExeScalar("Select _D.dateCreate from documenti D left join _doc _D on D.id_doc=_D.id where D.cancel=0 and D.tipo='preventivoDeposito' and D.id_Depositi=" & dr_Dep("id")), #1/1/1900#)
+            Dim dPreventivo As Date = ns._object.nvl(nsClient.modAvvio.db.fnExeScalar("Select _D.dateCreate from documenti D left join _doc _D on D.id_doc=_D.id where D.cancel=0 and D.tipo='preventivoDeposito' and D.id_Depositi=" & dr_Dep("id")), #1/1/1900#)
             If dPreventivo <> #1/1/1900# Then
                 fraseSequestro &= Chr(7) & "Rif. nostro preventivo del " & dPreventivo.ToString("dd/MM/yyyy")
             End If
@@ -152,8 +152,8 @@ Public Class clsStampaFatturaDeposito
     End Sub
     Public Sub fnFirstPublish(ByVal idDoc As Long) Implements clsDocGest.IPrintPublishViewWordDoc.fnFirstPublish
         'Laddove si dovessero fare più publish di uno stesso documento è necessario utilizzare idDocumenti in modo che ogni pubblicazione modifichi il medesimo record in documenti.
-        _idDocumenti = modAvvio.RO.fnNewId
-        modAvvio.db.fnExeNonQuery("Insert Into documenti (id,id_doc,tipo,cancel,id_fatture) Values (" & _idDocumenti & "," & idDoc & ", 'fattura',0," & _id & ")")
+        _idDocumenti = nsClient.modAvvio.RO.fnNewId
+        nsClient.modAvvio.db.fnExeNonQuery("Insert Into documenti (id,id_doc,tipo,cancel,id_fatture) Values (" & _idDocumenti & "," & idDoc & ", 'fattura',0," & _id & ")")
     End Sub
     Public Sub fnBeforeView(ByVal doc As ns.nsOffice.clsWordDoc) Implements clsDocGest.IPrintPublishViewWordDoc.fnBeforeView
 
@@ -162,7 +162,7 @@ Public Class clsStampaFatturaDeposito
         ' _idDocumenti must come from the constructor or from fnFirstPublish; with 0 there is no
         ' record to update.
         If _idDocumenti = 0 Then Throw New Exception("_idDocumenti=0, se il documento è già esistente settare _idDocumenti nella new")
-        modAvvio.db.fnExeNonQuery("Update documenti set id_doc=" & idDoc & " where id=" & _idDocumenti)
+        nsClient.modAvvio.db.fnExeNonQuery("Update documenti set id_doc=" & idDoc & " where id=" & _idDocumenti)
     End Sub
 
 End Class

@@ -7,7 +7,7 @@ Imports ns.nsDB.clsSqlDb
 ''' vehicle, and links the published file to the invoice in documenti.
 ''' </summary>
 Public Class clsStampaFatturaNoleggio
-    Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc
+    Implements clsDocGest.IPrintPublishViewWordDoc
 
     ''' <summary>
     ''' _idDocumenti stays 0 until it is passed to New or set by fnFirstPublish.
@@ -27,7 +27,7 @@ Public Class clsStampaFatturaNoleggio
         _idDocumenti = idDocumenti
     End Sub
 
-    Public Sub fnFillTemplate(ByVal doc As ns.nsOffice.clsWordDoc) Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc.fnFillTemplate
+    Public Sub fnFillTemplate(ByVal doc As ns.nsOffice.clsWordDoc) Implements clsDocGest.IPrintPublishViewWordDoc.fnFillTemplate
 
         ' The left joins keep the invoice row even when it has no payment or client.
         Dim drF As DataRow = db.fnExeDR("Select F.*,P.pagamento,C.tel,C.cell,C.fax,C.email from fatture F left join pagamenti P on F.id_Pagamenti=P.id left join clienti C on F.id_Clienti=C.id where F.id=" & _id)
@@ -138,18 +138,18 @@ Public Class clsStampaFatturaNoleggio
 
     End Sub
 
-    Public Sub fnFirstPublish(ByVal idDoc As Long) Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc.fnFirstPublish
+    Public Sub fnFirstPublish(ByVal idDoc As Long) Implements clsDocGest.IPrintPublishViewWordDoc.fnFirstPublish
         ' Keeps the new id so that fnSecondPublish on this instance updates the same documenti
         ' row.
         _idDocumenti = modAvvio.RO.fnNewId
         db.fnExeNonQuery("Insert Into documenti (id,id_doc,tipo,cancel,id_Fatture) Values (" & _idDocumenti & "," & idDoc & ", 'fattura',0," & _id & ")")
     End Sub
 
-    Public Sub fnBeforeView(ByVal doc As ns.nsOffice.clsWordDoc) Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc.fnBeforeView
+    Public Sub fnBeforeView(ByVal doc As ns.nsOffice.clsWordDoc) Implements clsDocGest.IPrintPublishViewWordDoc.fnBeforeView
 
     End Sub
 
-    Public Sub fnSecondPublish(ByVal idDoc As Long) Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc.fnSecondPublish
+    Public Sub fnSecondPublish(ByVal idDoc As Long) Implements clsDocGest.IPrintPublishViewWordDoc.fnSecondPublish
         ' A Long equals Nothing only at 0, meaning no documenti id was given to New and
         ' fnFirstPublish has not run.
         If _idDocumenti = Nothing Then Throw New Exception("_idDocumenti=0, se il documento è già esistente settare _idDocumenti nella new")

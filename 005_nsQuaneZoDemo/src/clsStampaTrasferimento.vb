@@ -7,7 +7,7 @@ Imports ns.nsDB.clsSqlDb
 ''' the file in documenti as 'trasferimento'.
 ''' </summary>
 Public Class clsStampaTrasferimento
-    Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc
+    Implements clsDocGest.IPrintPublishViewWordDoc
 
     ''' <summary>
     ''' _idDocumenti stays 0 until it is passed to New or set by fnFirstPublish.
@@ -24,7 +24,7 @@ Public Class clsStampaTrasferimento
         _idDocumenti = idDocumenti
     End Sub
 
-    Public Sub fnFillTemplate(ByVal doc As ns.nsOffice.clsWordDoc) Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc.fnFillTemplate
+    Public Sub fnFillTemplate(ByVal doc As ns.nsOffice.clsWordDoc) Implements clsDocGest.IPrintPublishViewWordDoc.fnFillTemplate
 
         ' The left joins keep the transfer row when any of its stations is missing.
         Dim drT As DataRow = db.fnExeDR("Select T.*,S1.luogo as uscita,S2.luogo as rientroPrevisto,S3.luogo as rientro from trasferimenti T left join stazioniNoleggio S1 on T.id_StazioniNoleggio__Uscita=S1.id left join " & _
@@ -74,18 +74,18 @@ Public Class clsStampaTrasferimento
     End Sub
 
 
-    Public Sub fnFirstPublish(ByVal idDoc As Long) Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc.fnFirstPublish
+    Public Sub fnFirstPublish(ByVal idDoc As Long) Implements clsDocGest.IPrintPublishViewWordDoc.fnFirstPublish
         ' Keeps the new id so that fnSecondPublish on this instance updates the same documenti
         ' row.
         _idDocumenti = modAvvio.RO.fnNewId
         db.fnExeNonQuery("Insert Into documenti (id,id_doc,tipo,cancel,id_trasferimenti) Values (" & _idDocumenti & "," & idDoc & ", 'trasferimento',0," & _id & ")")
     End Sub
 
-    Public Sub fnBeforeView(ByVal doc As ns.nsOffice.clsWordDoc) Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc.fnBeforeView
+    Public Sub fnBeforeView(ByVal doc As ns.nsOffice.clsWordDoc) Implements clsDocGest.IPrintPublishViewWordDoc.fnBeforeView
 
     End Sub
 
-    Public Sub fnSecondPublish(ByVal idDoc As Long) Implements ns.nsOffice.clsDocGest.IPrintPublishViewWordDoc.fnSecondPublish
+    Public Sub fnSecondPublish(ByVal idDoc As Long) Implements clsDocGest.IPrintPublishViewWordDoc.fnSecondPublish
         ' A Long equals Nothing only at 0, meaning no documenti id was given to New and
         ' fnFirstPublish has not run.
         If _idDocumenti = Nothing Then Throw New Exception("_idDocumenti=0, se il documento è già esistente settare _idDocumenti nella new")

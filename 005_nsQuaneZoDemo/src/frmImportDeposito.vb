@@ -31,7 +31,7 @@ Public Class frmImportDeposito
 
         dt = _DbConnection.ndExeDT(cn, "Select N.*,C.condizioni,C.banca,C.abi,C.cab,C.conto,C.cin from nomi N left join pn_clienti C on N.cod=C.riferimento")
 
-        Using sqlCn As SqlClient.SqlConnection = modAvvio.db.fnOpenCn()
+        Using sqlCn As SqlClient.SqlConnection = nsClient.modAvvio.db.fnOpenCn()
 
             ' All inserts and updates share this one transaction, and it is committed only after
             ' the last row. An exception anywhere in the loop, including a refused payment term,
@@ -71,11 +71,11 @@ Public Class frmImportDeposito
                     ' client is inserted.
                     cm.CommandText = "select * from clienti where old_id_deposito=@old_id_deposito"
                     cm.Parameters.AddWithValue("@old_id_deposito", dr("cod"))
-                    dr_old = modAvvio.db.fnExeDR(cm)
+                    dr_old = nsClient.modAvvio.db.fnExeDR(cm)
                     If IsNothing(dr_old) Then
                         cm.CommandText = "select * from clienti where nome=@nome"
                         cm.Parameters.Add("@nome", SqlDbType.VarChar).Value = nomeCognome
-                        dr_old = modAvvio.db.fnExeDR(cm)
+                        dr_old = nsClient.modAvvio.db.fnExeDR(cm)
                         If IsNothing(dr_old) Then
                             ' The tax code is tried only when the VAT number is empty. A row with
                             ' both is matched on VAT alone.
@@ -85,15 +85,15 @@ Public Class frmImportDeposito
                                 '*********************'
                                 cm.CommandText = "select * from clienti where partitaiva=@partitaiva"
                                 cm.Parameters.Add("@partitaiva", SqlDbType.VarChar).Value = dr("piva")
-                                dr_old = modAvvio.db.fnExeDR(cm)
+                                dr_old = nsClient.modAvvio.db.fnExeDR(cm)
                                 If IsNothing(dr_old) Then
                                     Dim upsert As clsSqlRowInsert(Of Long)
-                                    upsert = New clsSqlRowInsert(Of Long)(modAvvio.db, sqlTrans, "clienti", "id")
+                                    upsert = New clsSqlRowInsert(Of Long)(nsClient.modAvvio.db, sqlTrans, "clienti", "id")
                                     inserisciDati(upsert, dr)
-                                    upsert.fnEsegui(modAvvio.ro.fnNewId)
+                                    upsert.fnEsegui(nsClient.modAvvio.ro.fnNewId)
                                 Else
                                     Dim upsert As clsSqlRowUpdate(Of Long)
-                                    upsert = New clsSqlRowUpdate(Of Long)(modAvvio.db, sqlTrans, "clienti", "id")
+                                    upsert = New clsSqlRowUpdate(Of Long)(nsClient.modAvvio.db, sqlTrans, "clienti", "id")
                                     updateDati(upsert, dr, dr_old)
                                     upsert.fnEsegui(dr_old("id"))
                                 End If
@@ -104,15 +104,15 @@ Public Class frmImportDeposito
                                     '*********************'
                                     cm.CommandText = "select * from clienti where codicefiscale=@codicefiscale"
                                     cm.Parameters.Add("@codicefiscale", SqlDbType.VarChar).Value = dr("cfiscale")
-                                    dr_old = modAvvio.db.fnExeDR(cm)
+                                    dr_old = nsClient.modAvvio.db.fnExeDR(cm)
                                     If IsNothing(dr_old) Then
                                         Dim upsert As clsSqlRowInsert(Of Long)
-                                        upsert = New clsSqlRowInsert(Of Long)(modAvvio.db, sqlTrans, "clienti", "id")
+                                        upsert = New clsSqlRowInsert(Of Long)(nsClient.modAvvio.db, sqlTrans, "clienti", "id")
                                         inserisciDati(upsert, dr)
-                                        upsert.fnEsegui(modAvvio.ro.fnNewId)
+                                        upsert.fnEsegui(nsClient.modAvvio.ro.fnNewId)
                                     Else
                                         Dim upsert As clsSqlRowUpdate(Of Long)
-                                        upsert = New clsSqlRowUpdate(Of Long)(modAvvio.db, sqlTrans, "clienti", "id")
+                                        upsert = New clsSqlRowUpdate(Of Long)(nsClient.modAvvio.db, sqlTrans, "clienti", "id")
                                         updateDati(upsert, dr, dr_old)
                                         upsert.fnEsegui(dr_old("id"))
                                     End If
@@ -121,20 +121,20 @@ Public Class frmImportDeposito
                                     '** INSERT_NOMINATIVO'
                                     '*********************'
                                     Dim upsert As clsSqlRowInsert(Of Long)
-                                    upsert = New clsSqlRowInsert(Of Long)(modAvvio.db, sqlTrans, "clienti", "id")
+                                    upsert = New clsSqlRowInsert(Of Long)(nsClient.modAvvio.db, sqlTrans, "clienti", "id")
                                     inserisciDati(upsert, dr)
-                                    upsert.fnEsegui(modAvvio.ro.fnNewId)
+                                    upsert.fnEsegui(nsClient.modAvvio.ro.fnNewId)
                                 End If
                             End If
                         Else 'esistente per nominativo
                             Dim upsert As clsSqlRowUpdate(Of Long)
-                            upsert = New clsSqlRowUpdate(Of Long)(modAvvio.db, sqlTrans, "clienti", "id")
+                            upsert = New clsSqlRowUpdate(Of Long)(nsClient.modAvvio.db, sqlTrans, "clienti", "id")
                             updateDati(upsert, dr, dr_old)
                             upsert.fnEsegui(dr_old("id"))
                         End If
                     Else 'esistente per id
                         Dim upsert As clsSqlRowUpdate(Of Long)
-                        upsert = New clsSqlRowUpdate(Of Long)(modAvvio.db, sqlTrans, "clienti", "id")
+                        upsert = New clsSqlRowUpdate(Of Long)(nsClient.modAvvio.db, sqlTrans, "clienti", "id")
                         updateDati(upsert, dr, dr_old)
                         upsert.fnEsegui(dr_old("id"))
                     End If
@@ -298,7 +298,7 @@ Public Class frmImportDeposito
         pagam = pagam.Replace("30 gg data fattura f.m.", "bonifico 30 gg F.M.")
         pagam = pagam.Replace("bonifico bancario", "bonifico")
         ' Exact text match with quotes doubled. When no row is found, the result is -1.
-        id_pagamento = nvl(modAvvio.db.fnExeScalar("Select id from pagamenti where pagamento='" & pagam.Replace("'", "''") & "'"), -1)
+        id_pagamento = nvl(nsClient.modAvvio.db.fnExeScalar("Select id from pagamenti where pagamento='" & pagam.Replace("'", "''") & "'"), -1)
         If id_pagamento = -1 Then
             If MsgBox("Pagamento '" & pagam & "' non trovato. Escluderlo?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Attenzione") = MsgBoxResult.Yes Then
                 Return DBNull.Value

@@ -304,7 +304,7 @@ Public Class frmMFatture_Modello
 
         fnChiudiForm()
 
-        frmVFatture.fnStampaFattura(s.dati.id, s.dati.record("tipoFattura"), s.dati.record("generica"))
+        frmVFatture.fnStampaFattura(s.dati.id, s.dati.record("tipoFattura"), s.dati.record("generica"), False)
     End Sub
 
 

@@ -29,7 +29,7 @@ Partial Public Class frmMMezziPrelievo
     Public Overrides Sub fnDataSync()
         ' The shared mezziPrelievo list is emptied before the base sync runs, so the sync and any
         ' open view never reuse entries cached before this save.
-        Me.l.mezziPrelievo.fnClear()
+        l.mezziPrelievo.fnClear()
         MyBase.fnDataSync()
 
     End Sub

@@ -29,7 +29,7 @@ Partial Public Class frmMMotiviDeposito
     Public Overrides Sub fnDataSync()
         ' The shared motiviDeposito list is emptied before the base sync runs, so the sync and any
         ' open view never reuse entries cached before this save.
-        Me.l.motiviDeposito.fnClear()
+        l.motiviDeposito.fnClear()
         MyBase.fnDataSync()
 
     End Sub

@@ -56,13 +56,13 @@ Public Class frmVClienti
         frmSceliStampa.ShowDialog()
 
         Select Case frmSceliStampa.ndScelta
-            Case frmScegliStampaClienti.enScelta.kAnnulla
+            Case frmScegliStampaClienti.enScelta.annulla
 
-            Case frmScegliStampaClienti.enScelta.kBusta
+            Case frmScegliStampaClienti.enScelta.busta
                 Dim busta = New clsStampaBusta(fid_clienti)
                 app.doc.fnPrintViewWordDoc(Me, "busta.doc", busta)
 
-            Case frmScegliStampaClienti.enScelta.kElencoFatture
+            Case frmScegliStampaClienti.enScelta.situazioneContabile
                 Dim frm = New frmStampaElencoFatturePagamenti(fid_clienti)
                 frm.ShowDialog()
 

@@ -244,27 +244,27 @@ Public Class frmVFatture
         ' listed.
         Dim sql As SqlClient.SqlCommand = CType(dgv.ndDataSource, nsControls.clsDataSourceSQL).getSqlCommand(True, True)
         Select Case frm.ndScelta
-            Case frmScegliStampaElencoFatture.enScelta.FattureDettaglio
+            Case frmScegliStampaElencoFatture.enScelta.dettaglio
                 Dim frmStampa As New frmStampaElencoFattureDettaglio(sql)
 
                 frmStampa.ShowDialog()
 
-            Case frmScegliStampaElencoFatture.enScelta.FattureDettaglioMateriale
+            Case frmScegliStampaElencoFatture.enScelta.dettaglioMateriale
                 Dim frmStampa As New frmStampaDettaglioMateriale(sql)
 
                 frmStampa.ShowDialog()
 
-            Case frmScegliStampaElencoFatture.enScelta.FattureDettaglioOreLavoroFord
+            Case frmScegliStampaElencoFatture.enScelta.dettaglioOre
                 Dim frmStampa As New frmStampaOreLavoroFord(sql)
 
                 frmStampa.ShowDialog()
 
-            Case frmScegliStampaElencoFatture.enScelta.FattureDettaglioPagamentiOfficine
+            Case frmScegliStampaElencoFatture.enScelta.situazionePagamenti
                 Dim frmStampa As New frmStampaElencoFatturePagamenti(sql)
 
                 frmStampa.ShowDialog()
 
-            Case frmScegliStampaElencoFatture.enScelta.PassaggiNonFord
+            Case frmScegliStampaElencoFatture.enScelta.passaggiNonFord
                 Dim frmStampa As New frmStampaPassaggiNonFord(sql)
 
                 frmStampa.ShowDialog()

@@ -80,7 +80,7 @@ Partial Public Class frmVMezziPrelievo
     Protected Overrides Sub fnDataSync(ByVal id As Long)
 
         'come sopra ma lista
-        Me.l.mezziPrelievo.fnClear()
+        l.mezziPrelievo.fnClear()
 
         'x semplicità se per qualche motivo ci sono stati cambiamenti su questa lista 
         'aggiorno tutto anche se questa win potrebbe non visualizzare gli oggetti cambiati. 

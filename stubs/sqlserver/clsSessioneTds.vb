@@ -378,7 +378,7 @@ Friend Class clsSessioneTds
                     Case Else
                         Dim r = _db.fnEsegui(ist.sql, parametri)
                         If r.nomi.Length > 0 Then
-                            fnRisultato(r)
+                            fnRisultato(r, ist.sql)
                             fnDone(tokenDone, &H11, &HC1, r.righe.Count)
                             Continue For
                         ElseIf ist.curCmd >= &HC3 Then
@@ -446,7 +446,7 @@ Friend Class clsSessioneTds
 
     ''' <summary>Type of a column without declared type (an expression), from its values.</summary>
     Private Shared Function fnTipoDaValori(righe As List(Of Object()), i As Integer) As clsColonna
-        Dim c As New clsColonna With {.tipo = "i"c}
+        Dim c As New clsColonna With {.tipo = "i"c, .scala = 2}
         Dim testi = 0, dateT = 0, reali = 0, interi = 0, blob = 0
         Dim grandi = False
         For Each r In righe
@@ -473,6 +473,8 @@ Friend Class clsSessioneTds
             c.tipo = "m"c
         ElseIf grandi Then
             c.tipo = "b"c
+        ElseIf interi = 0 Then
+            Return Nothing
         End If
         Return c
     End Function
@@ -523,11 +525,18 @@ Friend Class clsSessioneTds
         End Try
     End Function
 
-    Private Sub fnRisultato(r As clsSqlite.clsRisultato)
+    Private Sub fnRisultato(r As clsSqlite.clsRisultato, sql As String)
         Dim n = r.nomi.Length
         Dim cols(n - 1) As clsColonna
+        Dim statici As Dictionary(Of String, Char) = Nothing
         For i = 0 To n - 1
             cols(i) = If(fnTipoDichiarato(r.tipiDichiarati(i)), fnTipoDaValori(r.righe, i))
+            If cols(i) IsNot Nothing Then Continue For
+            ' no declared type and no value: the type of the expression, in this statement or in a view
+            If statici Is Nothing Then statici = fnTipiEspressioni(sql, _db.fnColonneSchema())
+            Dim t As Char
+            If Not statici.TryGetValue(If(r.nomi(i), ""), t) AndAlso Not _db.tipiViste.TryGetValue(If(r.nomi(i), "").ToLowerInvariant(), t) Then t = "i"c
+            cols(i) = New clsColonna With {.tipo = If(t = "?"c, "i"c, t), .scala = 2, .lunghezza = If(t = "s"c, 4000, -1)}
         Next
         Dim valori As New List(Of Object())
         For Each riga In r.righe

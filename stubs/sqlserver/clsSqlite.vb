@@ -225,8 +225,8 @@ Friend Class clsSqlite
                 _colonne(nome) = If(_colonne.TryGetValue(nome, prec) AndAlso prec <> col.tipo, "?"c, col.tipo)
             Next
         Next
-        For Each sql In viste
-            For Each kv In fnTipiEspressioni(sql, _colonne)
+        For Each testoVista In viste
+            For Each kv In fnTipiEspressioni(testoVista, _colonne)
                 tipiViste(kv.Key) = kv.Value
             Next
         Next

@@ -302,6 +302,9 @@ Friend Module modTSql
             Dim nome = t.nome
             If nome = "dbo" AndAlso seg.e(".") Then
                 i += 2 : Continue While
+            ElseIf nome = "information_schema" AndAlso seg.e(".") AndAlso i + 2 < tk.Count AndAlso tk(i + 2).nome = "tables" Then
+                o.Add(New clsToken("i"c, "(SELECT name AS TABLE_NAME FROM sqlite_master WHERE type='table')"))
+                i += 3 : Continue While
             ElseIf nome = "isnull" AndAlso seg.e("(") Then
                 o.Add(New clsToken("i"c, "ifnull"))
             ElseIf t.tipo = "v"c AndAlso t.testo.ToLowerInvariant() = "@@identity" OrElse nome = "scope_identity" AndAlso seg.e("(") Then
@@ -488,4 +491,110 @@ Friend Module modTSql
             chiudi()
         End While
     End Sub
+    ''' <summary>Types (letters of clsSessioneTds.clsColonna) of the named expression items of every select list in sql
+    ''' (already SQLite SQL): used when a result has no value to tell the type of a column.</summary>
+    Public Function fnTipiEspressioni(sql As String, colonne As Dictionary(Of String, Char)) As Dictionary(Of String, Char)
+        Dim ris As New Dictionary(Of String, Char)(StringComparer.OrdinalIgnoreCase)
+        Dim tk = fnTokens(sql)
+        For i = 0 To tk.Count - 1
+            If Not tk(i).e("select") Then Continue For
+            Dim prof = 0, ini = i + 1
+            For j = i + 1 To tk.Count
+                Dim fine = j = tk.Count
+                If Not fine Then
+                    If tk(j).e("(") Then prof += 1
+                    If tk(j).e(")") Then prof -= 1
+                    fine = prof < 0 OrElse (prof = 0 AndAlso (tk(j).e("from") OrElse tk(j).e("union") OrElse tk(j).e("where") OrElse tk(j).e("order")))
+                End If
+                If fine OrElse (prof = 0 AndAlso tk(j).e(",")) Then
+                    ' item ini..j-1: "expr AS alias" or "expr alias"
+                    Dim n = j - ini
+                    If n >= 2 AndAlso tk(j - 1).tipo = "i"c AndAlso Not tk(j - 2).e(".") Then
+                        Dim fineEspr = If(tk(j - 2).e("as"), j - 2, j - 1)
+                        Dim t = fnInferisci(tk.GetRange(ini, fineEspr - ini), colonne)
+                        If t <> "?"c Then ris(tk(j - 1).nome) = t
+                    End If
+                    ini = j + 1
+                End If
+                If fine Then Exit For
+            Next
+        Next
+        Return ris
+    End Function
+
+    ''' <summary>Static type of an expression: ? when unknown.</summary>
+    Private Function fnInferisci(e As List(Of clsToken), colonne As Dictionary(Of String, Char)) As Char
+        If e.Count = 0 Then Return "?"c
+        Dim c As Char
+        If e.Count = 1 Then
+            Select Case e(0).tipo
+                Case "s"c : Return If(e(0).testo.StartsWith("X'"), "v"c, "s"c)
+                Case "n"c : Return If(e(0).testo.Contains("."), "m"c, "i"c)
+                Case "i"c : Return If(colonne IsNot Nothing AndAlso colonne.TryGetValue(e(0).nome, c), c, "?"c)
+            End Select
+            Return "?"c
+        End If
+        If e.Count = 3 AndAlso e(1).e(".") Then Return fnInferisci(e.GetRange(2, 1), colonne)
+        If e.Any(Function(t) t.e("||")) Then Return "s"c
+        If e(0).e("case") Then
+            Dim prof = 0, ini = -1
+            For j = 1 To e.Count - 1
+                If e(j).e("(") Then prof += 1
+                If e(j).e(")") Then prof -= 1
+                If prof <> 0 Then Continue For
+                If ini >= 0 AndAlso (e(j).e("when") OrElse e(j).e("else") OrElse e(j).e("end")) Then
+                    c = fnInferisci(e.GetRange(ini, j - ini), colonne)
+                    If c <> "?"c Then Return c
+                    ini = -1
+                End If
+                If e(j).e("then") OrElse e(j).e("else") Then ini = j + 1
+            Next
+            Return "?"c
+        End If
+        If e(0).tipo = "i"c AndAlso e(1).e("(") AndAlso fnChiusa(e, 1) = e.Count - 1 Then
+            Dim arg = e.GetRange(2, e.Count - 3)
+            Dim virgola = 0, prof = 0
+            For j = 0 To arg.Count - 1
+                If arg(j).e("(") Then prof += 1
+                If arg(j).e(")") Then prof -= 1
+                If prof = 0 AndAlso arg(j).e(",") AndAlso virgola = 0 Then virgola = j
+            Next
+            Dim primo = If(virgola > 0, arg.GetRange(0, virgola), arg)
+            Select Case e(0).nome
+                Case "count", "year", "month", "day", "datediff", "len", "length" : Return "i"c
+                Case "avg" : Return "m"c
+                Case "getdate", "dateadd" : Return "d"c
+                Case "last_insert_rowid" : Return "b"c
+                Case "sum", "max", "min", "abs", "round" : Return fnInferisci(primo, colonne)
+                Case "ifnull", "coalesce"
+                    c = fnInferisci(primo, colonne)
+                    Return If(c = "?"c AndAlso virgola > 0, fnInferisci(arg.GetRange(virgola + 1, arg.Count - virgola - 1), colonne), c)
+                Case "cast"
+                    Select Case arg(arg.Count - 1).nome
+                        Case "text" : Return "s"c
+                        Case "integer" : Return "i"c
+                        Case "real" : Return "m"c
+                    End Select
+            End Select
+            Return If(lstFunzioniTesto.Contains(e(0).nome), "s"c, "?"c)
+        End If
+        If e(0).e("(") AndAlso fnChiusa(e, 0) = e.Count - 1 Then Return fnInferisci(e.GetRange(1, e.Count - 2), colonne)
+        ' arithmetic: the widest operand type
+        Dim tipi As New List(Of Char)
+        Dim p = 0, da = 0
+        For j = 0 To e.Count
+            If j < e.Count Then
+                If e(j).e("(") Then p += 1
+                If e(j).e(")") Then p -= 1
+            End If
+            If j = e.Count OrElse (p = 0 AndAlso j > da AndAlso (e(j).e("+") OrElse e(j).e("-") OrElse e(j).e("*") OrElse e(j).e("/") OrElse e(j).e("%"))) Then
+                If j > da Then tipi.Add(fnInferisci(e.GetRange(da, j - da), colonne))
+                da = j + 1
+            End If
+        Next
+        For Each t In "smfdb"
+            If tipi.Contains(t) Then Return t
+        Next
+        Return If(tipi.Count > 0 AndAlso tipi.All(Function(t) "ihyx".Contains(t)), "i"c, "?"c)
+    End Function
 End Module

@@ -28,6 +28,7 @@ Public Class clsDatiTests
         Assert.True(righe.blnFiglio)
         Assert.Equal(7L, r("id_Padre"))
         Assert.Equal("kg", r("um__A"))
+        Assert.Equal(DataRowState.Added, r.RowState)
         Assert.Equal(New Long() {70, r("id"), 71}, righe.lstRecord.Select(Function(x) CLng(x("id"))))
         Assert.Equal(New Integer() {0, 1, 2}, righe.lstRecord.Select(Function(x) CInt(x("nRiga"))))
         Assert.Equal(3, righe.newRow(Nothing)("nRiga"))
@@ -61,6 +62,7 @@ Public Class clsDatiTests
         Assert.True(righeCopia.blnFiglio)
         Assert.Equal(New Long() {nuova("id"), 70, 71}, righeCopia.lstRecord.Select(Function(x) CLng(x("id"))))
         Assert.Equal(New Long() {nuova("id"), 70}, righeCopia.lstRecordF(False).Select(Function(x) CLng(x("id"))))
+        Assert.Equal(DataRowState.Added, righeCopia.record(0).RowState)
         Assert.Equal(7L, righeCopia.newRow(Nothing)("id_Padre"))
     End Sub
 End Class

@@ -162,11 +162,11 @@ Namespace nsStampe
             Me._cliente = dr("nome")
             Me._CF = dr("codiceFiscale")
             Me._PIva = dr("partitaIVA")
-            Me._marca = ns.[object].nvl(dr("marcaC"), "")
-            Me._modello = ns.[object].nvl(dr("modelloC"), "")
-            Me._targa = ns.[object].nvl(dr("targaC"), "")
+            Me._marca = ns._object.nvl(dr("marcaC"), "")
+            Me._modello = ns._object.nvl(dr("modelloC"), "")
+            Me._targa = ns._object.nvl(dr("targaC"), "")
             Me._note = dr("note")
-            Me._pagamento = ns.[object].nvl(dr("pagamento"), "")
+            Me._pagamento = ns._object.nvl(dr("pagamento"), "")
             Me._totaleImponibile = dr("totaleImponibile")
             Me._totaleEsente = dr("totaleEsente")
             Me._totaleFattura = dr("totaleFattura")
@@ -230,14 +230,14 @@ Namespace nsStampe
             MyBase.New(dr)
             ' The left join still returns an invoice that has no article lines. Its NULL article
             ' fields become 0 or an empty string.
-            _quantita = ns.[object].nvl(dr("quantita__A"), 0)
-            _um = ns.[object].nvl(dr("um__A"), "")
-            _codice = ns.[object].nvl(dr("codice__A"), "")
-            _articolo = ns.[object].nvl(dr("articolo__A"), "")
+            _quantita = ns._object.nvl(dr("quantita__A"), 0)
+            _um = ns._object.nvl(dr("um__A"), "")
+            _codice = ns._object.nvl(dr("codice__A"), "")
+            _articolo = ns._object.nvl(dr("articolo__A"), "")
             ' Line amount after the percent discount, rounded to 2 decimals. Example: 3 × 12.50 at
             ' a 10 discount gives 33.75. Math.Round rounds halves to even, while SQL ROUND rounds
             ' them away from zero, so a midpoint can differ by a cent from the SQL totals.
-            Me._prezzoRiga = Math.Round(ns.[object].nvl(dr("quantita__A"), 0) * ns.[object].nvl(dr("prezzoU__A"), 0) * (100 - ns.[object].nvl(dr("sconto__A"), 0)) / 100, 2)
+            Me._prezzoRiga = Math.Round(ns._object.nvl(dr("quantita__A"), 0) * ns._object.nvl(dr("prezzoU__A"), 0) * (100 - ns._object.nvl(dr("sconto__A"), 0)) / 100, 2)
             ' A negative invoice type prints its lines as negative amounts.
             If dr("tipoFattura") < 0 Then Me._prezzoRiga = -Me._prezzoRiga
         End Sub

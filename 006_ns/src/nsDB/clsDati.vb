@@ -23,13 +23,8 @@ Namespace nsDB
             _nomeTabella = nomeTabella
             _dt = dt
             If _dt.TableName = "" Then _dt.TableName = nomeTabella
-            If Not _dt.Columns.Contains("deleted") Then
-                _dt.Columns.Add("deleted", GetType(Boolean)).DefaultValue = False
-                For Each r As DataRow In _dt.Rows
-                    r("deleted") = False
-                Next
-                _dt.AcceptChanges()
-            End If
+            ' Rows already there take the default and keep their RowState.
+            If Not _dt.Columns.Contains("deleted") Then _dt.Columns.Add(New DataColumn("deleted", GetType(Boolean)) With {.DefaultValue = False})
             _lstRecord = _dt.Rows.Cast(Of DataRow).ToList
             If padre IsNot Nothing Then
                 _padre = padre
