@@ -20,7 +20,7 @@ dlls=$(ls tests/*/bin/Debug/*.Tests.dll)
 out=$(mktemp)
 xvfb-run -a mono "$runner" $dlls -noshadow 2>&1 | tee "$out"
 rc=${PIPESTATUS[0]}
-read -r total bad < <(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+' "$out" |
+read -r total bad < <(grep -oE 'Total: +[0-9]+, Errors: +[0-9]+, Failed: +[0-9]+' "$out" |
   awk -F'[^0-9]+' '{t+=$2; b+=$3+$4} END {print t+0, b+0}')
 [ "$rc" -ne 0 ] && [ "$bad" -eq 0 ] && bad=1
 echo "$((total-bad)) passed, $bad failed"

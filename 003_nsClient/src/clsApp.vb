@@ -37,7 +37,7 @@ Public Class clsApp
     End Sub
 
     ''' <summary>A message to the user; gives the button pressed.</summary>
-    Public Function msgBox(ByVal text As String, Optional ByVal tipo As enMsgType = enMsgType.informazione, Optional ByVal buttons As enMsgButton = enMsgButton.Ok) As enMsgButton
+    Public Overridable Function msgBox(ByVal text As String, Optional ByVal tipo As enMsgType = enMsgType.informazione, Optional ByVal buttons As enMsgButton = enMsgButton.Ok) As enMsgButton
         Dim icona As MessageBoxIcon
         Dim titolo As String
         Select Case tipo

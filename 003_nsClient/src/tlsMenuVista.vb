@@ -16,6 +16,10 @@ Public Class tlsMenuVista
     Public btnEsportaExcel As ToolStripButton = fnButton("Esporta Excel", My.Resources.frmVEsportaExcel)
     Public btnSalvaImpostazioni As ToolStripButton = fnButton("Salva impostazioni", My.Resources.penna)
 
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
     Friend Shared Function fnButton(ByVal testo As String, ByVal immagine As Image) As ToolStripButton
         Return New ToolStripButton(testo, immagine) With {.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText, .ImageScaling = ToolStripItemImageScaling.None}
     End Function

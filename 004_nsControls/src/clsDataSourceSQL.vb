@@ -172,7 +172,11 @@ Public Class clsDataSourceSQL
         _lstOrderBy = New List(Of clsOrderBy)(lstOrderBy)
     End Sub
 
+    ''' <summary>
+    ''' Nothing per una riga che non è un record (le righe filtro e la riga nuova della griglia: -1).
+    ''' </summary>
     Public Function getValue(ByVal row As Integer, ByVal colName As String) As Object Implements iDataSource.getValue
+        If row < 0 OrElse row >= _records.Count Then Return Nothing
         Return _records(row)(_lstColInfo(colName).idx)
     End Function
 

@@ -295,6 +295,7 @@ Public Class ndTextCell
 
     Protected Overrides Sub OnLeave(rowIndex As Integer, throughMouseClick As Boolean)
         MyBase.OnLeave(rowIndex, throughMouseClick)
-        DataGridView.InvalidateCell(Me)
+        ' Under Mono the cell left may be one the filter row has replaced, with a stale column index.
+        If ColumnIndex < DataGridView.ColumnCount Then DataGridView.InvalidateCell(Me)
     End Sub
 End Class

@@ -107,7 +107,7 @@ Public Class clsStampaContratto
     Public Sub fnFirstPublish(idDoc As Long) Implements clsDocGest.IPrintPublishViewWordDoc.fnFirstPublish
         ' The new id is kept in _idDocumenti so that fnSecondPublish updates this same documenti
         ' row.
-        _idDocumenti = modAvvio.RO.fnNewId
+        _idDocumenti = nsClient.modAvvio.RO.fnNewId
         db.fnExeNonQuery("Insert Into documenti (id,id_doc,tipo,cancel,id_contratti) Values (" & _idDocumenti & "," & idDoc & ", 'contratto',0," & _id & ")")
     End Sub
     Public Sub fnBeforeView(doc As nsOffice.clsWordDoc) Implements clsDocGest.IPrintPublishViewWordDoc.fnBeforeView

@@ -141,7 +141,7 @@ Public Class clsStampaFatturaNoleggio
     Public Sub fnFirstPublish(ByVal idDoc As Long) Implements clsDocGest.IPrintPublishViewWordDoc.fnFirstPublish
         ' Keeps the new id so that fnSecondPublish on this instance updates the same documenti
         ' row.
-        _idDocumenti = modAvvio.RO.fnNewId
+        _idDocumenti = nsClient.modAvvio.RO.fnNewId
         db.fnExeNonQuery("Insert Into documenti (id,id_doc,tipo,cancel,id_Fatture) Values (" & _idDocumenti & "," & idDoc & ", 'fattura',0," & _id & ")")
     End Sub
 

@@ -22,4 +22,8 @@ Public Class frmVMagazzino
         dgv.fnRefresh()
 
     End Sub
+
+    Protected Overrides Sub fnApriFormMod_Modifica(ByVal id As Long, ByVal rowIndex As Integer)
+        ' A double click opens nothing: the stock is computed, not edited.
+    End Sub
 End Class

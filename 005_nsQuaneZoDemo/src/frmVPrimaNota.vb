@@ -92,6 +92,11 @@ Public Class frmVPrimaNota
     Partial Private Class clsDataIeF
         Public dataI As Date
         Public dataF As Date
+        ''' <summary>The whole year: from 1 January to 31 December.</summary>
+        Public Sub New(ByVal anno As Integer)
+            dataI = New Date(anno, 1, 1)
+            dataF = New Date(anno, 12, 31)
+        End Sub
     End Class
     ''' <summary>
     ''' Starts from the range built from data.ndValue and can only narrow it. A from-date before

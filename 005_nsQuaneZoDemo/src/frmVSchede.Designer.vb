@@ -90,7 +90,6 @@ Partial Class frmVSchede
         Me.btnStampaElenco.Name = "btnStampaElenco"
         Me.btnStampaElenco.Size = New System.Drawing.Size(97, 36)
         Me.btnStampaElenco.Text = "Stampa elenco"
-        Me.btnStampaElenco.Visible = False
         '
         'btnBusta
         '

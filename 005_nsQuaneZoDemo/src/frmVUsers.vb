@@ -9,7 +9,8 @@ Public Class frmVUsers
 
         ' The local frmMUsers, which adds the rental flags to nsClient's user form.
         frmModType = GetType(frmMUsers)
-        dgv.ndDataSource = New clsDataSourceSQL(db, "select * from _users", 1000)
+        ' The password column stays out of the grid.
+        dgv.ndDataSource = New clsDataSourceSQL(db, "select id,userName,nomeCompleto,email,flgAmministratore,flgNoleggio,flgNoNoleggio from _users", 1000)
 
         ndNomeTabella = "_users"
 

@@ -53,3 +53,14 @@ Public Class ndToolStripButton
 
     End Sub
 End Class
+
+''' <summary>The buttons that ndToolStripButton builds, each with its icon and caption.</summary>
+Public Enum enButton
+    Stampa
+    PDF
+    Busta
+    Fattura
+    Chiusura
+    AnnullaChiusura
+    SpostaIn
+End Enum

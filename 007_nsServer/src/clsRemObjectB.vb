@@ -72,14 +72,23 @@ Public Class clsRemObjectB
         Dim ris As New clsInfoTabellaRis
         Dim op As iOpCustomTab = fnGetOpCustom(dati.nomeTabella)
         If op IsNot Nothing Then op.infoTabella(par, ris, dati)
+        fnAggiungiDefaultDb(ris, dati.nomeTabella)
         For Each figlia As String In dati.lstTabelleMolti.Keys
             Dim risMolti As New clsInfoTabellaRis
             Dim opMolti As iOpCustomTabMolti = fnGetOpCustom(figlia)
             If opMolti IsNot Nothing Then opMolti.infoTabella(par, risMolti, dati)
+            fnAggiungiDefaultDb(risMolti, figlia)
             ris.lstInfoMolti(figlia) = risMolti
         Next
         Return ris
     End Function
+
+    ''' <summary>The database's column defaults, where the rules give none.</summary>
+    Private Shared Sub fnAggiungiDefaultDb(ris As clsInfoTabellaRis, tabella As String)
+        For Each kv In db.fnDefaultColonne(tabella)
+            If Not ris.lstDefault.ContainsKey(kv.Key) Then ris.lstDefault.Add(kv.Key, kv.Value)
+        Next
+    End Sub
 
     ''' <summary>A record for the form: its rules' info, and for a new one their defaults.</summary>
     Private Function fnPreparaRecord(Of T As {clsReadRecordRis, New})(dati As ns.nsDB.clsDati, tipo As enTipoOperazione, lstPar As Dictionary(Of String, Object), setDefault As Boolean) As T

@@ -22,6 +22,20 @@ Public Class clsSqlDb_Tecnologia
         Return lst
     End Function
 
+    ''' <summary>The default values of the columns of tabella, as the database computes them.</summary>
+    Public Function fnDefaultColonne(tabella As String) As Dictionary(Of String, Object)
+        Dim cmd As New SqlCommand("select COLUMN_NAME, COLUMN_DEFAULT from INFORMATION_SCHEMA.COLUMNS where TABLE_NAME=@tabella and COLUMN_DEFAULT is not null")
+        cmd.Parameters.AddWithValue("@tabella", tabella)
+        Dim lst As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        Dim dt As DataTable = fnExeDT(cmd)
+        If dt.Rows.Count = 0 Then Return lst
+        Dim dr As DataRow = fnExeDR("select " & String.Join(",", dt.Rows.Cast(Of DataRow).Select(Function(r) r("COLUMN_DEFAULT") & " as [" & r("COLUMN_NAME") & "]")))
+        For Each c As DataColumn In dr.Table.Columns
+            lst(c.ColumnName) = dr(c)
+        Next
+        Return lst
+    End Function
+
     Private Function fnLeggi(sql As String, id As Long, tr As SqlTransaction) As DataTable
         Dim cmd As New SqlCommand(sql)
         cmd.Parameters.AddWithValue("@id", id)

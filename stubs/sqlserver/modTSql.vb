@@ -305,6 +305,9 @@ Friend Module modTSql
             ElseIf nome = "information_schema" AndAlso seg.e(".") AndAlso i + 2 < tk.Count AndAlso tk(i + 2).nome = "tables" Then
                 o.Add(New clsToken("i"c, "(SELECT name AS TABLE_NAME FROM sqlite_master WHERE type='table')"))
                 i += 3 : Continue While
+            ElseIf nome = "information_schema" AndAlso seg.e(".") AndAlso i + 2 < tk.Count AndAlso tk(i + 2).nome = "columns" Then
+                o.Add(New clsToken("i"c, "(SELECT m.name COLLATE NOCASE AS TABLE_NAME, p.name AS COLUMN_NAME, p.dflt_value AS COLUMN_DEFAULT FROM sqlite_master m, pragma_table_info(m.name) p WHERE m.type='table')"))
+                i += 3 : Continue While
             ElseIf nome = "isnull" AndAlso seg.e("(") Then
                 o.Add(New clsToken("i"c, "ifnull"))
             ElseIf t.tipo = "v"c AndAlso t.testo.ToLowerInvariant() = "@@identity" OrElse nome = "scope_identity" AndAlso seg.e("(") Then

@@ -1,0 +1,7 @@
+Public Class frmMStazioniNoleggio
+
+    Public Overrides Sub fnDataSync()
+        l.stazioniNoleggio.fnClear()
+        MyBase.fnDataSync()
+    End Sub
+End Class

@@ -1,0 +1,136 @@
+Imports System.IO
+Imports System.Net.Sockets
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' The client against a running server: the SQL Server stand-in on 127.0.0.1:14330 (started here
+''' from the schema when none listens), the server (nsServer) in this process on port 8095, and the
+''' client started as the main form starts it, logged in as admin. The forms live on one UI thread;
+''' fnUI runs a test's steps there.
+''' </summary>
+Public Class clsClientFixture
+    Implements IDisposable
+
+    Private _sql As Process
+    Private _ui As Threading.Thread
+    Private _form As Form
+
+    Public Sub New()
+        fnAvviaSqlServer()
+        nsServer.modAvvio.fnAvvia()
+        fnCreaSettingsMdb()
+        Dim pronto As New Threading.ManualResetEvent(False)
+        _ui = New Threading.Thread(Sub()
+                                       _form = New Form
+                                       Dim h As IntPtr = _form.Handle
+                                       pronto.Set()
+                                       Application.Run()
+                                   End Sub)
+        _ui.SetApartmentState(Threading.ApartmentState.STA)
+        _ui.IsBackground = True
+        _ui.Start()
+        pronto.WaitOne()
+        fnUI(Sub()
+                 Dim frm As New frmAvvioProva
+                 frm.fnAvvia()
+                 nsClient.frmModelloAvvio.fnImpostaUtente(nsClient.frmLogin.fnVerifica("admin", "admin"))
+             End Sub)
+    End Sub
+
+    Private Shared Function fnInAscolto(ByVal porta As Integer) As Boolean
+        Try
+            Using c As New TcpClient("127.0.0.1", porta)
+            End Using
+            Return True
+        Catch ex As SocketException
+            Return False
+        End Try
+    End Function
+
+    Private Sub fnAvviaSqlServer()
+        If fnInAscolto(14330) Then Exit Sub
+        Dim radice As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../.."))
+        Dim exe As String = Path.Combine(radice, "stubs/sqlserver/bin/Debug/sqlserver.exe")
+        Dim file As String = Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString & ".sqlite")
+        Process.Start(New ProcessStartInfo("mono", """" & exe & """ --script """ & Path.Combine(radice, "007_nsServer/src/db/schema.sql") & """ """ & file & """") With {.UseShellExecute = False}).WaitForExit()
+        _sql = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 14330 """ & file & """") With {.UseShellExecute = False})
+        For i As Integer = 1 To 100
+            If fnInAscolto(14330) Then Exit Sub
+            Threading.Thread.Sleep(100)
+        Next
+    End Sub
+
+    ''' <summary>Settings.mdb beside the program, as it ships: the table of the default layouts.</summary>
+    Private Shared Sub fnCreaSettingsMdb()
+        Dim f As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Settings.mdb")
+        If File.Exists(f) Then Exit Sub
+        Using cn As New SqliteConnection("Data Source=" & f)
+            cn.Open()
+            Using cmd = cn.CreateCommand
+                cmd.CommandText = "create table settings (chiave varchar(255), valore longbinary)"
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>Runs the steps on the UI thread; an exception there is thrown here.</summary>
+    Public Sub fnUI(ByVal azione As Action)
+        Dim errore As Exception = Nothing
+        _form.Invoke(New MethodInvoker(Sub()
+                                           Try
+                                               azione()
+                                           Catch ex As Exception
+                                               errore = ex
+                                           End Try
+                                       End Sub))
+        If errore IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(errore).Throw()
+    End Sub
+
+    ''' <summary>On the UI thread: lets the messages run until the condition holds (at most 30 s).</summary>
+    Public Shared Sub fnAttendi(ByVal condizione As Func(Of Boolean))
+        Dim fine As Date = Now.AddSeconds(30)
+        Do Until condizione()
+            If Now > fine Then Throw New TimeoutException("condizione non raggiunta")
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _form.Invoke(New MethodInvoker(Sub() Application.ExitThread()))
+        If _sql IsNot Nothing Then _sql.Kill()
+    End Sub
+End Class
+
+<CollectionDefinition("client")>
+Public Class clsClientCollection
+    Implements ICollectionFixture(Of clsClientFixture)
+End Class
+
+''' <summary>The start of the main form without the form: Unity, config, server and database.</summary>
+Public Class frmAvvioProva
+    Inherits nsClient.frmModelloAvvio
+
+    Protected Overrides Sub fnRegisterType()
+        MyBase.fnRegisterType()
+        ns._Modulo.ui.RegisterType(Of nsClient.clsApp, clsAppProva)(New ContainerControlledLifetimeManager)
+    End Sub
+
+    Public Sub fnAvvia()
+        fnRegisterType()
+        fnInitializeApplicationReadConfig()
+        fnInitializeApplicationConnect()
+    End Sub
+End Class
+
+''' <summary>The messages to the user are recorded instead of shown; questions are answered No.</summary>
+Public Class clsAppProva
+    Inherits nsClient.clsApp
+
+    Public messaggi As New List(Of String)
+
+    Public Overrides Function msgBox(text As String, Optional tipo As nsClient.enMsgType = nsClient.enMsgType.informazione, Optional buttons As nsClient.enMsgButton = nsClient.enMsgButton.Ok) As nsClient.enMsgButton
+        messaggi.Add(text)
+        Return If(buttons.HasFlag(nsClient.enMsgButton.No), nsClient.enMsgButton.No, nsClient.enMsgButton.Ok)
+    End Function
+End Class
