@@ -14,6 +14,11 @@ mono stubs/webcf/bin/Debug/webcf.exe 8732 > "$work/webcf.log" 2>&1 &
 pids="$pids $!"
 trap 'kill $pids 2>/dev/null' EXIT
 for i in $(seq 50); do (echo > /dev/tcp/127.0.0.1/14330) 2>/dev/null && (echo > /dev/tcp/127.0.0.1/8732) 2>/dev/null && break; sleep 0.2; done
+# the server, with its shipped configuration (its client folder is the client program's build folder)
+mkdir -p 005_nsQuaneZoDemo/src/bin/Debug
+mono 007_nsServer/src/bin/Debug/nsServer.exe > "$work/nsServer.log" 2>&1 &
+pids="$pids $!"
+for i in $(seq 100); do (echo > /dev/tcp/127.0.0.1/8085) 2>/dev/null && break; sleep 0.2; done
 export NS_SQL_CONN="Data Source=127.0.0.1,14330;Initial Catalog=dbNDGestione;User ID=sa;Password=sa"
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 dlls=$(ls tests/*/bin/Debug/*.Tests.dll)

@@ -56,7 +56,9 @@ Public Class clsSqlDb_Tecnologia
     ''' <summary>A new record id of tabella, not yet written, with its empty child tables.</summary>
     Public Function fnNewRecordEx(tabella As String, id As Long) As clsDati
         Dim dt As DataTable = fnLeggi("select * from " & tabella & " where id=@id and 1=0", id, Nothing)
-        dt.Rows.Add(dt.NewRow)("id") = id
+        Dim dr As DataRow = dt.NewRow
+        dr("id") = id
+        dt.Rows.Add(dr)
         Dim dati As New clsDati(tabella, dt)
         For Each figlia As String In fnTabelleFiglie(tabella)
             Dim tmp As New clsDati(figlia, fnLeggi("select * from " & figlia & " where 1=0 and id_Padre=@id", id, Nothing), dati)

@@ -5,8 +5,8 @@ Imports nsQuaneZoDemo
 ''' frmMFatture_Modello's totals and VAT, on an invoice record built as the server gives it (the
 ''' columns of fatture and its child tables, read from the database), with no payment selected.
 ''' </summary>
+<Collection("db")>
 Public Class FattureTests
-    Implements IClassFixture(Of clsDbFixture)
 
     Public Sub New(ByVal f As clsDbFixture)
     End Sub
@@ -57,6 +57,7 @@ Public Class FattureTests
     Private Shared Sub fnAssocia(ByVal controls As Control.ControlCollection, ByVal dati As ns.nsDB.clsDati)
         For Each c As Control In controls
             If TypeOf c Is nsControls.iCtlAssociatoSingoloCampo Then
+                CType(c, nsControls.iCtlAssociato).fnInitialize(dati, New ns.nsDB.clsDatiInfo)
                 CType(c, nsControls.iCtlAssociatoSingoloCampo).fnAssocia(dati, dati.nomeTabella)
             Else
                 fnAssocia(c.Controls, dati)

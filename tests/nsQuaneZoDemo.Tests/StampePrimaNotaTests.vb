@@ -9,8 +9,9 @@ Imports nsQuaneZoDemo.nsStampe
 ''' these tests write (ids 9300001-9300099): the report rows filled from a query by
 ''' modStampe.getList, and frmVPrimaNota's cash and bank balances.
 ''' </summary>
+<Collection("db")>
 Public Class StampePrimaNotaTests
-    Implements IClassFixture(Of clsDbFixture), IDisposable
+    Implements IDisposable
 
     Private ReadOnly db As nsClient.clsSqlDb_Client
     ' What the rows before 2093 already in the database give (a shared database may hold some).

@@ -42,3 +42,9 @@ Public Class clsDbFixture
         If _server IsNot Nothing Then _server.Kill()
     End Sub
 End Class
+
+''' <summary>One database for all the test classes, since nsClient.modAvvio.db is one for the process.</summary>
+<CollectionDefinition("db")>
+Public Class clsDbCollection
+    Implements ICollectionFixture(Of clsDbFixture)
+End Class
