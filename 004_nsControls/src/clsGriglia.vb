@@ -512,7 +512,7 @@ Public Class clsGriglia
 #End Region
 #Region "EventHandlers"
     ''' <summary>
-    ''' Added and modified records resize the grid. A modified record is then selected by the
+    ''' Added, deleted and modified records resize the grid. A modified record is then selected by the
     ''' first id in e.lstId, which must hold at least one id.
     ''' </summary>
     Private Sub _dataSource_evDataSync(ByVal sender As Object, ByVal e As clsDataSyncEventArgs) Handles _dataSource.evDataSync
@@ -520,7 +520,7 @@ Public Class clsGriglia
             Case enDataSyncType.created
                 _view.setNumRows(ndDataSource.getNumRows())
             Case enDataSyncType.deleted
-                _view.fnInvalidate(-1)
+                _view.setNumRows(ndDataSource.getNumRows())
             Case enDataSyncType.modified
                 _view.setNumRows(ndDataSource.getNumRows())
                 _view.setSelectedRow(e.lstId.Item(0))

@@ -368,6 +368,9 @@ Public Class ndGriglia
 
     Public Sub setFilterTypeCell(ByVal colName As String, ByVal cella As System.Windows.Forms.DataGridViewComboBoxCell) Implements IGriglia.setFilterTypeCell
         Me.Rows(numRigaFilterSymbol).Cells(colName) = cella
+        ' Mono's Cells(name) setter inserts the cell before the old one instead of replacing it: the
+        ' old one goes, or the row has more cells than the grid has columns and can't be re-added.
+        If Me.Rows(numRigaFilterSymbol).Cells.Count > Me.Columns.Count Then Me.Rows(numRigaFilterSymbol).Cells.RemoveAt(cella.ColumnIndex + 1)
     End Sub
 
     Public Sub setFilterValueCell(ByVal colName As String, ByVal cella As DataGridViewCell) Implements IGriglia.setFilterValueCell
@@ -375,6 +378,8 @@ Public Class ndGriglia
         cella.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
 
         Me.Rows(numRigaFilterText).Cells(colName) = cella
+        ' (Mono: as in setFilterTypeCell)
+        If Me.Rows(numRigaFilterText).Cells.Count > Me.Columns.Count Then Me.Rows(numRigaFilterText).Cells.RemoveAt(cella.ColumnIndex + 1)
 
     End Sub
 

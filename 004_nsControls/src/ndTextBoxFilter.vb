@@ -46,11 +46,14 @@ Public Class ndTextBoxFilter
                 If Me.Text = "" Then
                     Return Nothing
                 Else
-                    ' Any value other than contiene gives no filter rather than an error.
+                    ' Any other value gives no filter rather than an error.
                     Select Case _TipoFiltro
                         Case enTipoFiltro.contiene
                             ' The text goes into the filter as typed, without trimming.
                             Return New ns.clsFilter(ns.ndEnum.enFilterType.testoFrase, ndNomeCampo, Text)
+                        Case enTipoFiltro.testoLike
+                            ' The text is the LIKE pattern, its wildcards included.
+                            Return New ns.clsFilter(ns.ndEnum.enFilterType.Like_, ndNomeCampo, Text)
                         Case Else
                             Return Nothing
                     End Select
@@ -65,6 +68,11 @@ Public Class ndTextBoxFilter
         ''' starts at contiene.
         ''' </summary>
         contiene = 1
+        ' The other kinds the forms of 005 set; those on ndCustom filters only name the kind.
+        testo
+        testoLike
+        uguale
+        Data
     End Enum
 
     Private _TipoFiltro As enTipoFiltro = enTipoFiltro.contiene

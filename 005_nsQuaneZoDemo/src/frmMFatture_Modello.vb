@@ -19,7 +19,7 @@ Public Class frmMFatture_Modello
 
         id_Clienti.setList(l.clienti, True, "nome")
         id_Pagamenti.setList(l.pagamenti, True, "pagamento")
-        banca.setList(l.banche, , "banca")
+        banca.setList(l.banche, False, "banca")
 
 
     End Sub

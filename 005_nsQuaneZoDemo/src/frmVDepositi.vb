@@ -97,7 +97,7 @@ Public Class frmVDepositi
                 app.doc.fnPrintPublishViewWordDoc(Me, "PreventivoDeposito.doc", stp, Nothing)
                 ' The row is synced after printing so the new preventivo flag and yellow colour
                 ' show up.
-                dgv.ndDataSource.fnDataSync(enDataSyncType.saved, id)
+                dgv.ndDataSource.fnDataSync(enDataSyncType.modified, id)
             Else
                 app.doc.fnViewWordDoc(Me, dr("id_doc"))
             End If

@@ -156,7 +156,7 @@ Public Class clsRemObjectB
                     Next
                     If op IsNot Nothing Then op.salva2(par, ris, dati)
                     If ris.lstCampiErrori.Count = 0 Then
-                        db.fnSalvaRecordEx(dati, par.blnNuovo, t, AddressOf fnNewId)
+                        db.fnSalvaRecordEx(dati, par.blnNuovo, t, Function(n) fnNewId(n, t))
                         If op IsNot Nothing Then op.salvaAfter(par, ris, dati)
                     End If
                 End If
@@ -220,15 +220,20 @@ Public Class clsRemObjectB
         SyncLock Me
             Using cn As SqlConnection = db.fnOpenCn
                 Using t As SqlTransaction = cn.BeginTransaction
-                    Dim cmd As New SqlCommand("update _id set id=id+@range", cn, t)
-                    cmd.Parameters.AddWithValue("@range", range)
-                    cmd.ExecuteNonQuery()
-                    Dim ultimo As Long = New SqlCommand("select id from _id", cn, t).ExecuteScalar
+                    Dim primo As Long = fnNewId(range, t)
                     t.Commit()
-                    Return ultimo - range + 1
+                    Return primo
                 End Using
             End Using
         End SyncLock
+    End Function
+
+    ''' <summary>The first of range new ids, inside the transaction t of a save.</summary>
+    Public Function fnNewId(range As Integer, t As SqlTransaction) As Long
+        Dim cmd As New SqlCommand("update _id set id=id+@range", t.Connection, t)
+        cmd.Parameters.AddWithValue("@range", range)
+        cmd.ExecuteNonQuery()
+        Return CLng(New SqlCommand("select id from _id", t.Connection, t).ExecuteScalar) - range + 1
     End Function
 
     Public Sub fnAggiornaListaUtenti()

@@ -81,12 +81,12 @@ End Class
 
 ''' <summary>
 ''' The window of a visible document: its plain text, editable unless the document is protected or
-''' read-only. Closing it closes the document, asking first whether to save a changed text.
+''' read-only. Closing it closes the document, asking first whether to save the text the user changed.
 ''' </summary>
 Friend Class frmDocumento
     Inherits Form
     Private _doc As Document
-    Private WithEvents txt As New TextBox With {.Multiline = True, .Dock = DockStyle.Fill, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Font = New Font(FontFamily.GenericMonospace, 9)}
+    Private txt As New TextBox With {.Multiline = True, .Dock = DockStyle.Fill, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Font = New Font(FontFamily.GenericMonospace, 9)}
     Friend chiusaDalDocumento As Boolean
 
     Friend Sub New(doc As Document)
@@ -98,14 +98,10 @@ Friend Class frmDocumento
         Controls.Add(txt)
     End Sub
 
-    Private Sub txt_TextChanged(sender As Object, e As EventArgs) Handles txt.TextChanged
-        _doc.Saved = False
-    End Sub
-
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
         MyBase.OnFormClosing(e)
         If chiusaDalDocumento OrElse e.Cancel Then Return
-        If Not _doc.Saved AndAlso Not txt.ReadOnly Then
+        If txt.Modified AndAlso Not txt.ReadOnly Then
             Select Case MessageBox.Show("Salvare le modifiche a " & _doc.Name & "?", "Word", MessageBoxButtons.YesNoCancel)
                 Case DialogResult.Cancel
                     e.Cancel = True

@@ -29,7 +29,7 @@ Public Class clsDataSourceSQLTests
 #Region "clsDataSourceSQL"
     <Fact>
     Public Sub FiltroOrdineTop()
-        Dim ds As New clsDataSourceSQL(db, "select * from articoli", 2)
+        Dim ds As New clsDataSourceSQL(db, "select * from provaArticoli", 2)
         Assert.Equal(ns.enTypeCategory.number, ds.lstColInfo("prezzo").typeCategory)
         Assert.Equal(ns.enTypeCategory.date, ds.lstColInfo("DATA").typeCategory)
         Assert.Equal(ns.enTypeCategory.boolean, ds.lstColInfo("attivo").typeCategory)
@@ -72,7 +72,7 @@ Public Class clsDataSourceSQLTests
         AddHandler anno.evFilterChanged, Sub(s, e) cambi += 1
         anno.ndValue = 2024
         Assert.Equal(1, cambi)
-        Dim ds As New clsDataSourceSQL(db, "select * from articoli", -1)
+        Dim ds As New clsDataSourceSQL(db, "select * from provaArticoli", -1)
         ds.setFilter(anno, anno.ndFilter)
         ds.fnRefreshSync()
         Assert.Equal(New Long() {1, 2, 3, 4}, fnIds(ds).OrderBy(Function(x) x).ToArray)
@@ -84,7 +84,7 @@ Public Class clsDataSourceSQLTests
 
     <Fact>
     Public Sub RefreshAsincrono()
-        Dim ds As New clsDataSourceSQL(db, "select * from articoli", -1)
+        Dim ds As New clsDataSourceSQL(db, "select * from provaArticoli", -1)
         Dim fine As New ManualResetEventSlim
         Dim esito As clsEsitoQry = Nothing
         AddHandler ds.evRefreshEnd, Sub(s, e)
@@ -106,7 +106,7 @@ Public Class clsDataSourceSQLTests
 
     <Fact>
     Public Sub DataSync()
-        Dim ds As New clsDataSourceSQL(db, "select * from articoli", -1)
+        Dim ds As New clsDataSourceSQL(db, "select * from provaArticoli", -1)
         ds.setFilter(Me, New ns.clsFilter(enFilterType.testoFrase, "descrizione", "olio"))
         ds.fnRefreshSync()
         Dim eventi As New List(Of enDataSyncType)
@@ -116,12 +116,12 @@ Public Class clsDataSourceSQLTests
             ds.fnDataSync(enDataSyncType.created, 6)
             Assert.Equal(New Long() {1, 2, 4, 6}, fnIds(ds).OrderBy(Function(x) x).ToArray)
 
-            db.fnExeNonQuery("update articoli set prezzo=11 where id=6")
+            db.fnExeNonQuery("update provaArticoli set prezzo=11 where id=6")
             ds.fnDataSync(enDataSyncType.modified, 6)
             Assert.Equal(11D, CDec(ds.getValue(ds.getRowIndex(6), "prezzo")))
 
             ' A record changed so that it no longer passes the filter leaves the list.
-            db.fnExeNonQuery("update articoli set descrizione='Freni' where id=6")
+            db.fnExeNonQuery("update provaArticoli set descrizione='Freni' where id=6")
             ds.fnDataSync(enDataSyncType.modified, 6)
             Assert.Equal(-1, ds.getRowIndex(6))
 
@@ -129,7 +129,7 @@ Public Class clsDataSourceSQLTests
             Assert.Equal(New Long() {4}, fnIds(ds))
             Assert.Equal(New enDataSyncType() {enDataSyncType.created, enDataSyncType.modified, enDataSyncType.modified, enDataSyncType.deleted}, eventi.ToArray)
         Finally
-            db.fnExeNonQuery("delete articoli where id=6")
+            db.fnExeNonQuery("delete provaArticoli where id=6")
         End Try
     End Sub
 #End Region
@@ -164,19 +164,19 @@ Public Class clsDataSourceSQLTests
     Private ReadOnly settings As New clsSettingsMemoria
 
     ''' <summary>
-    ''' A list screen: a form with a grid over "select * from articoli" (row limit 1000), shown,
+    ''' A list screen: a form with a grid over "select * from provaArticoli" (row limit 1000), shown,
     ''' its columns built and its rows read, as a list screen's Load does.
     ''' </summary>
-    Private Function fnApriGriglia() As ndGriglia
+    Private Function fnApriGriglia(Optional ByVal async As Boolean = False) As ndGriglia
         ns._Modulo.ui.RegisterInstance(Of iSettingsGest)(settings)
         ns._Modulo.ui.RegisterInstance(Of clsUserInfo)(New clsUserInfo(1, "prg"))
         ns._Modulo.ui.RegisterInstance(Of clsFormatGest)(New clsFormatGest)
         Dim frm As New Form With {.Name = "frmVArticoli", .Width = 900, .Height = 500}
-        Dim dgv As New ndGriglia With {.Name = "dgv", .Dock = DockStyle.Fill, .ndQueryAsync = False}
+        Dim dgv As New ndGriglia With {.Name = "dgv", .Dock = DockStyle.Fill, .ndQueryAsync = async}
         frm.Controls.Add(dgv)
         ns._Modulo.ui.BuildUp(dgv)
         frm.Show()
-        dgv.p.ndDataSource = New clsDataSourceSQL(db, "select * from articoli", 1000)
+        dgv.p.ndDataSource = New clsDataSourceSQL(db, "select * from provaArticoli", 1000)
         dgv.p.fnInitialize(True)
         dgv.p.fnRefresh()
         Application.DoEvents()
@@ -225,6 +225,40 @@ Public Class clsDataSourceSQLTests
             Assert.False(dgv.p.s.lstFiltri("data").valid)
             Assert.Equal(New Date(2024, 3, 5), dgv.p.s.lstFiltri("data").ndPar)
             Assert.Equal(New Long() {3, 4}, fnIdsVisti(dgv))
+        Finally
+            dgv.FindForm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A list screen as nsClient opens it (asynchronous refresh): its rows follow the data
+    ''' source after the refresh, after a record saved from an edit screen and after a delete.
+    ''' </summary>
+    <Fact>
+    Public Sub Griglia_Asincrona_RigheDopoRefreshESync()
+        Dim dgv As ndGriglia = fnApriGriglia(True)
+        Try
+            Dim attesa As Date = Now.AddSeconds(20)
+            Do While dgv.p.ndDataSource.getNumRows = 0 AndAlso Now < attesa
+                Application.DoEvents()
+                Thread.Sleep(20)
+            Loop
+            Application.DoEvents()
+            Assert.Equal(5 + ndGriglia.numRigheFiltro, dgv.Rows.Count)
+            Assert.Equal(New Long() {1, 2, 3, 4, 5}, fnIdsVisti(dgv).OrderBy(Function(x) x).ToArray)
+            Try
+                f.fnInserisci(7, "A07", "Spazzola", 3D, Nothing, True)
+                dgv.p.ndDataSource.fnDataSync(enDataSyncType.created, 7)
+                Assert.Equal(6 + ndGriglia.numRigheFiltro, dgv.Rows.Count)
+                Assert.Equal(7L, CLng(dgv.Rows(ndGriglia.numRigheFiltro + 5).Cells("id").Value))
+                ' A record saved again becomes the list's selected row.
+                dgv.p.ndDataSource.fnDataSync(enDataSyncType.modified, 7)
+                Assert.Equal(7L, dgv.p.getSelectedId)
+            Finally
+                db.fnExeNonQuery("delete provaArticoli where id=7")
+            End Try
+            dgv.p.ndDataSource.fnDataSync(enDataSyncType.deleted, 7)
+            Assert.Equal(5 + ndGriglia.numRigheFiltro, dgv.Rows.Count)
         Finally
             dgv.FindForm.Close()
         End Try

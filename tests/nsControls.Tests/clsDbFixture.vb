@@ -3,7 +3,7 @@ Imports System.Net
 Imports System.Net.Sockets
 
 ''' <summary>
-''' A table "articoli" on the SQL Server stand-in of stubs/sqlserver (built), started here on a free
+''' A table "provaArticoli" on the SQL Server stand-in of stubs/sqlserver (built), started here on a free
 ''' port over a new SQLite file; NS_SQL_CONN, when set, names a database to use instead.
 ''' </summary>
 Public Class clsDbFixture
@@ -33,7 +33,7 @@ Public Class clsDbFixture
             cn = "Data Source=127.0.0.1," & port & ";Initial Catalog=test;User ID=sa;Password=x"
         End If
         db = New ns.nsDB.clsSqlDb(cn)
-        db.fnExeNonQuery("create table articoli (id bigint not null primary key, codice nvarchar(20) not null default '', descrizione nvarchar(100) not null default '', prezzo decimal(18,2) not null default 0, data datetime null, attivo bit not null default 0)")
+        db.fnExeNonQuery("create table provaArticoli (id bigint not null primary key, codice nvarchar(20) not null default '', descrizione nvarchar(100) not null default '', prezzo decimal(18,2) not null default 0, data datetime null, attivo bit not null default 0)")
         fnInserisci(1, "A01", "Olio motore", 12.5D, New Date(2024, 1, 10), True)
         fnInserisci(2, "A02", "Filtro olio", 8D, New Date(2024, 2, 15), True)
         fnInserisci(3, "A03", "Pastiglie freno", 45D, New Date(2024, 3, 5), False)
@@ -42,7 +42,7 @@ Public Class clsDbFixture
     End Sub
 
     Public Sub fnInserisci(ByVal id As Long, ByVal codice As String, ByVal descrizione As String, ByVal prezzo As Decimal, ByVal data As Date?, ByVal attivo As Boolean)
-        Dim cmd As New SqlClient.SqlCommand("insert into articoli (id, codice, descrizione, prezzo, data, attivo) values (@id, @codice, @descrizione, @prezzo, @data, @attivo)")
+        Dim cmd As New SqlClient.SqlCommand("insert into provaArticoli (id, codice, descrizione, prezzo, data, attivo) values (@id, @codice, @descrizione, @prezzo, @data, @attivo)")
         cmd.Parameters.AddWithValue("@id", id)
         cmd.Parameters.AddWithValue("@codice", codice)
         cmd.Parameters.AddWithValue("@descrizione", descrizione)

@@ -58,12 +58,13 @@ Public Class ServerTests
         ' invoices: 5 and -5 share one sequence, 1 has its own
         Dim numeri As New List(Of Integer)
         For Each tipo As Short In {5, -5, 1}
-            Dim f = nuovo("fatture", par("tipoFattura", tipo))
+            Dim lstPar = par("tipoFattura", tipo)
+            Dim f = nuovo("fatture", lstPar)
             f.record("data") = #6/1/2033#
             f.record("id_Clienti") = 1
             f.record("scadenza") = #7/1/2033#
             f.record("generica") = True
-            Assert.Equal(clsRemObjectB.enEsitoSalvataggio.salvato, salva(f).esitoSalvataggio)
+            Assert.Equal(clsRemObjectB.enEsitoSalvataggio.salvato, salva(f, lstPar).esitoSalvataggio)
             numeri.Add(f.record("numero"))
         Next
         Assert.Equal({1, 2, 1}, numeri)
@@ -80,20 +81,21 @@ Public Class ServerTests
         s.record("totaleFattura") = 163.18D
         Dim ris = salva(s)
         Assert.Equal({"totaleImposta", "totaleFattura"}, errori(ris))
-        Assert.Equal(0, db.fnExeScalar("select count(*) from schede where id=" & s.id))
+        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from schede where id=" & s.id)))
 
         s.record("totaleImposta") = 29.42D : s.record("totaleFattura") = 163.17D
         Assert.Equal(clsRemObjectB.enEsitoSalvataggio.salvato, salva(s).esitoSalvataggio)
         Dim salvate = s.lstTabelleMolti("schede_articoli").lstRecordF(False)
         Assert.Equal(2, salvate.Count)
         Assert.All(salvate, Sub(r) Assert.Equal(s.id, CLng(r("id_Padre"))))
-        Assert.Equal(133.75D, db.fnExeScalar("select sum(round(quantita__A*prezzoU__A*(100-sconto__A)/100,2)) from schede_articoli where id_Padre=" & s.id))
+        Assert.Equal(133.75D, CDec(db.fnExeScalar("select sum(round(quantita__A*prezzoU__A*(100-sconto__A)/100,2)) from schede_articoli where id_Padre=" & s.id)))
     End Sub
 
     <Fact> Public Sub codice_articolo_e_targa_doppi_rifiutati()
         Dim codice = "ART" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Dim a1 = nuovo("articoli"), a2 = nuovo("articoli")
         a1.record("codice") = codice : a2.record("codice") = codice
+        a1.record("articolo") = "filtro olio" : a2.record("articolo") = "filtro aria"
         Assert.Equal(clsRemObjectB.enEsitoSalvataggio.salvato, salva(a1).esitoSalvataggio)
         Assert.Equal(1L, a1.record("id_Users__modify"))
         Assert.Equal({"codice"}, errori(salva(a2)))
@@ -109,6 +111,7 @@ Public Class ServerTests
     <Fact> Public Sub chiusura_contratto_scrive_i_km_del_veicolo()
         Dim v = nuovo("veicoliNoleggio")
         v.record("targa") = "N" & Guid.NewGuid.ToString("N").Substring(0, 6) : v.record("km") = 1000
+        v.record("marca") = "Fiat" : v.record("categoria") = "B"
         salva(v)
         Dim c = nuovo("contratti")
         c.record("id_VeicoliNoleggio") = v.id : c.record("km") = 1000
@@ -117,12 +120,12 @@ Public Class ServerTests
 
         ' closing without the return km is refused and leaves the vehicle as it was
         Assert.Equal({"kmRientro"}, errori(salva(c, par("chiusura", True))))
-        Assert.Equal(1000, db.fnExeScalar("select km from veicoliNoleggio where id=" & v.id))
+        Assert.Equal(1000, CInt(db.fnExeScalar("select km from veicoliNoleggio where id=" & v.id)))
         Assert.False(db.fnExeScalar("select chiuso from contratti where id=" & c.id))
 
         c.record("kmRientro") = 1500
         Assert.Equal(clsRemObjectB.enEsitoSalvataggio.salvato, salva(c, par("chiusura", True)).esitoSalvataggio)
-        Assert.Equal(1500, db.fnExeScalar("select km from veicoliNoleggio where id=" & v.id))
+        Assert.Equal(1500, CInt(db.fnExeScalar("select km from veicoliNoleggio where id=" & v.id)))
         Assert.True(c.record("chiuso"))
         Assert.Equal(1L, c.record("id_Users__Closed"))
     End Sub
@@ -133,7 +136,7 @@ Public Class ServerTests
         Dim ris = salva(s)
         Assert.Equal({"collaudo"}, errori(ris))
         Assert.Contains("id_Veicoli", ris.info.lstCampiObbligatori)
-        Assert.Equal(0, db.fnExeScalar("select count(*) from schede where id=" & s.id))
+        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from schede where id=" & s.id)))
     End Sub
 
     <Fact> Public Sub eliminazione_toglie_righe_e_documenti_annullati()
@@ -144,19 +147,20 @@ Public Class ServerTests
         db.fnExeNonQuery("insert into documenti (id, cancel, id_Schede) values (" & RO.fnNewId & ", 1, " & id & ")")
         db.fnExeNonQuery("insert into documenti (id, cancel, id_Schede) values (" & RO.fnNewId & ", 0, " & id & ")")
         Assert.True(RO.fnDeleteRecord("schede", id).eliminato)
-        Assert.Equal(0, db.fnExeScalar("select count(*) from schede where id=" & id))
-        Assert.Equal(0, db.fnExeScalar("select count(*) from schede_articoli where id_Padre=" & id))
-        Assert.Equal(0, db.fnExeScalar("select count(*) from documenti where cancel=1 and id_Schede=" & id))
-        Assert.Equal(1, db.fnExeScalar("select count(*) from documenti where cancel=0 and id_Schede=" & id))
+        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from schede where id=" & id)))
+        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from schede_articoli where id_Padre=" & id)))
+        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from documenti where cancel=1 and id_Schede=" & id)))
+        Assert.Equal(1, CInt(db.fnExeScalar("select count(*) from documenti where cancel=0 and id_Schede=" & id)))
     End Sub
 
     <Fact> Public Sub copia_e_documento()
         Dim a = nuovo("articoli")
         a.record("codice") = "C" & Guid.NewGuid.ToString("N").Substring(0, 8) : a.record("prezzo") = 9.9D
+        a.record("articolo") = "candela"
         salva(a)
         Dim copia = RO.fnCopyRecord("articoli", a.id).dati
         Assert.NotEqual(a.id, copia.id)
-        Assert.Equal(9.9D, copia.record("prezzo"))
+        Assert.Equal(9.9D, CDec(copia.record("prezzo")))
 
         Dim dati = Text.Encoding.UTF8.GetBytes(New String("x"c, 5000))
         Dim idDoc = RO.fnNewDoc("prova.txt", True, dati).id
