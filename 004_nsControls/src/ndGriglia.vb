@@ -537,12 +537,14 @@ Public Class ndGriglia
 
     Public Sub setSelectedRow(ByVal id As Long) Implements IGriglia.setSelectedRow
         '--in virtual mode seleziona la cella in base a id
-        If Not vb.IsNothing(Me.FirstDisplayedCell) Then
+        ' (FirstDisplayedCell stays Nothing on Mono; the grid has no frozen columns, so the first
+        ' displayed scrolling column is the same column.)
+        If Me.FirstDisplayedScrollingColumnIndex > -1 Then
             ' Nothing happens when no cell is displayed or the id is not found. The first
             ' displayed column is used so the horizontal scroll stays put.
             Dim indexToSet As Integer = p.ndDataSource.getRowIndex(id)
             If indexToSet > -1 Then
-                Me.CurrentCell = Me.Rows(indexToSet + 2).Cells(Me.FirstDisplayedCell.ColumnIndex)
+                Me.CurrentCell = Me.Rows(indexToSet + 2).Cells(Me.FirstDisplayedScrollingColumnIndex)
             End If
         End If
     End Sub

@@ -582,6 +582,7 @@ Friend Module modTSql
             Return If(lstFunzioniTesto.Contains(e(0).nome), "s"c, "?"c)
         End If
         If e(0).e("(") AndAlso fnChiusa(e, 0) = e.Count - 1 Then Return fnInferisci(e.GetRange(1, e.Count - 2), colonne)
+        If e(0).e("-") OrElse e(0).e("+") Then Return fnInferisci(e.GetRange(1, e.Count - 1), colonne)
         ' arithmetic: the widest operand type
         Dim tipi As New List(Of Char)
         Dim p = 0, da = 0
