@@ -5,20 +5,10 @@ set -uo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build nsAll.slnx -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
-# the stand-ins the tests need: SQL Server on a fresh database made from the schema, the tax-code web service
+# the stand-ins the tests need (SQL Server on a fresh database made from the schema, the tax-code web service) and the server
 work=$(mktemp -d)
-mono stubs/sqlserver/bin/Debug/sqlserver.exe --script 007_nsServer/src/db/schema.sql "$work/test.sqlite" || { echo "0 passed, 1 failed"; exit 1; }
-mono stubs/sqlserver/bin/Debug/sqlserver.exe 14330 "$work/test.sqlite" > "$work/sqlserver.log" 2>&1 &
-pids=$!
-mono stubs/webcf/bin/Debug/webcf.exe 8732 > "$work/webcf.log" 2>&1 &
-pids="$pids $!"
-trap 'kill $pids 2>/dev/null' EXIT
-for i in $(seq 50); do (echo > /dev/tcp/127.0.0.1/14330) 2>/dev/null && (echo > /dev/tcp/127.0.0.1/8732) 2>/dev/null && break; sleep 0.2; done
-# the server, with its shipped configuration (its client folder is the client program's build folder)
-mkdir -p 005_nsQuaneZoDemo/src/bin/Debug
-mono 007_nsServer/src/bin/Debug/nsServer.exe > "$work/nsServer.log" 2>&1 &
-pids="$pids $!"
-for i in $(seq 100); do (echo > /dev/tcp/127.0.0.1/8085) 2>/dev/null && break; sleep 0.2; done
+db="$work/test.sqlite"
+. ./services.sh || { echo "0 passed, 1 failed"; exit 1; }
 export NS_SQL_CONN="Data Source=127.0.0.1,14330;Initial Catalog=dbNDGestione;User ID=sa;Password=sa"
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 dlls=$(ls tests/*/bin/Debug/*.Tests.dll)

@@ -48,9 +48,12 @@ Public Class clsComboBox
             End If
             ' The first child window is the edit part. Reading Handle creates the control's handle
             ' if it does not exist yet.
+            ' Mono has no user32 window of the edit part: there the keys and the commit below keep it read-only.
+            If Type.GetType("Mono.Runtime") Is Nothing Then
             SendMessage(GetWindow(Me.Handle, GW_CHILD), EM_SETREADONLY, value, 0)
             SendMessage(GetWindow(Me.Handle, GW_CHILD), EM_SETREADONLY, value, 0)
             SendMessage(GetWindow(Me.Handle, GW_CHILD), EM_EMPTYUNDOBUFFER, value, 0)
+            End If
             _DroppedDown = False
             Me.BackColor = Color.White
             Me.Refresh()

@@ -33,13 +33,6 @@ Public Class frmMDepositi
         id_carristi.setList(l.carristi, True, "nome", Nothing, Nothing, "", False, False)
     End Sub
 
-    Protected Overrides Sub fnAssocia()
-        MyBase.fnAssocia()
-        ' The list opens the edit form from the stored trasporto flag, so a storage is saved
-        ' with False rather than left empty (the server defaults it only for a transport).
-        If IsDBNull(s.dati.record("trasporto")) Then s.dati.record("trasporto") = False
-    End Sub
-
     Public Overrides Sub fnDataSync()
         l.depositi.fnClear()
         MyBase.fnDataSync()

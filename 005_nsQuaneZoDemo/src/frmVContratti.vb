@@ -37,14 +37,14 @@ Public Class frmVContratti
     End Sub
 
     Public Shared Sub fnStampaContratto(ByVal id As Long)
-        fnStampaDocumento("contratto", "id_Contratti", id, New clsStampaContratto(id))
+        fnStampaDocumento("contratto", "id_Contratti", id, "Contratto.doc", New clsStampaContratto(id))
     End Sub
 
     ''' <summary>
     ''' As frmVSolleciti.fnStampaSollecito, for the rental documents: an archived document of this
-    ''' tipo is opened, or covered by a new one filled from the template tipo.doc.
+    ''' tipo is opened, or covered by a new one filled from the template modello.
     ''' </summary>
-    Friend Shared Sub fnStampaDocumento(ByVal tipo As String, ByVal colonna As String, ByVal id As Long, ByVal valori As clsDocGest.IPrintPublishViewWordDoc)
+    Friend Shared Sub fnStampaDocumento(ByVal tipo As String, ByVal colonna As String, ByVal id As Long, ByVal modello As String, ByVal valori As clsDocGest.IPrintPublishViewWordDoc)
         Dim dr As DataRow = db.fnExeDR("select id, id_doc from documenti where cancel=0 and tipo='" & tipo & "' and " & colonna & "=" & id)
         If Not IsNothing(dr) Then
             If MsgBox("Documento già esistente. Aprire quello archiviato?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Attenzione") = vbYes Then
@@ -54,7 +54,7 @@ Public Class frmVContratti
             If MsgBox("Creare un nuovo documento coprendo quello già esistente?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Attenzione") = vbNo Then Exit Sub
             db.fnExeNonQuery("Update documenti set cancel=1 where id=" & dr("id"))
         End If
-        app.doc.fnPrintPublishViewWordDoc(frmAvvio, tipo & ".doc", valori, Nothing)
+        app.doc.fnPrintPublishViewWordDoc(frmAvvio, modello, valori, Nothing)
     End Sub
 
     Private Sub btnFattura_Click(sender As Object, e As EventArgs) Handles btnFattura.Click

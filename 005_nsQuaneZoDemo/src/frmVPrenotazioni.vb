@@ -32,6 +32,6 @@ Public Class frmVPrenotazioni
     End Sub
 
     Public Shared Sub fnStampaPrenotazione(ByVal id As Long)
-        frmVContratti.fnStampaDocumento("prenotazione", "id_Prenotazioni", id, New clsStampaPrenotazione(id))
+        frmVContratti.fnStampaDocumento("prenotazione", "id_Prenotazioni", id, "Prenotazione.doc", New clsStampaPrenotazione(id))
     End Sub
 End Class

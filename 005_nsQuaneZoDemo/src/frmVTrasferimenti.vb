@@ -33,6 +33,6 @@ Public Class frmVTrasferimenti
     End Sub
 
     Public Shared Sub fnStampaTrasferimento(ByVal id As Long)
-        frmVContratti.fnStampaDocumento("trasferimento", "id_Trasferimenti", id, New clsStampaTrasferimento(id))
+        frmVContratti.fnStampaDocumento("trasferimento", "id_Trasferimenti", id, "Trasferimento.doc", New clsStampaTrasferimento(id))
     End Sub
 End Class

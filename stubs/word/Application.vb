@@ -93,7 +93,7 @@ Friend Class frmDocumento
         _doc = doc
         Text = doc.Name & " - Word (stand-in)"
         Size = New Size(800, 600)
-        txt.Text = doc.fnTestoSemplice.Replace(vbLf, vbCrLf)
+        txt.Text = doc.fnTestoSemplice
         txt.ReadOnly = doc.ReadOnly OrElse doc.ProtectionType <> WdProtectionType.wdNoProtection
         Controls.Add(txt)
     End Sub

@@ -30,11 +30,14 @@ Public Class clsClientFixture
         _ui.IsBackground = True
         _ui.Start()
         pronto.WaitOne()
-        fnUI(Sub()
-                 Dim frm As New frmAvvioProva
-                 frm.fnAvvia()
-                 nsClient.frmModelloAvvio.fnImpostaUtente(nsClient.frmLogin.fnVerifica("admin", "admin"))
-             End Sub)
+        fnUI(AddressOf fnAvviaClient)
+    End Sub
+
+    ''' <summary>On the UI thread: the client's start, logged in as admin (a program's fixture starts its own main form).</summary>
+    Protected Overridable Sub fnAvviaClient()
+        Dim frm As New frmAvvioProva
+        frm.fnAvvia()
+        nsClient.frmModelloAvvio.fnImpostaUtente(nsClient.frmLogin.fnVerifica("admin", "admin"))
     End Sub
 
     Private Shared Function fnInAscolto(ByVal porta As Integer) As Boolean

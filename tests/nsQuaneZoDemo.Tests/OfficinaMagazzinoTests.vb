@@ -1,0 +1,156 @@
+Imports System.Reflection
+Imports nsClient.modAvvio
+Imports nsControls
+Imports nsQuaneZoDemo
+
+''' <summary>
+''' The workshop and stock screens against the server: a job sheet invoiced through
+''' frmMFattureOfficinaNormali.fnCreaFattura, the filter and order of the articoli list
+''' (frmVArticoli) and the stock of frmVMagazzino after a load and a job sheet.
+''' </summary>
+<Collection("quanezo")>
+Public Class OfficinaMagazzinoTests
+    Private ReadOnly f As clsQuaneZoFixture
+
+    Public Sub New(ByVal fixture As clsQuaneZoFixture)
+        f = fixture
+    End Sub
+
+    Private Shared Function fnD(ParamArray kv() As Object) As Dictionary(Of String, Object)
+        Dim r As New Dictionary(Of String, Object)
+        For i As Integer = 0 To kv.Length - 1 Step 2
+            r(kv(i)) = kv(i + 1)
+        Next
+        Return r
+    End Function
+
+    Private Shared Function fnCodice() As String
+        Return "T" & Guid.NewGuid.ToString("N").Substring(0, 7)
+    End Function
+
+    ''' <summary>A job sheet of a new customer and vehicle with these rows, its totals as the server checks them (22% VAT, no labour).</summary>
+    Private Shared Function fnScheda(ByVal ParamArray righe() As Dictionary(Of String, Object)) As Long
+        Dim idC = fnSalvaRecord("clienti", fnD("nome", "Cliente " & fnCodice(), "indirizzo", "Via Roma 1", "cap", "20100", "comune", "Milano", "provincia", "MI"))
+        Dim idV = fnSalvaRecord("veicoli", fnD("targa", fnCodice(), "marca", "Fiat", "modello", "Panda", "id_Clienti__Proprietario", idC))
+        Dim materiale As Decimal = righe.Sum(Function(r) Math.Round(CDec(r("quantita__A")) * CDec(r("prezzoU__A")) * (100 - CDec(r("sconto__A"))) / 100, 2))
+        Dim iva As Decimal = Math.Round(materiale * 0.22D, 2)
+        Return fnSalvaRecord("schede", fnD("data", Today, "id_Clienti", idC, "id_Veicoli", idV, "collaudo", False, "totaleMateriale", materiale,
+                                           "totaleImponibile", materiale, "totaleImposta", iva, "totaleFattura", materiale + iva), Nothing, "schede_articoli", righe)
+    End Function
+
+    Private Shared Function fnRiga(ByVal codice As String, ByVal quantita As Decimal, ByVal prezzoU As Decimal, ByVal sconto As Decimal) As Dictionary(Of String, Object)
+        Return fnD("quantita__A", quantita, "codice__A", codice, "articolo__A", "articolo " & codice, "um__A", "pz", "prezzoU__A", prezzoU, "sconto__A", sconto, "esente__A", False)
+    End Function
+
+    ''' <summary>A list screen opened as frmAvvio opens it.</summary>
+    Private Shared Function fnApriLista(Of T As nsClient.frmModelloVista)() As T
+        Dim lista As T = app.frm.fnApriFormVista(Nothing, GetType(T), Nothing, Nothing, False)
+        clsClientFixture.fnAttendi(Function() fnCtl(Of ndGriglia)(lista, "dgvControl").p IsNot Nothing)
+        Return lista
+    End Function
+
+    Private Shared Function fnCtl(Of T)(ByVal frm As Form, ByVal nome As String) As T
+        Return frm.Controls.Find(nome, True).OfType(Of T).First
+    End Function
+
+    Private Shared Function fnDs(ByVal lista As nsClient.frmModelloVista) As iDataSource
+        Return fnCtl(Of ndGriglia)(lista, "dgvControl").p.ndDataSource
+    End Function
+
+    ''' <summary>What the user types in the filter row of a column (the grid pushes it, in virtual mode).</summary>
+    Private Shared Sub fnFiltra(ByVal lista As nsClient.frmModelloVista, ByVal colonna As String, ByVal testo As String)
+        Dim g = fnCtl(Of ndGriglia)(lista, "dgvControl")
+        g.Rows(ndGriglia.numRigheFiltro - 1).Cells(colonna).Value = testo
+    End Sub
+
+    ''' <summary>A left click on a column header.</summary>
+    Private Shared Sub fnClickIntestazione(ByVal lista As nsClient.frmModelloVista, ByVal colonna As String)
+        Dim g = fnCtl(Of ndGriglia)(lista, "dgvControl")
+        GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g,
+            New Object() {New DataGridViewCellMouseEventArgs(g.Columns(colonna).Index, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+    End Sub
+
+    Private Shared Function fnColonna(ByVal lista As nsClient.frmModelloVista, ByVal colonna As String) As Object()
+        Dim ds = fnDs(lista)
+        Return Enumerable.Range(0, ds.getNumRows).Select(Function(i) ds.getValue(i, colonna)).ToArray
+    End Function
+
+    <Fact> Public Sub scheda_fnCreaFattura_laFatturaHaLeRigheEITotaliDellaScheda()
+        f.fnUI(Sub()
+                   Dim idS = fnScheda(fnRiga("F01", 2D, 10D, 15D), fnRiga("M01", 1D, 33.33D, 0D))
+                   fnModali(Sub(frm)
+                                ' the due date is the user's to give (the customer has no payment)
+                                fnCtl(Of ndTextBox)(frm, "scadenza").setDataValue(Today.AddDays(30))
+                                Assert.True(frm.fnSalva().blnSalvato)
+                                frm.fnChiudiForm()
+                            End Sub,
+                            Sub() frmMFattureOfficinaNormali.fnCreaFattura(idS))
+
+                   Dim s = db.fnExeDR("select * from schede where id=" & idS)
+                   Dim fa = db.fnExeDR("select * from fatture where id_Schede=" & idS)
+                   Assert.Equal(5, CInt(fa("tipoFattura")))
+                   Assert.Equal(s("id_Clienti"), fa("id_Clienti"))
+                   Assert.Equal(s("id_Veicoli"), fa("id_Veicoli"))
+                   For Each c In {"totaleImponibile", "totaleImposta", "totaleFattura"}
+                       Assert.Equal(CDec(s(c)), CDec(fa(c)))
+                   Next
+                   Assert.Equal(61.4D, CDec(fa("totaleFattura")))
+                   Dim righe = Function(tabella As String, idPadre As Long) db.fnExeDT("select quantita__A, codice__A, articolo__A, um__A, prezzoU__A, sconto__A, esente__A from " & tabella & " where id_Padre=" & idPadre & " order by nRiga").
+                                   Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray
+                   Assert.Equal(2, righe("fatture_articoli", CLng(fa("id"))).Length)
+                   Assert.Equal(righe("schede_articoli", idS), righe("fatture_articoli", CLng(fa("id"))))
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub articoli_filtroEOrdineDellaLista()
+        f.fnUI(Sub()
+                   Dim t = fnCodice()
+                   For Each a In {fnD("codice", t & "B", "prezzo", 5D), fnD("codice", t & "A", "prezzo", 20D), fnD("codice", t & "C", "prezzo", 10D), fnD("codice", "X" & t, "prezzo", 1D)}
+                       a("articolo") = "articolo " & a("codice")
+                       fnSalvaRecord("articoli", a)
+                   Next
+                   Dim lista = fnApriLista(Of frmVArticoli)()
+                   ' the filter "contains" on the code, the list ordered by code
+                   fnFiltra(lista, "codice", t)
+                   clsClientFixture.fnAttendi(Function() fnDs(lista).getNumRows = 4)
+                   Assert.Equal({t & "A", t & "B", t & "C", "X" & t}, fnColonna(lista, "codice"))
+                   fnFiltra(lista, "codice", t & "B")
+                   clsClientFixture.fnAttendi(Function() fnDs(lista).getNumRows = 1)
+                   fnFiltra(lista, "codice", t)
+                   clsClientFixture.fnAttendi(Function() fnDs(lista).getNumRows = 4)
+                   ' a click on the price header orders by price, a second one the other way
+                   fnClickIntestazione(lista, "prezzo")
+                   clsClientFixture.fnAttendi(Function() CStr(fnDs(lista).getValue(0, "codice")) = "X" & t)
+                   Assert.Equal({1D, 5D, 10D, 20D}, fnColonna(lista, "prezzo").Select(Function(x) CDec(x)).ToArray)
+                   fnClickIntestazione(lista, "prezzo")
+                   clsClientFixture.fnAttendi(Function() CStr(fnDs(lista).getValue(0, "codice")) = t & "A")
+                   Assert.Equal({20D, 10D, 5D, 1D}, fnColonna(lista, "prezzo").Select(Function(x) CDec(x)).ToArray)
+                   lista.Close()
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub magazzino_caricoMenoScheda()
+        f.fnUI(Sub()
+                   Dim codice = fnCodice()
+                   fnSalvaRecord("articoli", fnD("codice", codice, "articolo", "filtro olio", "um", "pz", "prezzo", 12D))
+                   ' the load through its list and edit screen
+                   Dim carichi = fnApriLista(Of frmVCaricoMagazzino)()
+                   fnCtl(Of nsClient.tlsMenuVista)(carichi, "mnu").btnNuovo.PerformClick()
+                   Dim frm = Application.OpenForms.OfType(Of frmMCaricoMagazzino).Single
+                   fnCtl(Of ndTextBox)(frm, "data").setDataValue(Today)
+                   fnCtl(Of ndTextBox)(frm, "codice").setDataValue(codice)
+                   fnCtl(Of ndTextBox)(frm, "quantita").setDataValue(10D)
+                   Assert.True(frm.fnSalva().blnSalvato)
+                   frm.fnChiudiForm()
+                   carichi.Close()
+                   fnScheda(fnRiga(codice, 3D, 12D, 0D))
+
+                   Dim lista = fnApriLista(Of frmVMagazzino)()
+                   fnFiltra(lista, "codice", codice)
+                   clsClientFixture.fnAttendi(Function() fnDs(lista).getNumRows = 1)
+                   Assert.Equal(7D, CDec(fnDs(lista).getValue(0, "quantita")))
+                   Assert.Equal("filtro olio", CStr(fnDs(lista).getValue(0, "articolo")))
+                   lista.Close()
+               End Sub)
+    End Sub
+End Class
