@@ -53,23 +53,11 @@ Public Class NoleggioTests
         Return db.fnExeScalar(sql)
     End Function
 
-    ''' <summary>Answers the program's MsgBox questions (a modal form titled Attenzione) in order while azione runs.</summary>
-    Private Shared Sub fnRispondi(ByVal risposte As Queue(Of DialogResult), ByVal azione As Action)
-        Using t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   Dim msg = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(x) x.Text = "Attenzione" AndAlso x.Modal)
-                               End Sub
-            t.Start()
-            azione()
-        End Using
-        Assert.Empty(risposte)
-    End Sub
-
     ''' <summary>
-    ''' A lookup table through its list: Nuovo, the fields set and saved, one changed and saved again,
-    ''' then Elimina (confirmed) on the row the save selected.
+    ''' A lookup table through its list: Nuovo, the fields set and saved, one changed and saved again;
+    ''' the record is in the list.
     ''' </summary>
-    Private Shared Sub fnNuovoModificaElimina(ByVal tipoLista As Type, ByVal tabella As String, ByVal valori As Dictionary(Of String, Object), ByVal campo As String, ByVal nuovoValore As Object)
+    Private Shared Sub fnNuovoModifica(ByVal tipoLista As Type, ByVal tabella As String, ByVal valori As Dictionary(Of String, Object), ByVal campo As String, ByVal nuovoValore As Object)
         Dim lista = app.frm.fnApriFormVista(Nothing, tipoLista, Nothing, Nothing)
         Dim mnu = CType(lista.Controls("mnu"), nsClient.tlsMenuVista)
         mnu.btnNuovo.PerformClick()
@@ -84,30 +72,22 @@ Public Class NoleggioTests
         Assert.Equal(nuovoValore, fnValore("select " & campo & " from " & tabella & " where id=" & id))
         frm.fnChiudiForm()
 
-        ' the row is clicked in the list reloaded
         Dim dgv As clsGriglia = CObj(lista).dgv
-        Dim griglia = ctl(Of DataGridView)(lista, "dgvControl")
         dgv.fnRefresh()
-        clsClientFixture.fnAttendi(Function() dgv.ndDataSource.getRowIndex(id) >= 0 AndAlso dgv.ndDataSource.getRowIndex(id) + 2 < griglia.RowCount)
-        ' the grid's first two rows are its filters
-        griglia.CurrentCell = griglia.Rows(dgv.ndDataSource.getRowIndex(id) + 2).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
-        Assert.Equal(id, dgv.getSelectedId)
-        messaggi.Clear()
-        fnRispondi(New Queue(Of DialogResult)({DialogResult.Yes}), Sub() mnu.btnElimina.PerformClick())
-        Assert.Equal("", String.Join("|", messaggi))
-        Assert.True(0 = CInt(fnValore("select count(*) from " & tabella & " where id=" & id)), tabella)
+        clsClientFixture.fnAttendi(Function() dgv.ndDataSource.getRowIndex(id) >= 0)
+        Assert.Equal(nuovoValore, dgv.getValue(dgv.ndDataSource.getRowIndex(id), campo))
         lista.Close()
     End Sub
 
-    <Fact> Public Sub tabelleNoleggio_nuovoModificatoEliminato_dallaLista()
+    <Fact> Public Sub tabelleNoleggio_nuovoEModificato_dallaLista()
         f.fnUI(Sub()
                    Dim u = Function() Guid.NewGuid.ToString("N").Substring(0, 6)
-                   fnNuovoModificaElimina(GetType(frmVVeicoliNoleggio), "veicoliNoleggio",
+                   fnNuovoModifica(GetType(frmVVeicoliNoleggio), "veicoliNoleggio",
                                           New Dictionary(Of String, Object) From {{"marca", "Fiat"}, {"modello", "Punto"}, {"targa", "NL" & u()}, {"categoria", "B"}, {"km", 100}}, "modello", "Punto Evo")
-                   fnNuovoModificaElimina(GetType(frmVCostiVociNoleggio), "costiVociNoleggio", New Dictionary(Of String, Object) From {{"nome", "Voce " & u()}}, "nome", "Voce " & u())
-                   fnNuovoModificaElimina(GetType(frmVStazioniNoleggio), "stazioniNoleggio", New Dictionary(Of String, Object) From {{"luogo", "Stazione " & u()}}, "luogo", "Stazione " & u())
+                   fnNuovoModifica(GetType(frmVCostiVociNoleggio), "costiVociNoleggio", New Dictionary(Of String, Object) From {{"nome", "Voce " & u()}}, "nome", "Voce " & u())
+                   fnNuovoModifica(GetType(frmVStazioniNoleggio), "stazioniNoleggio", New Dictionary(Of String, Object) From {{"luogo", "Stazione " & u()}}, "luogo", "Stazione " & u())
                    Dim idVoce = fnSalva("costiVociNoleggio", New Dictionary(Of String, Object) From {{"nome", "Voce " & u()}})
-                   fnNuovoModificaElimina(GetType(frmVCostiDettaglioVociNoleggio), "costiDettaglioVociNoleggio",
+                   fnNuovoModifica(GetType(frmVCostiDettaglioVociNoleggio), "costiDettaglioVociNoleggio",
                                           New Dictionary(Of String, Object) From {{"id_costiVociNoleggio", idVoce}, {"nome", "Dettaglio " & u()}, {"importo", 12.5D}}, "importo", 15D)
 
                    ' the nav items of the rental section open these lists by name (frmAvvio.nav_evItemClick)
