@@ -23,6 +23,11 @@ Public Class clsClientFixture
         _ui = New Threading.Thread(Sub()
                                        _form = New Form
                                        Dim h As IntPtr = _form.Handle
+                                       ' Mono posts every WindowsFormsSynchronizationContext callback (the lists' async
+                                       ' refresh) through one control, made on the thread of the first control of the
+                                       ' process: a test that made forms on its own thread would keep them from this one.
+                                       Dim invio = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+                                       If invio IsNot Nothing Then invio.SetValue(Nothing, _form)
                                        pronto.Set()
                                        Application.Run()
                                    End Sub)
