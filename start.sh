@@ -2,7 +2,8 @@
 # Starts the whole program on this machine: builds, starts the stand-ins and the server (services.sh) on the
 # database file given with --db (default data/dbNDGestione.sqlite, made from the schema when missing), then the
 # client ndQuaneZoDemo.exe, which reads _configClient.txt beside it. With --updater DIR: the updater, renamed to
-# the application's name (DIR/QuaneZoDemo.exe), syncs DIR from the server's client folder and starts the client.
+# the application's name (DIR/QuaneZoDemo.exe, with this machine's
+# _configClient.txt when DIR has none), syncs DIR from the server's client folder and starts the client.
 set -uo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
@@ -19,7 +20,8 @@ if [ -z "$upd" ]; then
   mono 005_nsQuaneZoDemo/src/bin/Debug/ndQuaneZoDemo.exe
 else
   mkdir -p "$upd" && cp 001_nsClientUpdate/src/bin/Debug/nsClientUpdate.exe "$upd/QuaneZoDemo.exe"
+  cp -n 005_nsQuaneZoDemo/src/_configClient.txt "$upd/"
   (cd "$upd" && mono QuaneZoDemo.exe)
   # the updater ends once it has started the client: wait for the client
-  while pgrep -f "$upd/ndQuaneZoDemo.exe" > /dev/null; do sleep 1; done
+  while pgrep -f "$upd.ndQuaneZoDemo.exe" > /dev/null; do sleep 1; done
 fi

@@ -32,7 +32,7 @@ Module _Modulo
             Catch ex As System.Net.Sockets.SocketException
                 Try
                     If config.item("continueIfServerNotFound") Then
-                        Dim nomeApplicazione As String = Application.StartupPath() & "\nd" & IO.Path.GetFileName(Application.ExecutablePath)
+                        Dim nomeApplicazione As String = Application.StartupPath() & IO.Path.DirectorySeparatorChar & "nd" & IO.Path.GetFileName(Application.ExecutablePath)
                         Process.Start(nomeApplicazione, "23")
                         Application.Exit()
                         Return
@@ -53,7 +53,7 @@ Module _Modulo
             End If
 
 
-            Dim nomeApplicazione2 As String = Application.StartupPath() & "\nd" & IO.Path.GetFileName(Application.ExecutablePath)
+            Dim nomeApplicazione2 As String = Application.StartupPath() & IO.Path.DirectorySeparatorChar & "nd" & IO.Path.GetFileName(Application.ExecutablePath)
 
             Process.Start(nomeApplicazione2, "23")
             Application.Exit()
