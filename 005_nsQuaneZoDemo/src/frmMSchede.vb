@@ -158,8 +158,8 @@ Public Class frmMSchede
                 Dim idM As Long = schede_articoli.getValue(e.rowIndex, "id")
                 Dim drM As DataRow = s.dati.lstTabelleMolti.Item("schede_articoli").fnFindDataRow("id", idM, False)
                 ' Display only. For example 2 × 10.50 with a 10% discount gives 18.90. Rounding
-                ' happens once here, while calcolaTotali rounds the row total and the discount
-                ' separately, so the two can differ by a cent.
+                ' happens once here, while the discount box of calcolaTotali rounds each row's
+                ' discount separately, so the two can differ by a cent.
                 e.value = Math.Round(ns._object.nvl(drM("quantita__A"), 0) * ns._object.nvl(drM("prezzoU__A"), 0) * (100 - ns._object.nvl(drM("sconto__A"), 0)) / 100, 2)
             End If
         End If
@@ -179,7 +179,8 @@ Public Class frmMSchede
             ' For example 3 × 20.00 = 60.00, and a 15% discount takes 9.00, leaving 51.00.
             Dim scontoRiga As Decimal = Math.Round(totaleRiga * ns._object.nvl(dr("sconto__A"), 0) / 100, 2)
             sconto += scontoRiga
-            Dim sub_totale As Decimal = totaleRiga - scontoRiga
+            ' The row's net is rounded once, as the server's check (clsSchede.salva) and the prezzo column do.
+            Dim sub_totale As Decimal = Math.Round(ns._object.nvl(dr("quantita__A"), 0) * ns._object.nvl(dr("prezzoU__A"), 0) * (100 - ns._object.nvl(dr("sconto__A"), 0)) / 100, 2)
             If ns._object.nvl(dr("esente__A"), False) = True Then
                 esente += sub_totale
             ElseIf modFunzioni.isManodopera(ns._object.nvl(dr("um__A"), "")) Then

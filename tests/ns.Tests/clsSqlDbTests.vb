@@ -1,43 +1,9 @@
 Imports System.Data.SqlClient
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
 Imports ns.nsDB
 
-''' <summary>
-''' The database of the clsSqlDb tests: NS_SQL_CONN when the run script sets it, otherwise the SQL
-''' Server stand-in of stubs/sqlserver (built), started here on a free port over a new SQLite file.
-''' </summary>
+''' <summary>The database of the clsSqlDb tests: NS_SQL_CONN, the SQL Server stand-in that ./test.sh starts.</summary>
 Public Class clsSqlServerFixture
-    Implements IDisposable
-
     Public ReadOnly connectionString As String = Environment.GetEnvironmentVariable("NS_SQL_CONN")
-    Private _server As Process
-
-    Public Sub New()
-        If connectionString <> "" Then Return
-        Dim exe As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(clsSqlServerFixture).Assembly.Location), "../../../../stubs/sqlserver/bin/Debug/sqlserver.exe"))
-        If Not File.Exists(exe) Then Throw New FileNotFoundException("SQL Server stand-in not built (and NS_SQL_CONN not set)", exe)
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        _server = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & port & " """ & Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString & ".sqlite") & """") With {.UseShellExecute = False})
-        For i As Integer = 1 To 100
-            Try
-                Using c As New TcpClient("127.0.0.1", port)
-                End Using
-                Exit For
-            Catch ex As SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
-        connectionString = "Data Source=127.0.0.1," & port & ";Initial Catalog=test;User ID=sa;Password=x"
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If _server IsNot Nothing Then _server.Kill()
-    End Sub
 End Class
 
 Public Class clsSqlDbTests

@@ -5,8 +5,9 @@ Imports nsQuaneZoDemo
 
 ''' <summary>
 ''' The workshop and stock screens against the server: a job sheet invoiced through
-''' frmMFattureOfficinaNormali.fnCreaFattura, the filter and order of the articoli list
-''' (frmVArticoli) and the stock of frmVMagazzino after a load and a job sheet.
+''' frmMFattureOfficinaNormali.fnCreaFattura, frmMSchede's row totals against the server's check,
+''' the filter and order of the articoli list (frmVArticoli) and the stock of frmVMagazzino after a
+''' load and a job sheet.
 ''' </summary>
 <Collection("quanezo")>
 Public Class OfficinaMagazzinoTests
@@ -30,12 +31,19 @@ Public Class OfficinaMagazzinoTests
 
     ''' <summary>A job sheet of a new customer and vehicle with these rows, its totals as the server checks them (22% VAT, no labour).</summary>
     Private Shared Function fnScheda(ByVal ParamArray righe() As Dictionary(Of String, Object)) As Long
-        Dim idC = fnSalvaRecord("clienti", fnD("nome", "Cliente " & fnCodice(), "indirizzo", "Via Roma 1", "cap", "20100", "comune", "Milano", "provincia", "MI"))
-        Dim idV = fnSalvaRecord("veicoli", fnD("targa", fnCodice(), "marca", "Fiat", "modello", "Panda", "id_Clienti__Proprietario", idC))
+        Dim idC = fnCliente()
+        Dim idV = CLng(db.fnExeScalar("select id from veicoli where id_Clienti__Proprietario=" & idC))
         Dim materiale As Decimal = righe.Sum(Function(r) Math.Round(CDec(r("quantita__A")) * CDec(r("prezzoU__A")) * (100 - CDec(r("sconto__A"))) / 100, 2))
         Dim iva As Decimal = Math.Round(materiale * 0.22D, 2)
         Return fnSalvaRecord("schede", fnD("data", Today, "id_Clienti", idC, "id_Veicoli", idV, "collaudo", False, "totaleMateriale", materiale,
                                            "totaleImponibile", materiale, "totaleImposta", iva, "totaleFattura", materiale + iva), Nothing, "schede_articoli", righe)
+    End Function
+
+    ''' <summary>A new customer with a vehicle of theirs; gives the customer's id.</summary>
+    Private Shared Function fnCliente() As Long
+        Dim idC = fnSalvaRecord("clienti", fnD("nome", "Cliente " & fnCodice(), "indirizzo", "Via Roma 1", "cap", "20100", "comune", "Milano", "provincia", "MI"))
+        fnSalvaRecord("veicoli", fnD("targa", fnCodice(), "marca", "Fiat", "modello", "Panda", "id_Clienti__Proprietario", idC))
+        Return idC
     End Function
 
     Private Shared Function fnRiga(ByVal codice As String, ByVal quantita As Decimal, ByVal prezzoU As Decimal, ByVal sconto As Decimal) As Dictionary(Of String, Object)
@@ -99,6 +107,34 @@ Public Class OfficinaMagazzinoTests
                                    Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray
                    Assert.Equal(2, righe("fatture_articoli", CLng(fa("id"))).Length)
                    Assert.Equal(righe("schede_articoli", idS), righe("fatture_articoli", CLng(fa("id"))))
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Rows typed in frmMSchede's grid, its totals computed by the form, accepted by the server's
+    ''' check (clsSchede.salva): a part with a discount, labour hours with a discount (0.7 h x 35.55
+    ''' = 24.885, less 10%: 22.3965, a cent apart from rounding the row and its discount one by one)
+    ''' and an exempt row.
+    ''' </summary>
+    <Fact> Public Sub scheda_totaliDelleRigheAccettatiDalServer()
+        f.fnUI(Sub()
+                   Dim frm = CType(app.frm.fnApriFormMod_Nuovo("schede", GetType(frmMSchede), Nothing, Nothing, Nothing), frmMSchede)
+                   fnCtl(Of ndTextBox)(frm, "id_Clienti").setDataValue(fnCliente())
+                   fnCtl(Of ndYesNo)(frm, "collaudo").setDataValue(False)
+                   Dim g = fnCtl(Of ndGrigliaMolti)(frm, "schede_articoli")
+                   For Each r In {New Object() {3D, "pz", 12.35D, 15D, False}, New Object() {0.7D, "h", 35.55D, 10D, False}, New Object() {1D, "pz", 16D, 0D, True}}
+                       g.ndDati.newRow(frm.s.datiInfo.lstDefault)
+                       g.fnResync()
+                       Dim i = g.NewRowIndex - 1
+                       For Each c In {"quantita__A", "um__A", "prezzoU__A", "sconto__A", "esente__A"}.Select(Function(x, k) New With {x, k})
+                           g.Rows(i).Cells(c.x).Value = r(c.k)
+                       Next
+                   Next
+                   Assert.True(frm.fnSalva().blnSalvato)
+                   Dim s = db.fnExeDR("select * from schede where id=" & frm.s.id)
+                   frm.fnChiudiForm()
+                   Assert.Equal({31.49D, 22.4D, 16D, 53.89D, 11.86D, 81.75D},
+                                {"totaleMateriale", "totaleManodopera", "totaleEsente", "totaleImponibile", "totaleImposta", "totaleFattura"}.Select(Function(c) CDec(s(c))).ToArray)
                End Sub)
     End Sub
 
