@@ -21,6 +21,7 @@ Public Class clsDataSourceSQL
     ''' </summary>
     Private _lstFilter As New Dictionary(Of Object, ns.iFilter)
     Private _nRefresh As Integer = 0
+    Private _nSync As Integer = 0
 
     Public Event evRefreshEnd(sender As Object, e As clsEsitoQry) Implements iDataSource.evRefreshEnd
     Public Event evDataSync As iDataSource.evDataSyncEventHandler Implements iDataSource.evDataSync
@@ -135,13 +136,15 @@ Public Class clsDataSourceSQL
 
     ''' <summary>
     ''' La query gira su un altro thread; evRefreshEnd arriva sul thread che l'ha chiesta (quello
-    ''' della finestra). Il risultato di una query superata da una più recente viene scartato.
+    ''' della finestra). Il risultato di una query superata da una più recente viene scartato;
+    ''' quello di una query partita prima di un fnDataSync (che non lo contiene) viene riletto.
     ''' </summary>
     Public Sub fnRefreshAsync() Implements iDataSource.fnRefreshAsync
         Dim ctx As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
         Dim cmd As SqlCommand = getSqlCommand(True, False)
         _nRefresh += 1
         Dim n As Integer = _nRefresh
+        Dim nSync As Integer = _nSync
         Task.Run(Sub()
                      Dim esito As clsEsitoQry
                      Dim lst As List(Of Object()) = Nothing
@@ -153,6 +156,7 @@ Public Class clsDataSourceSQL
                      End Try
                      Dim fine As Threading.SendOrPostCallback = Sub()
                                                                    If n <> _nRefresh Then Exit Sub
+                                                                   If nSync <> _nSync Then fnRefreshAsync() : Exit Sub
                                                                    If lst IsNot Nothing Then _records = lst
                                                                    RaiseEvent evRefreshEnd(Me, esito)
                                                                End Sub
@@ -244,6 +248,7 @@ Public Class clsDataSourceSQL
     ''' fondo). Poi evDataSync.
     ''' </summary>
     Public Sub fnDataSync(ByVal type As enDataSyncType, ByVal lstId As List(Of Long)) Implements iDataSync.fnDataSync
+        _nSync += 1
         Dim idx As Integer = _lstColInfo("id").idx
         Dim letti As New Dictionary(Of Long, Object())
         If type <> enDataSyncType.deleted AndAlso lstId.Count > 0 Then

@@ -40,6 +40,8 @@ Public Class clsGriglia
 #Region "DataSourceProperty"
     Private WithEvents _dataSource As iDataSource
     Friend WithEvents _view As IGriglia
+    ''' <summary>The id of the record whose row was entered last (0: a filter row).</summary>
+    Private _idCorrente As Int64
     Public Property ndDataSource() As iDataSource
         Get
             Return Me._dataSource
@@ -540,9 +542,13 @@ Public Class clsGriglia
         Else
             ' blnRefresh is True only while the row count is pushed to the view, so view
             ' handlers can tell a refresh from other row changes.
+            Dim id As Int64 = _idCorrente
             s.blnRefresh = True
             _view.setNumRows(ndDataSource.getNumRows())
             s.blnRefresh = False
+            ' The view keeps the row index, which may now show another record: the current record
+            ' is found again by its id, or none is current when it is gone.
+            If id > 0 AndAlso getSelectedId() <> id Then CType(_view, DataGridView).CurrentCell = Nothing : _view.setSelectedRow(id)
             ' A row count equal to the top value means the result may be cut off, so the view
             ' shows the top filter as active. ndIgnoreTop disables that signal.
             If (Not ndDataSource.ndIgnoreTop) AndAlso ndDataSource.getNumRows = ndDataSource.getTopValue Then
@@ -573,6 +579,7 @@ Public Class clsGriglia
     Friend Sub onRowRecordEnter(ByVal rowIndex As Int32)
         Dim id As Int64 = ndDataSource.getValue(rowIndex, "id")
         Dim e As clsRowEnterEventArgs = New clsRowEnterEventArgs(rowIndex, id)
+        _idCorrente = id
         RaiseEvent evRowEnter(Me, e)
     End Sub
     ''' <summary>
