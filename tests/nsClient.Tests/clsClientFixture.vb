@@ -1,22 +1,19 @@
 Imports System.IO
-Imports System.Net.Sockets
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' The client against a running server: the SQL Server stand-in on 127.0.0.1:14330 (started here
-''' from the schema when none listens), the server (nsServer) in this process on port 8095, and the
+''' The client against a running server: the SQL Server stand-in on 127.0.0.1:14330 (that ./test.sh
+''' starts), the server (nsServer) in this process on port 8095, and the
 ''' client started as the main form starts it, logged in as admin. The forms live on one UI thread;
 ''' fnUI runs a test's steps there.
 ''' </summary>
 Public Class clsClientFixture
     Implements IDisposable
 
-    Private _sql As Process
     Private _ui As Threading.Thread
     Private _form As Form
 
     Public Sub New()
-        fnAvviaSqlServer()
         nsServer.modAvvio.fnAvvia()
         fnCreaSettingsMdb()
         Dim pronto As New Threading.ManualResetEvent(False)
@@ -43,29 +40,6 @@ Public Class clsClientFixture
         Dim frm As New frmAvvioProva
         frm.fnAvvia()
         nsClient.frmModelloAvvio.fnImpostaUtente(nsClient.frmLogin.fnVerifica("admin", "admin"))
-    End Sub
-
-    Private Shared Function fnInAscolto(ByVal porta As Integer) As Boolean
-        Try
-            Using c As New TcpClient("127.0.0.1", porta)
-            End Using
-            Return True
-        Catch ex As SocketException
-            Return False
-        End Try
-    End Function
-
-    Private Sub fnAvviaSqlServer()
-        If fnInAscolto(14330) Then Exit Sub
-        Dim radice As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../.."))
-        Dim exe As String = Path.Combine(radice, "stubs/sqlserver/bin/Debug/sqlserver.exe")
-        Dim file As String = Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString & ".sqlite")
-        Process.Start(New ProcessStartInfo("mono", """" & exe & """ --script """ & Path.Combine(radice, "007_nsServer/src/db/schema.sql") & """ """ & file & """") With {.UseShellExecute = False}).WaitForExit()
-        _sql = Process.Start(New ProcessStartInfo("mono", """" & exe & """ 14330 """ & file & """") With {.UseShellExecute = False})
-        For i As Integer = 1 To 100
-            If fnInAscolto(14330) Then Exit Sub
-            Threading.Thread.Sleep(100)
-        Next
     End Sub
 
     ''' <summary>Settings.mdb beside the program, as it ships: the table of the default layouts.</summary>
@@ -106,7 +80,6 @@ Public Class clsClientFixture
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _form.Invoke(New MethodInvoker(Sub() Application.ExitThread()))
-        If _sql IsNot Nothing Then _sql.Kill()
     End Sub
 End Class
 
