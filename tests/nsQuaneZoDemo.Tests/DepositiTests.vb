@@ -98,8 +98,8 @@ Public Class DepositiTests
     Private Shared Sub fnSeleziona(ByVal lista As Form, ByVal id As Long)
         Dim g = CType(lista.Controls("dgvControl"), ndGriglia)
         Dim dgv As clsGriglia = CObj(lista).dgv
-        ' clicked again until it holds for a while: the refreshes that the saves started reload
-        ' the rows in the background and put the grid back on its first line
+        ' clicked again until it holds for a while: the list's first load, and the refreshes that
+        ' the saves started, may still be running in the background
         Dim tenuta As Integer
         clsClientFixture.fnAttendi(Function()
                                        If dgv.getSelectedId = id Then
