@@ -5,7 +5,7 @@ Imports System.Runtime.Remoting.Channels
 ''' <summary>
 ''' The server program: reads its configuration, opens the database and publishes on one TCP
 ''' remoting channel the remote object (remObject), ZENLEVIO's clsFP (remObjectFP) and the
-''' updater's clsFileSync over the client folder (fileSync).
+''' updater's clsFileSync over the client folder less its _configClient.txt (fileSync).
 ''' </summary>
 Public Module modAvvio
 
@@ -42,7 +42,7 @@ Public Module modAvvio
         RemotingServices.Marshal(Activator.CreateInstance(Reflection.Assembly.Load("ZENLEVIO").GetType("ZENLEVIO.clsFP", True)), "remObjectFP")
 
         Dim fileSync As New nsClientUpdate.nsAppoggio._Appoggio.clsFileSync(cartellaClient)
-        fileSync.listaFileOrigine = nsClientUpdate.nsAppoggio._Appoggio.fnLeggiFile(cartellaClient, Nothing, Nothing)
+        fileSync.listaFileOrigine = nsClientUpdate.nsAppoggio._Appoggio.fnLeggiFile(cartellaClient, Function(fi, nome) Not nome.Equals("_configClient.txt", StringComparison.OrdinalIgnoreCase), Nothing)
         RemotingServices.Marshal(fileSync, "fileSync")
     End Sub
 

@@ -33,6 +33,25 @@ Public Class UpdaterTests
         Return portaFileSync
     End Function
 
+    ' runs the updater as app.exe in the folder with the given _configClient.txt; gives the argument it started ndapp.exe with
+    Private Shared Function eseguiUpdater(client As String, config As String) As String
+        File.Copy(GetType(clsFileSync).Assembly.Location, Path.Combine(client, "app.exe"))
+        ' the application that the updater starts: a script that notes its argument
+        Dim marker = Path.Combine(client, "avviato.txt")
+        File.WriteAllText(Path.Combine(client, "ndapp.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > '" & marker & "'" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(client, "ndapp.exe") & """").WaitForExit()
+        File.WriteAllText(Path.Combine(client, "_configClient.txt"), config)
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(client, "app.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = client})
+        Dim finito = p.WaitForExit(60000)
+        If Not finito Then p.Kill()
+        Assert.True(finito)
+        For i = 1 To 50
+            If File.Exists(marker) Then Exit For
+            Threading.Thread.Sleep(200)
+        Next
+        Return File.ReadAllText(marker).Trim
+    End Function
+
     <Fact> Public Sub sincronizza_copia_i_file_modificati_e_avvia_l_applicazione()
         Dim server = tempDir(), client = tempDir()
         Dim dataServer As New Date(2024, 3, 5, 10, 20, 30)
@@ -40,26 +59,31 @@ Public Class UpdaterTests
         scrivi(Path.Combine(server, "sub", "b.txt"), "b", dataServer)
         scrivi(Path.Combine(server, "app.exe"), "non copiare", dataServer)
         scrivi(Path.Combine(client, "a.txt"), "vecchio", dataServer.AddDays(-1))
-        File.Copy(GetType(clsFileSync).Assembly.Location, Path.Combine(client, "app.exe"))
-        ' the application that the updater starts: a script that notes its argument
-        Dim marker = Path.Combine(client, "avviato.txt")
-        File.WriteAllText(Path.Combine(client, "ndapp.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > '" & marker & "'" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(client, "ndapp.exe") & """").WaitForExit()
         Dim porta = pubblicaFileSync(server)
-        File.WriteAllText(Path.Combine(client, "_configClient.txt"), "nomeServer=127.0.0.1" & vbLf & "portaServer=" & porta & vbLf & "continueIfServerNotFound=False" & vbLf)
-
-        Dim p = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(client, "app.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = client})
-        Assert.True(p.WaitForExit(60000))
-        For i = 1 To 50
-            If File.Exists(marker) Then Exit For
-            Threading.Thread.Sleep(200)
-        Next
+        Dim avviato = eseguiUpdater(client, "nomeServer=127.0.0.1" & vbLf & "portaServer=" & porta & vbLf & "continueIfServerNotFound=False" & vbLf)
 
         Assert.Equal("nuovo", File.ReadAllText(Path.Combine(client, "a.txt")))
         Assert.Equal(dataServer, File.GetLastWriteTime(Path.Combine(client, "a.txt")))
         Assert.Equal("b", File.ReadAllText(Path.Combine(client, "sub", "b.txt")))
         Assert.NotEqual("non copiare", File.ReadAllText(Path.Combine(client, "app.exe")))
-        Assert.Equal("23", File.ReadAllText(marker).Trim)
+        Assert.Equal("23", avviato)
+    End Sub
+
+    <Fact> Public Sub server_non_trovato_avvia_l_applicazione_se_richiesto()
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start() : Dim porta = CType(l.LocalEndpoint, Net.IPEndPoint).Port : l.Stop()
+        Assert.Equal("23", eseguiUpdater(tempDir(), "nomeServer=127.0.0.1" & vbLf & "portaServer=" & porta & vbLf & "continueIfServerNotFound=True" & vbLf))
+    End Sub
+
+    <Fact> Public Sub listaFileModificati_non_ricopia_il_file_che_ha_la_data_del_server_come_la_salva_questa_macchina()
+        Dim client = tempDir()
+        Dim dataServer = New Date(2024, 3, 5, 10, 20, 30).AddTicks(1234567)
+        Dim fs As New clsFileSync(tempDir()) With {.listaFileOrigine = New List(Of clsFileInfo) From {New clsFileInfo("a.dll", dataServer)}}
+        Dim ris As New clsFileSync.clsRiceviFileParRis With {.ndFile = {1}, .ndDataUltimaModifica = dataServer}
+        ris.fnScriviFile(Path.Combine(client, "a.dll"))
+        Assert.Empty(fs.fnListaFileModificati("app.exe", fnLeggiFile(client, Nothing, Nothing)))
+        fs.listaFileOrigine = New List(Of clsFileInfo) From {New clsFileInfo("a.dll", dataServer.AddMilliseconds(1))}
+        Assert.Equal({"a.dll"}, fs.fnListaFileModificati("app.exe", fnLeggiFile(client, Nothing, Nothing)))
     End Sub
 
     <Fact> Public Sub listaFileModificati_segue_date_nomi_e_salta_il_programma_di_aggiornamento()

@@ -178,6 +178,7 @@ Public Class ServerTests
         Dim fs As nsClientUpdate.nsAppoggio._Appoggio.clsFileSync = RemotingServices.Connect(GetType(nsClientUpdate.nsAppoggio._Appoggio.clsFileSync), "tcp://127.0.0.1:8085/fileSync")
         Dim lst = fs.fnListaFileModificati("QuaneZoDemo.exe", New List(Of nsClientUpdate.nsAppoggio._Appoggio.clsFileInfo))
         Assert.Contains("ns.dll", lst)
+        Assert.DoesNotContain("_configClient.txt", lst)
         Dim ris = fs.fnRiceviFile(New nsClientUpdate.nsAppoggio._Appoggio.clsFileSync.clsRiceviFilePar("ns.dll"))
         Dim cartella = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../005_nsQuaneZoDemo/src/bin/Debug"))
         Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(cartella, "ns.dll")), ris.ndFile)

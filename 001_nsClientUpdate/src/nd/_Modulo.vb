@@ -29,7 +29,7 @@ Module _Modulo
             Try
                 lstFileLocali = fnLeggiFile(stato.cartellaAvvio, Nothing, Nothing)
                 lstFileModificati = fileSync.fnListaFileModificati(nomeFile, lstFileLocali)
-            Catch ex As System.Net.Sockets.SocketException
+            Catch ex As Exception When TypeOf ex Is System.Net.Sockets.SocketException OrElse TypeOf ex Is Runtime.Remoting.RemotingException
                 Try
                     If config.item("continueIfServerNotFound") Then
                         Dim nomeApplicazione As String = Application.StartupPath() & IO.Path.DirectorySeparatorChar & "nd" & IO.Path.GetFileName(Application.ExecutablePath)

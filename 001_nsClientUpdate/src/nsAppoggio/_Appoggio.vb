@@ -69,7 +69,7 @@ Public Module _Appoggio
 
             For Each f As clsFileInfo In myLstFileOrigine
                 If dicFileDestinazione.ContainsKey(f.nome) Then
-                    If dicFileDestinazione(f.nome).dataUltimaModifica <> f.dataUltimaModifica Then
+                    If Math.Abs((dicFileDestinazione(f.nome).dataUltimaModifica - f.dataUltimaModifica).Ticks) >= 10 Then
                         If Not f.nome.Equals(nomeFileUpdate, StringComparison.OrdinalIgnoreCase) Then
                             lstRis.Add(f.nome)
                         End If
