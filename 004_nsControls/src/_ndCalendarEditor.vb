@@ -35,7 +35,11 @@ Public Class ndCalendarCell
     End Sub
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' Mono's base puts a text box of its own in the grid in place of the picker (disposing it);
+        ' there the grid itself gives the picker its style.
+        If editControlType IsNot GetType(ndCalendarEditingControl) OrElse Type.GetType("Mono.Runtime") Is Nothing Then
+            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        End If
 
         ' Compared by type name rather than by type. The branch below uses Is.
         If editControlType.Name = "DataGridViewTextBoxEditingControl" Then

@@ -101,7 +101,9 @@ Public Class ndComboCell2
         End If
     End Function
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As System.Windows.Forms.DataGridViewCellStyle)
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' Mono's base puts a text box of its own in the grid in place of this cell's editing control
+        ' (disposing it); there the grid itself gives the control its value and style.
+        If Type.GetType("Mono.Runtime") Is Nothing Then MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
         Dim col As ndComboColumn = CType(Me.DataGridView.Columns(Me.ColumnIndex), ndComboColumn)
         Dim editingControl As ndComboEditingControl2 = CType(Me.DataGridView.EditingControl, ndComboEditingControl2)
         ' _listDataView is passed as cached, and may be Nothing if no cell has been formatted yet.

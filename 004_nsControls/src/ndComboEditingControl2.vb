@@ -21,6 +21,9 @@ Public Class ndComboEditingControl2
         MyBase.New()
         AutoCompleteSource = AutoCompleteSource.ListItems
         DropDownStyle = ComboBoxStyle.DropDown
+        ' Its own, so binding the list does not make the form's: Mono's grid ends the edit (and
+        ' disposes this control) when the form's binding context appears.
+        BindingContext = New BindingContext
     End Sub
 
     ''' <summary>

@@ -164,7 +164,9 @@ Public Class ndTextCell
     End Function
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' Mono's base puts a text box of its own in the grid in place of this cell's editing control
+        ' (disposing it); there the grid itself gives the control its value and style.
+        If Type.GetType("Mono.Runtime") Is Nothing Then MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
         Dim column As ndTextColumn = CType(Me.DataGridView.Columns(ColumnIndex), ndTextColumn)
         Dim editControl As ndTextEditingControl = CType(Me.DataGridView.EditingControl, ndTextEditingControl)
         ' Passes the column's shared AutoComplete collection, which GetFormattedValue builds

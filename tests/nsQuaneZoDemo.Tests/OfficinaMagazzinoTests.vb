@@ -138,6 +138,29 @@ Public Class OfficinaMagazzinoTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A quantity and a unit typed into a row of frmMSchede's grid as a click starts them (BeginEdit):
+    ''' each cell edits with its own editing control and the value committed reaches the row.
+    ''' </summary>
+    <Fact> Public Sub scheda_celleDellaRigaModificateDallaGriglia()
+        f.fnUI(Sub()
+                   Dim frm = CType(app.frm.fnApriFormMod_Nuovo("schede", GetType(frmMSchede), Nothing, Nothing, Nothing), frmMSchede)
+                   Dim g = fnCtl(Of ndGrigliaMolti)(frm, "schede_articoli")
+                   g.ndDati.newRow(frm.s.datiInfo.lstDefault)
+                   g.fnResync()
+                   For Each c In {New With {.col = "quantita__A", .testo = "12.5", .valore = CObj(12.5D)}, New With {.col = "um__A", .testo = "pz", .valore = CObj("pz")}}
+                       g.CurrentCell = g.Rows(0).Cells(c.col)
+                       Assert.True(g.BeginEdit(True))
+                       Assert.Same(g.CurrentCell.EditType, g.EditingControl.GetType)
+                       g.EditingControl.Text = c.testo
+                       g.NotifyCurrentCellDirty(True)
+                       Assert.True(g.EndEdit())
+                       Assert.Equal(c.valore, g.Rows(0).Cells(c.col).Value)
+                   Next
+                   frm.fnChiudiForm()
+               End Sub)
+    End Sub
+
     <Fact> Public Sub articoli_filtroEOrdineDellaLista()
         f.fnUI(Sub()
                    Dim t = fnCodice()
