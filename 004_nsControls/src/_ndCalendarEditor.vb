@@ -274,7 +274,8 @@ Class ndCalendarEditingControl
     Public Sub PrepareEditingControlForEdit(ByVal selectAll As Boolean) _
         Implements IDataGridViewEditingControl.PrepareEditingControlForEdit
 
-        ' No preparation needs to be done.
+        ' Mono's grid leaves the focus to the editing control, as its own text box takes it here.
+        Me.Focus()
     End Sub
 
     ' Implements the IDataGridViewEditingControl

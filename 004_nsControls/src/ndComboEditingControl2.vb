@@ -207,6 +207,8 @@ Public Class ndComboEditingControl2
         Me.SelectionLength = 9999
 
         Me.ResumeLayout()
+        ' Mono's grid leaves the focus to the editing control, as its own text box takes it here.
+        Me.Focus()
 
         _editingPreparing = False
 

@@ -935,11 +935,20 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
     Protected Overrides Sub OnUserAddedRow(ByVal e As System.Windows.Forms.DataGridViewRowEventArgs)
         Dim row As DataRow
         ' The grid has already added the visual row itself, so the data row is created without
-        ' resizing the grid.
+        ' resizing the grid. Mono raises this as soon as the new row becomes current, adding no row
+        ' (the row is still the new one), and its base would add another: there the grid gets the
+        ' data row's here, and the current cell stays on it.
+        Dim idxRow As Integer = e.Row.Index
+        Dim senzaRiga As Boolean = idxRow = Me.NewRowIndex
         row = fnNewRow(False)
+        If senzaRiga Then
+            Dim idxCol As Integer = Me.CurrentCell.ColumnIndex
+            Me.setNumRows(Me.Rows.Count)
+            Me.CurrentCell = Me.Rows(idxRow).Cells(idxCol)
+        End If
         RaiseEvent evUserAddedRow(New clsUserAddedRowEventArgs(row, Me))
         RaiseEvent evRowEnter(New clsRowEnterEventArgs(Me.CurrentRow.Index, False, Me))
-        MyBase.OnUserAddedRow(e)
+        If Not senzaRiga Then MyBase.OnUserAddedRow(e)
     End Sub
 
     ''' <summary>

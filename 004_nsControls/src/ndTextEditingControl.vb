@@ -162,6 +162,8 @@ Public Class ndTextEditingControl
         'it formats the editing control to prepare for the edit. It's here that
         'you apply the _listAutoComplete list.
         Me.AutoCompleteCustomSource = _listAutoComplete
+        ' Mono's grid leaves the focus to the editing control, as its own text box takes it here.
+        Me.Focus()
         If selectAll Then
             ' Set the selection start to the first character 
             ' and set the selection length to the full length.
