@@ -27,7 +27,9 @@ Public Class frmMCaricoMagazzino
         Dim id As Long = app.frm.fnApriFormVista_Ricerca(GetType(frmVArticoli), Nothing, Me)
         ' The search returns the article's id, while the load stores its code.
         If id > 0 Then
-            codice.setDataValue(db.fnExeScalar("Select top 1 codice from articoli where id=" & id))
+            Dim cmd As New SqlClient.SqlCommand("Select top 1 codice from articoli where id=@id")
+            cmd.Parameters.AddWithValue("@id", id)
+            codice.setDataValue(db.fnExeScalar(cmd))
         End If
     End Sub
 End Class

@@ -40,7 +40,9 @@ Public Class frmMContratti
     ''' <summary>The exit km start from the vehicle's km, which closing sets to kmRientro.</summary>
     Private Sub id_VeicoliNoleggio_evDataValueChanged(sender As Object, e As EventArgs) Handles id_VeicoliNoleggio.evDataValueChanged
         If IsDBNull(id_VeicoliNoleggio.ndDataValue) Then Exit Sub
-        km.setDataValue(nvl(db.fnExeScalar("select km from veicoliNoleggio where id=" & CLng(id_VeicoliNoleggio.ndDataValue)), DBNull.Value))
+        Dim cmd As New SqlClient.SqlCommand("select km from veicoliNoleggio where id=@id")
+        cmd.Parameters.AddWithValue("@id", CLng(id_VeicoliNoleggio.ndDataValue))
+        km.setDataValue(nvl(db.fnExeScalar(cmd), DBNull.Value))
     End Sub
 
     Private Sub km_evDataValueChanged(sender As Object, e As EventArgs) Handles km.evDataValueChanged, kmRientro.evDataValueChanged

@@ -44,7 +44,9 @@ Public Class frmMDepositi
     ''' </summary>
     Private Sub id_Clienti__Prop_evDataValueChanged(sender As Object, e As EventArgs) Handles id_Clienti__Prop.evDataValueChanged
         If IsDBNull(id_Clienti__Prop.ndDataValue) Then Exit Sub
-        Dim dr As DataRow = db.fnExeDR("select * from clienti where id=" & CLng(id_Clienti__Prop.ndDataValue))
+        Dim cmd As New SqlClient.SqlCommand("select * from clienti where id=@id")
+        cmd.Parameters.AddWithValue("@id", CLng(id_Clienti__Prop.ndDataValue))
+        Dim dr As DataRow = db.fnExeDR(cmd)
         If IsNothing(dr) Then Exit Sub
         propNome.setDataValue(dr("nome"))
         propIndirizzo.setDataValue(dr("indirizzo"))
@@ -60,7 +62,9 @@ Public Class frmMDepositi
     ''' <summary>A registered vehicle fills plate, make, model and type, which stay editable.</summary>
     Private Sub id_Veicoli_evDataValueChanged(sender As Object, e As EventArgs) Handles id_Veicoli.evDataValueChanged
         If IsDBNull(id_Veicoli.ndDataValue) Then Exit Sub
-        Dim dr As DataRow = db.fnExeDR("select * from veicoli where id=" & CLng(id_Veicoli.ndDataValue))
+        Dim cmd As New SqlClient.SqlCommand("select * from veicoli where id=@id")
+        cmd.Parameters.AddWithValue("@id", CLng(id_Veicoli.ndDataValue))
+        Dim dr As DataRow = db.fnExeDR(cmd)
         If IsNothing(dr) Then Exit Sub
         targa.setDataValue(dr("targa"))
         marca.setDataValue(dr("marca"))

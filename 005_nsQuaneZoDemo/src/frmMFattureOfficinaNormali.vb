@@ -84,7 +84,9 @@ Public Class frmMFattureOfficinaNormali
     ''' </summary>
     Private Sub fnCaricaDatiScheda()
         Dim idS As Long = id_Schede.ndDataValue
-        Dim dr As DataRow = db.fnExeDR("Select S.* from schede S where S.id=" & idS)
+        Dim cmd As New SqlClient.SqlCommand("Select S.* from schede S where S.id=@id")
+        cmd.Parameters.AddWithValue("@id", idS)
+        Dim dr As DataRow = db.fnExeDR(cmd)
         If Not IsNothing(dr) Then
             id_Clienti.setDataValue(dr("id_Clienti"))
             id_Veicoli.setDataValue(dr("id_Veicoli"))
@@ -92,7 +94,8 @@ Public Class frmMFattureOfficinaNormali
             fatture_articoli.CurrentCell = Nothing
             fatture_articoli.ndDati.deleteAllRows()
 
-            Dim dt As DataTable = db.fnExeDT("Select * from schede_articoli where id_Padre=" & idS & " order by nRiga")
+            cmd.CommandText = "Select * from schede_articoli where id_Padre=@id order by nRiga"
+            Dim dt As DataTable = db.fnExeDT(cmd)
             For Each rS As DataRow In dt.Rows
                 Dim rF As DataRow = fatture_articoli.ndDati.newRow(s.datiInfo.lstDefault)
                 For Each col As String In New String() {"quantita__A", "codice__A", "articolo__A", "um__A", "prezzoU__A", "sconto__A", "esente__A"}
@@ -117,7 +120,9 @@ Public Class frmMFattureOfficinaNormali
         If e.colName.Equals("codice__A", StringComparison.OrdinalIgnoreCase) Then
             Dim id As Long = app.frm.fnApriFormVista_Ricerca(GetType(frmVArticoli), Nothing, Me)
             If id > 0 Then
-                Dim codice = db.fnExeScalar("Select top 1 codice from articoli where id=" & id)
+                Dim cmd As New SqlClient.SqlCommand("Select top 1 codice from articoli where id=@id")
+                cmd.Parameters.AddWithValue("@id", id)
+                Dim codice = db.fnExeScalar(cmd)
                 e.me.setValue(e.rowIndex, "codice__A", codice, True)
                 setCampiDaCodice(codice, e.rowIndex)
                 fatture_articoli.InvalidateRow(e.rowIndex)
@@ -170,7 +175,9 @@ Public Class frmMFattureOfficinaNormali
         Dim lst As Dictionary(Of String, Object)
 
         If idSchede > 0 Then
-            id = nvl(db.fnExeScalar("Select id from fatture where id_Schede=" & idSchede), -1)
+            Dim cmd As New SqlClient.SqlCommand("Select id from fatture where id_Schede=@id_Schede")
+            cmd.Parameters.AddWithValue("@id_Schede", idSchede)
+            id = nvl(db.fnExeScalar(cmd), -1)
             If id <= 0 Then
                 If MsgBox("Si vuole creare la fattura?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Attenzione") = vbYes Then
                     lst = ns._string.ndToDictionary("id_Schede", idSchede)

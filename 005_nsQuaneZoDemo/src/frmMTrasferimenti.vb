@@ -30,7 +30,9 @@ Public Class frmMTrasferimenti
     ''' <summary>As for contracts, the exit km start from the vehicle's km.</summary>
     Private Sub id_VeicoliNoleggio_evDataValueChanged(sender As Object, e As EventArgs) Handles id_VeicoliNoleggio.evDataValueChanged
         If IsDBNull(id_VeicoliNoleggio.ndDataValue) Then Exit Sub
-        km.setDataValue(nvl(db.fnExeScalar("select km from veicoliNoleggio where id=" & CLng(id_VeicoliNoleggio.ndDataValue)), DBNull.Value))
+        Dim cmd As New SqlClient.SqlCommand("select km from veicoliNoleggio where id=@id")
+        cmd.Parameters.AddWithValue("@id", CLng(id_VeicoliNoleggio.ndDataValue))
+        km.setDataValue(nvl(db.fnExeScalar(cmd), DBNull.Value))
     End Sub
 
     Private Sub btnChiusura_Click(sender As Object, e As EventArgs) Handles btnChiusura.Click

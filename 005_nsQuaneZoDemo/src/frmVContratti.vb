@@ -45,14 +45,19 @@ Public Class frmVContratti
     ''' tipo is opened, or covered by a new one filled from the template modello.
     ''' </summary>
     Friend Shared Sub fnStampaDocumento(ByVal tipo As String, ByVal colonna As String, ByVal id As Long, ByVal modello As String, ByVal valori As clsDocGest.IPrintPublishViewWordDoc)
-        Dim dr As DataRow = db.fnExeDR("select id, id_doc from documenti where cancel=0 and tipo='" & tipo & "' and " & colonna & "=" & id)
+        Dim cmd As New SqlClient.SqlCommand("select id, id_doc from documenti where cancel=0 and tipo=@tipo and " & colonna & "=@id")
+        cmd.Parameters.AddWithValue("@tipo", tipo)
+        cmd.Parameters.AddWithValue("@id", id)
+        Dim dr As DataRow = db.fnExeDR(cmd)
         If Not IsNothing(dr) Then
             If MsgBox("Documento già esistente. Aprire quello archiviato?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Attenzione") = vbYes Then
                 app.doc.fnViewWordDoc(frmAvvio, dr("id_doc"))
                 Exit Sub
             End If
             If MsgBox("Creare un nuovo documento coprendo quello già esistente?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Attenzione") = vbNo Then Exit Sub
-            db.fnExeNonQuery("Update documenti set cancel=1 where id=" & dr("id"))
+            Dim cmdCancel As New SqlClient.SqlCommand("Update documenti set cancel=1 where id=@id")
+            cmdCancel.Parameters.AddWithValue("@id", dr("id"))
+            db.fnExeNonQuery(cmdCancel)
         End If
         app.doc.fnPrintPublishViewWordDoc(frmAvvio, modello, valori, Nothing)
     End Sub

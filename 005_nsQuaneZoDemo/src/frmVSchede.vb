@@ -49,12 +49,16 @@ Public Class frmVSchede
     ''' new one; pdf chooses PDF instead of Word.
     ''' </summary>
     Public Shared Sub fnStampaScheda(ByVal id As Long, ByVal pdf As Boolean)
-        Dim dr As DataRow = db.fnExeDR("select id, id_doc from documenti where cancel=0 and tipo='scheda' and id_Schede=" & id)
+        Dim cmd As New SqlClient.SqlCommand("select id, id_doc from documenti where cancel=0 and tipo='scheda' and id_Schede=@id")
+        cmd.Parameters.AddWithValue("@id", id)
+        Dim dr As DataRow = db.fnExeDR(cmd)
         Dim crea As Boolean = True
         If Not IsNothing(dr) Then
             If MsgBox("Documento già esistente. Aprire quello archiviato?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Attenzione") = vbNo Then
                 If MsgBox("Creare un nuovo documento coprendo quello già esistente?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Attenzione") = vbNo Then Exit Sub
-                db.fnExeNonQuery("Update documenti set cancel=1 where id=" & dr("id"))
+                Dim cmdCancel As New SqlClient.SqlCommand("Update documenti set cancel=1 where id=@id")
+                cmdCancel.Parameters.AddWithValue("@id", dr("id"))
+                db.fnExeNonQuery(cmdCancel)
             Else
                 crea = False
             End If

@@ -63,7 +63,7 @@ Public Class ClientTests
                    frm.um.setDataValue(nome)
                    Assert.True(frm.fnSalva().blnSalvato)
                    Dim id As Long = frm.s.id
-                   Assert.Equal(nome, CStr(db.fnExeScalar("select um from unitaMisura where id=" & id)))
+                   Assert.Equal(nome, CStr(db.fnExeScalar(clsClientFixture.fnCmd("select um from unitaMisura where id=@id", id))))
                    Assert.True(lista.dgv.ndDataSource.getRowIndex(id) >= 0)
 
                    frm.um.setDataValue(nome & "x")
@@ -71,14 +71,14 @@ Public Class ClientTests
                    Assert.True(frm.isModified)
                    Assert.True(frm.fnSalva().blnSalvato)
                    Assert.False(frm.isModified)
-                   Assert.True(CBool(db.fnExeScalar("select manodopera from unitaMisura where id=" & id)))
+                   Assert.True(CBool(db.fnExeScalar(clsClientFixture.fnCmd("select manodopera from unitaMisura where id=@id", id))))
                    Assert.Equal(nome & "x", CStr(lista.dgv.getValue(lista.dgv.ndDataSource.getRowIndex(id), "um")))
                    frm.fnChiudiForm()
 
                    ' the record just saved is the selected row of the list
                    Assert.Equal(id, lista.dgv.getSelectedId)
                    lista.mnu.btnElimina.PerformClick()
-                   Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from unitaMisura where id=" & id)))
+                   Assert.Equal(0, CInt(db.fnExeScalar(clsClientFixture.fnCmd("select count(*) from unitaMisura where id=@id", id))))
                    Assert.True(lista.dgv.ndDataSource.getRowIndex(id) < 0)
                    lista.Close()
                End Sub)

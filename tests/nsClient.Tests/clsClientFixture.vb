@@ -68,6 +68,13 @@ Public Class clsClientFixture
         If errore IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(errore).Throw()
     End Sub
 
+    ''' <summary>The command of sql, its parameter @id being id.</summary>
+    Public Shared Function fnCmd(ByVal sql As String, ByVal id As Object) As SqlClient.SqlCommand
+        Dim cmd As New SqlClient.SqlCommand(sql)
+        cmd.Parameters.AddWithValue("@id", id)
+        Return cmd
+    End Function
+
     ''' <summary>On the UI thread: lets the messages run until the condition holds (at most 30 s).</summary>
     Public Shared Sub fnAttendi(ByVal condizione As Func(Of Boolean))
         Dim fine As Date = Now.AddSeconds(30)

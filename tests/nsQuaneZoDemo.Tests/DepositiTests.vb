@@ -20,8 +20,9 @@ Public Class DepositiTests
         Return CType(frm.Controls.Find(nome, True).Single, T)
     End Function
 
-    Private Shared Function fnValore(ByVal sql As String) As Object
-        Return db.fnExeScalar(sql)
+    ''' <summary>The value of sql, its parameter @id (when given) being id.</summary>
+    Private Shared Function fnValore(ByVal sql As String, Optional ByVal id As Object = Nothing) As Object
+        Return If(id Is Nothing, db.fnExeScalar(sql), db.fnExeScalar(clsClientFixture.fnCmd(sql, id)))
     End Function
 
     Private Shared Function fnAperto(Of T As Form)() As T
@@ -118,7 +119,7 @@ Public Class DepositiTests
         fnSeleziona(lista, id)
         CType(app, clsAppQuaneZoProva).messaggi.Clear()
         fnPassi(Sub() CType(lista.Controls("mnu"), nsClient.tlsMenuVista).btnElimina.PerformClick(), AddressOf fnSi)
-        Assert.True(0 = CInt(fnValore("select count(*) from " & tabella & " where id=" & id)), String.Join("|", CType(app, clsAppQuaneZoProva).messaggi))
+        Assert.True(0 = CInt(fnValore("select count(*) from " & tabella & " where id=@id", id)), String.Join("|", CType(app, clsAppQuaneZoProva).messaggi))
     End Sub
 
     ''' <summary>Nuovo, the field set and saved, changed and saved again, a twin refused, then Elimina.</summary>
@@ -134,7 +135,7 @@ Public Class DepositiTests
         Dim valore = "Secondo " & u()
         txt.setDataValue(valore)
         Assert.True(frm.fnSalva().blnSalvato)
-        Assert.Equal(valore, fnValore("select " & campo & " from " & tabella & " where id=" & id))
+        Assert.Equal(valore, fnValore("select " & campo & " from " & tabella & " where id=@id", id))
         frm.fnChiudiForm()
 
         mnu.btnNuovo.PerformClick()
@@ -148,7 +149,7 @@ Public Class DepositiTests
     End Sub
 
     ''' <summary>The storages the list shows at first: not archived, of this year.</summary>
-    Private Shared ReadOnly sqlDepositi As String = "select count(*) from depositi where archiviato=0 and inizioDepositoDataOra>='" & Today.Year & "0101' and inizioDepositoDataOra<'" & (Today.Year + 1) & "0101'"
+    Private Shared ReadOnly sqlDepositi As String = "select count(*) from depositi where archiviato=0 and year(inizioDepositoDataOra)=year(getdate())"
 
     <Fact> Public Sub tabelleDeposito_nuovoModificatoEliminato_dallaLista()
         f.fnUI(Sub()
@@ -210,30 +211,30 @@ Public Class DepositiTests
                    Assert.Equal(80D, CDec(cs.getValue(0, "importo__CS")))
                    Assert.True(frm.fnSalva().blnSalvato)
                    Dim id As Long = frm.s.id
-                   Dim dove = " from depositi where id=" & id
-                   Assert.True(CInt(fnValore("select numero" & dove)) > 0)
-                   Assert.False(CBool(fnValore("select trasporto" & dove)))
-                   Assert.Equal(idC, CLng(fnValore("select id_Clienti__Prop" & dove)))
-                   Assert.Equal(luogo, fnValore("select luogo from vDepositi where id=" & id))
-                   Assert.Equal(2, CInt(fnValore("select count(*) from depositi_costiDeposito where id_Padre=" & id)))
-                   Assert.Equal(80D, CDec(fnValore("select importo__CS from depositi_costiSoccorso where id_Padre=" & id)))
+                   Dim dove = " from depositi where id=@id"
+                   Assert.True(CInt(fnValore("select numero" & dove, id)) > 0)
+                   Assert.False(CBool(fnValore("select trasporto" & dove, id)))
+                   Assert.Equal(idC, CLng(fnValore("select id_Clienti__Prop" & dove, id)))
+                   Assert.Equal(luogo, fnValore("select luogo from vDepositi where id=@id", id))
+                   Assert.Equal(2, CInt(fnValore("select count(*) from depositi_costiDeposito where id_Padre=@id", id)))
+                   Assert.Equal(80D, CDec(fnValore("select importo__CS from depositi_costiSoccorso where id_Padre=@id", id)))
                    frm.fnChiudiForm()
 
                    ' the quote: stored at the first print, the archived one opened at the second
                    fnSeleziona(lista, id)
-                   Dim preventivi = "select count(*) from documenti where tipo='preventivoDeposito' and id_Depositi=" & id
+                   Dim preventivi = "select count(*) from documenti where tipo='preventivoDeposito' and id_Depositi=@id"
                    mnu.btnStampa.PerformClick()
                    fnChiudiWord("PreventivoDeposito")
-                   Assert.Equal(1, CInt(fnValore(preventivi)))
-                   Assert.Equal(Today, CDate(fnValore("select preventivoStampatoIl" & dove)))
+                   Assert.Equal(1, CInt(fnValore(preventivi, id)))
+                   Assert.Equal(Today, CDate(fnValore("select preventivoStampatoIl" & dove, id)))
                    fnPassi(Sub() mnu.btnStampa.PerformClick(), AddressOf fnSi)
                    fnChiudiWord("")
-                   Assert.Equal(1, CInt(fnValore(preventivi)))
+                   Assert.Equal(1, CInt(fnValore(preventivi, id)))
 
                    ' a scanned page, stored as a JPEG among the storage's documents
                    fnPassi(Sub() ctl(Of ToolStrip)(lista, "mnu").Items("btnScansiona").PerformClick(),
                            Function() fnClic(Of frmScanner)("Scansiona"), Function() fnClic(Of frmScanner)("Archivia"))
-                   Dim idDoc = CLng(fnValore("select id_doc from documenti where cancel=0 and tipo='allegato' and id_Depositi=" & id))
+                   Dim idDoc = CLng(fnValore("select id_doc from documenti where cancel=0 and tipo='allegato' and id_Depositi=@id", id))
                    Dim pagina = CType(app.doc, nsClient.clsDocGest).fnRetrieveDoc(idDoc).data
                    Assert.Equal({&HFF, &HD8}, pagina.Take(2).Select(Function(b) CInt(b)).ToArray)
 
@@ -248,12 +249,12 @@ Public Class DepositiTests
                                fattura.fnChiudiForm()
                                Return True
                            End Function)
-                   Dim idF = CLng(fnValore("select id from fatture where id_Depositi=" & id))
-                   Assert.Equal(7, CInt(fnValore("select tipoFattura from fatture where id=" & idF)))
-                   Assert.Equal(idC, CLng(fnValore("select id_Clienti from fatture where id=" & idF)))
+                   Dim idF = CLng(fnValore("select id from fatture where id_Depositi=@id", id))
+                   Assert.Equal(7, CInt(fnValore("select tipoFattura from fatture where id=@id", idF)))
+                   Assert.Equal(idC, CLng(fnValore("select id_Clienti from fatture where id=@id", idF)))
                    ' two storage rows, the towing item and the km
-                   Assert.Equal(4, CInt(fnValore("select count(*) from fatture_righe where id_Padre=" & idF)))
-                   Assert.Equal(80D + 27.5D + 80D + 15D, CDec(fnValore("select sum(round(quantita__R*prezzoU__R,2)) from fatture_righe where id_Padre=" & idF)))
+                   Assert.Equal(4, CInt(fnValore("select count(*) from fatture_righe where id_Padre=@id", idF)))
+                   Assert.Equal(80D + 27.5D + 80D + 15D, CDec(fnValore("select sum(round(quantita__R*prezzoU__R,2)) from fatture_righe where id_Padre=@id", idF)))
                    lista.Close()
                End Sub)
     End Sub
@@ -272,7 +273,7 @@ Public Class DepositiTests
                    ctl(Of ndTextBox)(frm, "prelievoComune").setDataValue("Asti")
                    Assert.True(frm.fnSalva().blnSalvato)
                    Dim id As Long = frm.s.id
-                   Assert.True(CBool(fnValore("select trasporto from depositi where id=" & id)))
+                   Assert.True(CBool(fnValore("select trasporto from depositi where id=@id", id)))
                    frm.fnChiudiForm()
 
                    fnSeleziona(lista, id)

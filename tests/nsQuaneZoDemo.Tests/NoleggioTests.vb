@@ -49,8 +49,9 @@ Public Class NoleggioTests
         Return frm.Controls.OfType(Of ToolStrip).SelectMany(Function(t) t.Items.OfType(Of ToolStripItem)).Single(Function(i) i.Text = testo)
     End Function
 
-    Private Shared Function fnValore(ByVal sql As String) As Object
-        Return db.fnExeScalar(sql)
+    ''' <summary>The value of sql, its parameter @id (when given) being id.</summary>
+    Private Shared Function fnValore(ByVal sql As String, Optional ByVal id As Object = Nothing) As Object
+        Return If(id Is Nothing, db.fnExeScalar(sql), db.fnExeScalar(clsClientFixture.fnCmd(sql, id)))
     End Function
 
     ''' <summary>
@@ -69,7 +70,7 @@ Public Class NoleggioTests
         Dim id As Long = frm.s.id
         ctl(Of ndTextBox)(frm, campo).setDataValue(nuovoValore)
         Assert.True(frm.fnSalva().blnSalvato)
-        Assert.Equal(nuovoValore, fnValore("select " & campo & " from " & tabella & " where id=" & id))
+        Assert.Equal(nuovoValore, fnValore("select " & campo & " from " & tabella & " where id=@id", id))
         frm.fnChiudiForm()
 
         Dim dgv As clsGriglia = CObj(lista).dgv
@@ -124,42 +125,42 @@ Public Class NoleggioTests
                    Assert.Equal(1000, CInt(ctl(Of ndTextBox)(frm, "km").ndDataValue))
                    Assert.True(frm.fnSalva().blnSalvato)
                    Dim id As Long = frm.s.id
-                   Dim dove As String = " from contratti where id=" & id
-                   Assert.True(CInt(fnValore("select numero" & dove)) > 0)
+                   Dim dove As String = " from contratti where id=@id"
+                   Assert.True(CInt(fnValore("select numero" & dove, id)) > 0)
                    Assert.True(fnPulsante(frm, "Chiusura").Available)
                    Assert.False(fnPulsante(frm, "Annulla chiusura").Available)
 
                    ' without kmRientro the rules refuse to close
                    messaggi.Clear()
                    fnPulsante(frm, "Chiusura").PerformClick()
-                   Assert.False(CBool(fnValore("select chiuso" & dove)))
+                   Assert.False(CBool(fnValore("select chiuso" & dove, id)))
                    Assert.Contains(messaggi, Function(m) m.Contains("kmRientro"))
 
                    ctl(Of ndTextBox)(frm, "kmRientro").setDataValue(1250)
                    Assert.Equal(250, CInt(ctl(Of ndTextBox)(frm, "kmEffettuati").ndDataValue))
                    fnPulsante(frm, "Chiusura").PerformClick()
-                   Assert.True(CBool(fnValore("select chiuso" & dove)))
-                   Assert.Equal(250, CInt(fnValore("select kmEffettuati" & dove)))
-                   Assert.Equal(Today, CDate(fnValore("select dataChiusura" & dove)))
-                   Assert.Equal(1250, CInt(fnValore("select km from veicoliNoleggio where id=" & idV)))
+                   Assert.True(CBool(fnValore("select chiuso" & dove, id)))
+                   Assert.Equal(250, CInt(fnValore("select kmEffettuati" & dove, id)))
+                   Assert.Equal(Today, CDate(fnValore("select dataChiusura" & dove, id)))
+                   Assert.Equal(1250, CInt(fnValore("select km from veicoliNoleggio where id=@id", idV)))
                    Assert.False(fnPulsante(frm, "Chiusura").Available)
                    Assert.True(fnPulsante(frm, "Annulla chiusura").Available)
 
                    fnPulsante(frm, "Annulla chiusura").PerformClick()
-                   Assert.False(CBool(fnValore("select chiuso" & dove)))
-                   Assert.True(IsDBNull(fnValore("select dataChiusura" & dove)))
+                   Assert.False(CBool(fnValore("select chiuso" & dove, id)))
+                   Assert.True(IsDBNull(fnValore("select dataChiusura" & dove, id)))
                    Assert.True(fnPulsante(frm, "Chiusura").Available)
 
                    ' closed again and invoiced: reopening is refused
                    fnPulsante(frm, "Chiusura").PerformClick()
-                   Assert.True(CBool(fnValore("select chiuso" & dove)))
+                   Assert.True(CBool(fnValore("select chiuso" & dove, id)))
                    Dim nome As String = "Bianchi " & Guid.NewGuid.ToString("N").Substring(0, 6)
                    Dim idC = fnSalva("clienti", New Dictionary(Of String, Object) From {{"nome", nome}})
                    fnSalva("fatture", New Dictionary(Of String, Object) From {{"data", Today}, {"scadenza", Today}, {"id_Clienti", idC}, {"id_Contratti", id}, {"nome", nome}},
                            New Dictionary(Of String, Object) From {{"tipoFattura", CShort(1)}})
                    messaggi.Clear()
                    fnPulsante(frm, "Annulla chiusura").PerformClick()
-                   Assert.True(CBool(fnValore("select chiuso" & dove)))
+                   Assert.True(CBool(fnValore("select chiuso" & dove, id)))
                    Assert.Contains(messaggi, Function(m) m.Contains("fattura legata a questo contratto"))
                    frm.fnChiudiForm()
                End Sub)
@@ -170,10 +171,11 @@ Public Class NoleggioTests
                    Dim frm = fnNuovo(Of frmMPrenotazioni)(GetType(frmVPrenotazioni))
                    ctl(Of ndComboBox)(frm, "id_VeicoliNoleggio").setDataValue(fnVeicolo(10))
                    fnPulsante(frm, "Chiusura").PerformClick()
-                   Dim dove As String = " from prenotazioni where id=" & frm.s.id
-                   Assert.True(CBool(fnValore("select chiuso" & dove)))
-                   Assert.True(CInt(fnValore("select numero" & dove)) > 0)
-                   Assert.Equal(Today, CDate(fnValore("select dataChiusura" & dove)))
+                   Dim id As Long = frm.s.id
+                   Dim dove As String = " from prenotazioni where id=@id"
+                   Assert.True(CBool(fnValore("select chiuso" & dove, id)))
+                   Assert.True(CInt(fnValore("select numero" & dove, id)) > 0)
+                   Assert.Equal(Today, CDate(fnValore("select dataChiusura" & dove, id)))
                    Assert.True(fnPulsante(frm, "Annulla chiusura").Available)
                    frm.fnChiudiForm()
                End Sub)
@@ -187,9 +189,10 @@ Public Class NoleggioTests
                    Assert.Equal(500, CInt(ctl(Of ndTextBox)(frm, "km").ndDataValue))
                    ctl(Of ndTextBox)(frm, "kmRientro").setDataValue(620)
                    fnPulsante(frm, "Chiusura").PerformClick()
-                   Dim dove As String = " from trasferimenti where id=" & frm.s.id
-                   Assert.True(CBool(fnValore("select chiuso" & dove)))
-                   Assert.Equal(620, CInt(fnValore("select km from veicoliNoleggio where id=" & idV)))
+                   Dim id As Long = frm.s.id
+                   Dim dove As String = " from trasferimenti where id=@id"
+                   Assert.True(CBool(fnValore("select chiuso" & dove, id)))
+                   Assert.Equal(620, CInt(fnValore("select km from veicoliNoleggio where id=@id", idV)))
                    Assert.True(fnPulsante(frm, "Annulla chiusura").Available)
                    frm.fnChiudiForm()
                End Sub)

@@ -32,7 +32,7 @@ Public Class OfficinaMagazzinoTests
     ''' <summary>A job sheet of a new customer and vehicle with these rows, its totals as the server checks them (22% VAT, no labour).</summary>
     Private Shared Function fnScheda(ByVal ParamArray righe() As Dictionary(Of String, Object)) As Long
         Dim idC = fnCliente()
-        Dim idV = CLng(db.fnExeScalar("select id from veicoli where id_Clienti__Proprietario=" & idC))
+        Dim idV = CLng(db.fnExeScalar(clsClientFixture.fnCmd("select id from veicoli where id_Clienti__Proprietario=@id", idC)))
         Dim materiale As Decimal = righe.Sum(Function(r) Math.Round(CDec(r("quantita__A")) * CDec(r("prezzoU__A")) * (100 - CDec(r("sconto__A"))) / 100, 2))
         Dim iva As Decimal = Math.Round(materiale * 0.22D, 2)
         Return fnSalvaRecord("schede", fnD("data", Today, "id_Clienti", idC, "id_Veicoli", idV, "collaudo", False, "totaleMateriale", materiale,
@@ -94,8 +94,8 @@ Public Class OfficinaMagazzinoTests
                             End Sub,
                             Sub() frmMFattureOfficinaNormali.fnCreaFattura(idS))
 
-                   Dim s = db.fnExeDR("select * from schede where id=" & idS)
-                   Dim fa = db.fnExeDR("select * from fatture where id_Schede=" & idS)
+                   Dim s = db.fnExeDR(clsClientFixture.fnCmd("select * from schede where id=@id", idS))
+                   Dim fa = db.fnExeDR(clsClientFixture.fnCmd("select * from fatture where id_Schede=@id", idS))
                    Assert.Equal(5, CInt(fa("tipoFattura")))
                    Assert.Equal(s("id_Clienti"), fa("id_Clienti"))
                    Assert.Equal(s("id_Veicoli"), fa("id_Veicoli"))
@@ -103,7 +103,7 @@ Public Class OfficinaMagazzinoTests
                        Assert.Equal(CDec(s(c)), CDec(fa(c)))
                    Next
                    Assert.Equal(61.4D, CDec(fa("totaleFattura")))
-                   Dim righe = Function(tabella As String, idPadre As Long) db.fnExeDT("select quantita__A, codice__A, articolo__A, um__A, prezzoU__A, sconto__A, esente__A from " & tabella & " where id_Padre=" & idPadre & " order by nRiga").
+                   Dim righe = Function(tabella As String, idPadre As Long) db.fnExeDT(clsClientFixture.fnCmd("select quantita__A, codice__A, articolo__A, um__A, prezzoU__A, sconto__A, esente__A from " & tabella & " where id_Padre=@id order by nRiga", idPadre)).
                                    Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray
                    Assert.Equal(2, righe("fatture_articoli", CLng(fa("id"))).Length)
                    Assert.Equal(righe("schede_articoli", idS), righe("fatture_articoli", CLng(fa("id"))))
@@ -131,7 +131,7 @@ Public Class OfficinaMagazzinoTests
                        Next
                    Next
                    Assert.True(frm.fnSalva().blnSalvato)
-                   Dim s = db.fnExeDR("select * from schede where id=" & frm.s.id)
+                   Dim s = db.fnExeDR(clsClientFixture.fnCmd("select * from schede where id=@id", frm.s.id))
                    frm.fnChiudiForm()
                    Assert.Equal({31.49D, 22.4D, 16D, 53.89D, 11.86D, 81.75D},
                                 {"totaleMateriale", "totaleManodopera", "totaleEsente", "totaleImponibile", "totaleImposta", "totaleFattura"}.Select(Function(c) CDec(s(c))).ToArray)

@@ -60,7 +60,9 @@ Public Class StampeWordTests
 
     ''' <summary>The text of the stored document of the live documenti row of this kind (exactly one).</summary>
     Private Shared Function fnDocumento(ByVal tipo As String, ByVal colonna As String, ByVal id As Long) As String
-        Dim dt = db.fnExeDT("select id_doc from documenti where cancel=0 and tipo='" & tipo & "' and " & colonna & "=" & id)
+        Dim cmd = clsClientFixture.fnCmd("select id_doc from documenti where cancel=0 and tipo=@tipo and " & colonna & "=@id", id)
+        cmd.Parameters.AddWithValue("@tipo", tipo)
+        Dim dt = db.fnExeDT(cmd)
         Assert.Equal(1, dt.Rows.Count)
         Return Text.Encoding.UTF8.GetString(doc.fnRetrieveDoc(CLng(dt.Rows(0)("id_doc"))).data)
     End Function
@@ -117,7 +119,7 @@ Public Class StampeWordTests
                                     lstPar, "fatture_articoli", New List(Of Dictionary(Of String, Object)) From {
                                         New Dictionary(Of String, Object) From {{"quantita__A", 2D}, {"codice__A", "F01"}, {"articolo__A", "filtro olio"}, {"um__A", "pz"}, {"prezzoU__A", 10D}, {"sconto__A", 15D}},
                                         New Dictionary(Of String, Object) From {{"quantita__A", 1D}, {"codice__A", "M01"}, {"articolo__A", "manodopera"}, {"um__A", "h"}, {"prezzoU__A", 33.33D}}})
-                   Dim numero = CInt(db.fnExeScalar("select numero from fatture where id=" & id))
+                   Dim numero = CInt(db.fnExeScalar(clsClientFixture.fnCmd("select numero from fatture where id=@id", id)))
 
                    frmVFatture.fnStampaFattura(id, 5, False, True)
                    Dim testo = fnDocumento("fattura", "id_Fatture", id)
@@ -137,7 +139,7 @@ Public Class StampeWordTests
                    ' again: the archived one is not opened (No), a new one covers it (Yes)
                    fnRispondi(New Queue(Of DialogResult)({DialogResult.No, DialogResult.Yes}), Sub() frmVFatture.fnStampaFattura(id, 5, False, True))
                    Assert.Contains("€ 17,00", fnDocumento("fattura", "id_Fatture", id))
-                   Assert.Equal(2, CInt(db.fnExeScalar("select count(*) from documenti where tipo='fattura' and id_Fatture=" & id)))
+                   Assert.Equal(2, CInt(db.fnExeScalar(clsClientFixture.fnCmd("select count(*) from documenti where tipo='fattura' and id_Fatture=@id", id))))
                End Sub)
     End Sub
 
@@ -169,11 +171,11 @@ Public Class StampeWordTests
                                     Nothing, "solleciti_fatture", New List(Of Dictionary(Of String, Object)) From {
                                         New Dictionary(Of String, Object) From {{"numero__F", 1}, {"data__F", #3/15/2036#}, {"tipo__F", "E"}, {"totaleImponibile__F", 50.33D},
                                                                                  {"totaleImposta__F", 11.07D}, {"totaleFattura__F", 61.4D}, {"pagamento__F", "bonifico"}, {"rimanente__F", 61.4D}}})
-                   Dim numero = CInt(db.fnExeScalar("select numero from solleciti where id=" & id))
+                   Dim numero = CInt(db.fnExeScalar(clsClientFixture.fnCmd("select numero from solleciti where id=@id", id)))
                    Using frm As New Form
                        frm.Show()
                        doc.fnPrintPublishViewWordDoc(frm, "sollecito.doc", New clsStampaSollecito(id), Nothing)
-                       Dim primo = CLng(db.fnExeScalar("select id_doc from documenti where cancel=0 and tipo='sollecito' and id_Solleciti=" & id))
+                       Dim primo = CLng(db.fnExeScalar(clsClientFixture.fnCmd("select id_doc from documenti where cancel=0 and tipo='sollecito' and id_Solleciti=@id", id)))
                        Dim testo = fnDocumento("sollecito", "id_Solleciti", id)
                        Assert.Contains("SOLLECITO DI PAGAMENTO N. " & numero & " DEL 02/05/2036", testo)
                        Assert.Contains("bonifico" & vbTab & "€ 61,40" & vbCrLf & "[/TABELLA]", testo)
@@ -184,7 +186,7 @@ Public Class StampeWordTests
                        txt.AppendText(vbCrLf & "Ultimo avviso.")
                        txt.Modified = True
                        fnRispondi(New Queue(Of DialogResult)({DialogResult.Yes}), Sub() fnChiudi(frm, w), "Word")
-                       clsClientFixture.fnAttendi(Function() CLng(db.fnExeScalar("select id_doc from documenti where cancel=0 and tipo='sollecito' and id_Solleciti=" & id)) <> primo)
+                       clsClientFixture.fnAttendi(Function() CLng(db.fnExeScalar(clsClientFixture.fnCmd("select id_doc from documenti where cancel=0 and tipo='sollecito' and id_Solleciti=@id", id))) <> primo)
                        Assert.Contains("Ultimo avviso.", fnDocumento("sollecito", "id_Solleciti", id))
                    End Using
                End Sub)
@@ -213,9 +215,9 @@ Public Class StampeWordTests
                        Assert.Contains("Totale: € 122,50", testo)
                        ' no report date on the deposit: its placeholder stays
                        Assert.Contains("Ordinanza del $ordinanzaData$", testo)
-                       Assert.Equal(Now.Date, CDate(db.fnExeScalar("select preventivoStampatoIl from depositi where id=" & id)))
+                       Assert.Equal(Now.Date, CDate(db.fnExeScalar(clsClientFixture.fnCmd("select preventivoStampatoIl from depositi where id=@id", id))))
 
-                       Dim idDoc = CLng(db.fnExeScalar("select id_doc from documenti where tipo='preventivoDeposito' and id_Depositi=" & id))
+                       Dim idDoc = CLng(db.fnExeScalar(clsClientFixture.fnCmd("select id_doc from documenti where tipo='preventivoDeposito' and id_Depositi=@id", id)))
                        doc.fnViewWordDoc(frm, idDoc)
                        Dim w = fnFinestraWord("PreventivoDeposito")
                        Assert.True(w.Controls.OfType(Of TextBox).Single.ReadOnly)

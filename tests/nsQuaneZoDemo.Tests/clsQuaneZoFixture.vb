@@ -12,7 +12,7 @@ Public Class clsQuaneZoFixture
         nsClient.frmModelloAvvio.fnImpostaUtente(nsClient.frmLogin.fnVerifica("admin", "admin"))
         ' As frmAvvio.fnLogin after the login, without its menus.
         Dim a As nsQuaneZoDemo.clsApp = nsClient.modAvvio.app
-        Dim drU As DataRow = nsClient.modAvvio.db.fnExeDR("select * from _users where id=" & a.user.id)
+        Dim drU As DataRow = nsClient.modAvvio.db.fnExeDR(clsClientFixture.fnCmd("select * from _users where id=@id", a.user.id))
         a.user.flgNoleggio = drU("flgNoleggio")
         a.user.flgNoNoleggio = drU("flgNoNoleggio")
         ' modAvvio is Friend in the program.

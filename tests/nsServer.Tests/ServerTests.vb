@@ -42,6 +42,13 @@ Public Class ServerTests
         Return s
     End Function
 
+    ''' <summary>The value of sql, its parameter @id being id.</summary>
+    Private Shared Function valore(sql As String, id As Long) As Object
+        Dim cmd As New SqlCommand(sql)
+        cmd.Parameters.AddWithValue("@id", id)
+        Return db.fnExeScalar(cmd)
+    End Function
+
     Private Shared Function errori(ris As clsSalvaRis) As String()
         Return ris.lstCampiErrori.Select(Function(e) e.colName).ToArray
     End Function
@@ -81,14 +88,14 @@ Public Class ServerTests
         s.record("totaleFattura") = 163.18D
         Dim ris = salva(s)
         Assert.Equal({"totaleImposta", "totaleFattura"}, errori(ris))
-        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from schede where id=" & s.id)))
+        Assert.Equal(0, CInt(valore("select count(*) from schede where id=@id", s.id)))
 
         s.record("totaleImposta") = 29.42D : s.record("totaleFattura") = 163.17D
         Assert.Equal(clsRemObjectB.enEsitoSalvataggio.salvato, salva(s).esitoSalvataggio)
         Dim salvate = s.lstTabelleMolti("schede_articoli").lstRecordF(False)
         Assert.Equal(2, salvate.Count)
         Assert.All(salvate, Sub(r) Assert.Equal(s.id, CLng(r("id_Padre"))))
-        Assert.Equal(133.75D, CDec(db.fnExeScalar("select sum(round(quantita__A*prezzoU__A*(100-sconto__A)/100,2)) from schede_articoli where id_Padre=" & s.id)))
+        Assert.Equal(133.75D, CDec(valore("select sum(round(quantita__A*prezzoU__A*(100-sconto__A)/100,2)) from schede_articoli where id_Padre=@id", s.id)))
     End Sub
 
     <Fact> Public Sub codice_articolo_e_targa_doppi_rifiutati()
@@ -120,12 +127,12 @@ Public Class ServerTests
 
         ' closing without the return km is refused and leaves the vehicle as it was
         Assert.Equal({"kmRientro"}, errori(salva(c, par("chiusura", True))))
-        Assert.Equal(1000, CInt(db.fnExeScalar("select km from veicoliNoleggio where id=" & v.id)))
-        Assert.False(db.fnExeScalar("select chiuso from contratti where id=" & c.id))
+        Assert.Equal(1000, CInt(valore("select km from veicoliNoleggio where id=@id", v.id)))
+        Assert.False(valore("select chiuso from contratti where id=@id", c.id))
 
         c.record("kmRientro") = 1500
         Assert.Equal(clsRemObjectB.enEsitoSalvataggio.salvato, salva(c, par("chiusura", True)).esitoSalvataggio)
-        Assert.Equal(1500, CInt(db.fnExeScalar("select km from veicoliNoleggio where id=" & v.id)))
+        Assert.Equal(1500, CInt(valore("select km from veicoliNoleggio where id=@id", v.id)))
         Assert.True(c.record("chiuso"))
         Assert.Equal(1L, c.record("id_Users__Closed"))
     End Sub
@@ -136,7 +143,7 @@ Public Class ServerTests
         Dim ris = salva(s)
         Assert.Equal({"collaudo"}, errori(ris))
         Assert.Contains("id_Veicoli", ris.info.lstCampiObbligatori)
-        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from schede where id=" & s.id)))
+        Assert.Equal(0, CInt(valore("select count(*) from schede where id=@id", s.id)))
     End Sub
 
     <Fact> Public Sub eliminazione_toglie_righe_e_documenti_annullati()
@@ -144,13 +151,18 @@ Public Class ServerTests
         s.lstTabelleMolti("schede_articoli").newRow(Nothing)("um__A") = "pz"
         salva(s)
         Dim id = s.id
-        db.fnExeNonQuery("insert into documenti (id, cancel, id_Schede) values (" & RO.fnNewId & ", 1, " & id & ")")
-        db.fnExeNonQuery("insert into documenti (id, cancel, id_Schede) values (" & RO.fnNewId & ", 0, " & id & ")")
+        For Each cancel In {1, 0}
+            Dim cmd As New SqlCommand("insert into documenti (id, cancel, id_Schede) values (@nuovo, @cancel, @id)")
+            cmd.Parameters.AddWithValue("@nuovo", RO.fnNewId)
+            cmd.Parameters.AddWithValue("@cancel", cancel)
+            cmd.Parameters.AddWithValue("@id", id)
+            db.fnExeNonQuery(cmd)
+        Next
         Assert.True(RO.fnDeleteRecord("schede", id).eliminato)
-        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from schede where id=" & id)))
-        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from schede_articoli where id_Padre=" & id)))
-        Assert.Equal(0, CInt(db.fnExeScalar("select count(*) from documenti where cancel=1 and id_Schede=" & id)))
-        Assert.Equal(1, CInt(db.fnExeScalar("select count(*) from documenti where cancel=0 and id_Schede=" & id)))
+        Assert.Equal(0, CInt(valore("select count(*) from schede where id=@id", id)))
+        Assert.Equal(0, CInt(valore("select count(*) from schede_articoli where id_Padre=@id", id)))
+        Assert.Equal(0, CInt(valore("select count(*) from documenti where cancel=1 and id_Schede=@id", id)))
+        Assert.Equal(1, CInt(valore("select count(*) from documenti where cancel=0 and id_Schede=@id", id)))
     End Sub
 
     <Fact> Public Sub copia_e_documento()
