@@ -26,10 +26,6 @@ Public Class frmVSchede
         dgv.fnRefresh()
     End Sub
 
-    Protected Overrides Sub fnMnuEliminaClick()
-        MyBase.fnMnuEliminaClick()
-    End Sub
-
     Protected Overrides Sub fnDataSync(ByVal id As Long)
         l.schede.fnClear()
         MyBase.fnDataSync(id)

@@ -1,3 +1,0 @@
-''' <summary>Extensions of the server's rules; the rule classes import it.</summary>
-Public Module Estensioni
-End Module
