@@ -147,7 +147,10 @@ Public Class frmModelloVista
         app.frm.fnApriFormMod_Duplica(ndNomeTabella, id, frmModType, lstPar, dgv.ndDataSource, Me)
     End Sub
 
-    ''' <summary>Deletes the selected record through the server; its rules may refuse.</summary>
+    ''' <summary>
+    ''' Deletes the selected record through the server, which answers eliminato once the record is
+    ''' gone; a refusal of its rules or of the database comes as an exception.
+    ''' </summary>
     Protected Overridable Sub fnMnuEliminaClick()
         Dim id As Long = dgv.getSelectedId
         If id <= 0 Then

@@ -611,7 +611,7 @@ Public Class clsGriglia
             Dim lstFormatApp As Boolean = True
             For Each iForm As iFormat In ndFormatGest.lstFormat(typeCol)
                 ' A single separator goes before the first format with an id above 1000000,
-                ' splitting the two id ranges. This relies on ndFormatGest.item returning them
+                ' splitting the two id ranges. This relies on ndFormatGest.lstFormat returning them
                 ' in that order.
                 If iForm.id > 1000000 AndAlso lstFormatApp Then
                     lstFormatApp = False

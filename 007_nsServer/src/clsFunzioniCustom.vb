@@ -24,7 +24,7 @@ Public Class clsFunzioniCustom
     Public Class clsListaCampiErrori
         Inherits List(Of ns.nsDB.clsCampoErrore)
 
-        ''' <summary>An error of field colName of the record id; the rules always pass bloccante False.</summary>
+        ''' <summary>An error of field colName of the record id; bloccante is not kept, since any error refuses the save.</summary>
         Public Overloads Sub Add(id As Long, colName As String, descr As String, Optional bloccante As Boolean = True)
             MyBase.Add(New ns.nsDB.clsCampoErrore With {.id = id, .colName = colName, .descr = descr})
         End Sub

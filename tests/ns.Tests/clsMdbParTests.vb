@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Mono.Data.Sqlite
 
-' clsMdbPar on a Settings.mdb through the Jet stand-in (app.config maps System.Data.OleDb to it).
+' clsMdbPar on a Settings.mdb through the Jet stand-in (app.config registers it as JetStandIn and names it in mdbProvider).
 Public Class clsMdbParTests
     ' The file as the program ships it: the stand-in keeps it as SQLite, with the settings table.
     Private Shared Function fnSettingsMdb() As String
