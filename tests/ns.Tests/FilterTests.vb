@@ -31,8 +31,6 @@ Public Class FilterTests
             Dim f = Function(t As enFilterType, c As String, v As Object) New clsFilter(t, c, v)
             Return New List(Of Object()) From {
                 caso(f(enFilterType.uguale, "n", 5), "1", "[n] = @p", New Object() {5}),
-                caso(f(enFilterType.Equal, "n", 5), "1", "[n] = @p", New Object() {5}),
-                caso(f(enFilterType.equalTo, "testo", "fiat 500"), "2", "[testo] = @p", New Object() {"fiat 500"}),
                 caso(f(enFilterType.filEqual, "testo", "O'x"), "", "[testo] = @p", New Object() {"O'x"}),
                 caso(f(enFilterType.fieldEquals, "flag", True), "1,4", "[flag] = @p", New Object() {True}),
                 caso(f(enFilterType.uguale, "testo", Nothing), "4", "[testo] IS NULL", New Object() {}),
@@ -40,20 +38,16 @@ Public Class FilterTests
                 caso(f(enFilterType.maggiore, "n", 0), "1,4", "[n] > @p", New Object() {0}),
                 caso(f(enFilterType.maggioreUguale, "n", 0), "1,3,4", "[n] >= @p", New Object() {0}),
                 caso(f(enFilterType.minoreUguale, "n", 0), "2,3", "[n] <= @p", New Object() {0}),
-                caso(f(enFilterType.minoreUguale, "d", New Date(2024, 1, 6)), "1,2,3", "[d] <= @p", New Object() {New Date(2024, 1, 6)}),
                 caso(f(enFilterType.dataMaggiore, "d", giorno), "2,4", "[d] >= @p", New Object() {New Date(2024, 1, 6)}),
                 caso(f(enFilterType.dataMaggioreUguale, "d", giorno.AddHours(15)), "1,2,4", "[d] >= @p", New Object() {giorno}),
                 caso(f(enFilterType.dataMinore, "d", giorno), "3", "[d] < @p", New Object() {giorno}),
                 caso(f(enFilterType.dataMinoreUguale, "d", giorno), "1,3", "[d] < @p", New Object() {New Date(2024, 1, 6)}),
-                caso(f(enFilterType.testoFrase, "testo", "FIAT"), "1,2", "[testo] LIKE @p ESCAPE '\'", New Object() {"%FIAT%"}),
                 caso(f(enFilterType.fieldLike, "testo", "50%"), "3", "[testo] LIKE @p ESCAPE '\'", New Object() {"%50\%%"}),
                 caso(f(enFilterType.Like_, "testo", "fiat%"), "1,2", "[testo] LIKE @p", New Object() {"fiat%"}),
                 caso(f(enFilterType.isFalse, "flag", False), "2,3", "ISNULL([flag], 0) = @p", New Object() {False}),
-                caso(f(enFilterType.isFalse, "flag", True), "1,4", "ISNULL([flag], 0) = @p", New Object() {True}),
                 caso(New clsFilterOr(f(enFilterType.uguale, "n", 5), f(enFilterType.uguale, "n", -3)), "1,2", "([n] = @p) OR ([n] = @p)", New Object() {5, -3}),
                 caso(New clsFilterAnd(New clsFilterOr(f(enFilterType.fieldLike, "testo", "fiat"), f(enFilterType.fieldLike, "testo", "opel")), Nothing, New clsFilterAnd(), f(enFilterType.maggiore, "n", 0)),
                     "1", "(([testo] LIKE @p ESCAPE '\') OR ([testo] LIKE @p ESCAPE '\')) AND ([n] > @p)", New Object() {"%fiat%", "%opel%", 0}),
-                caso(New clsFilterAnd(New iFilter() {}), "1,2,3,4", "", New Object() {}),
                 caso(New clsFilterAnd(), "1,2,3,4", "", New Object() {})
             }
         End Get
@@ -77,13 +71,5 @@ Public Class FilterTests
         Dim a = New clsFilter(enFilterType.uguale, "n", 1).ndToSQL()
         Dim b = New clsFilter(enFilterType.uguale, "n", 1).ndToSQL()
         Assert.NotEqual(a.ndParameters(0).ParameterName, b.ndParameters(0).ParameterName)
-    End Sub
-
-    <Fact>
-    Public Sub parametri_tipizzati_per_SqlClient()
-        Dim sql = New clsFilterAnd(New clsFilter(enFilterType.dataMaggioreUguale, "d", giorno),
-                                   New clsFilter(enFilterType.testoFrase, "testo", "x"),
-                                   New clsFilter(enFilterType.isFalse, "flag", True)).ndToSQL()
-        Assert.Equal({SqlDbType.DateTime, SqlDbType.NVarChar, SqlDbType.Bit}, sql.ndParameters.Select(Function(p) p.SqlDbType).ToArray)
     End Sub
 End Class

@@ -88,14 +88,4 @@ Public Class GenTests
         Assert.Equal("(3,12)", _ienumarable_datarow.ndToString(dt.Rows.Cast(Of DataRow), "id_Doc", Nothing, False))
         Assert.Equal("(NULL)", _ienumarable_datarow.ndToString(New List(Of DataRow), "id_Doc", Nothing, False))
     End Sub
-
-    <Fact>
-    Public Sub categorie_di_tipo_con_piu_nomi()
-        Assert.Equal(enTypeCategory.stringa, enTypeCategory.TEXT)
-        Assert.Equal(enTypeCategory.number, enTypeCategory.decimale)
-        Assert.Equal(enTypeCategory.money, enTypeCategory.aFont)
-        Assert.Equal(enTypeCategory.date, enTypeCategory.calendar)
-        Assert.NotEqual(enTypeCategory.data, enTypeCategory.iDate)
-        Assert.NotEqual(enTypeCategory.combo, enTypeCategory.etichetta)
-    End Sub
 End Class

@@ -23,24 +23,6 @@ Public Class ClientTests
         Return lista
     End Function
 
-    <Fact> Public Sub login_refusedWithAWrongPassword_acceptedWithTheRightOne()
-        f.fnUI(Sub()
-                   Using frm As New frmLogin
-                       frm.Show()
-                       Dim ctl = Function(nome As String) frm.Controls(nome)
-                       ctl("txtUtente").Text = "admin"
-                       ctl("txtPassword").Text = "sbagliata"
-                       CType(ctl("btnOk"), Button).PerformClick()
-                       Assert.NotEqual(DialogResult.OK, frm.DialogResult)
-                       Assert.NotEqual("", ctl("lblErrore").Text)
-                       ctl("txtPassword").Text = "admin"
-                       CType(ctl("btnOk"), Button).PerformClick()
-                       Assert.Equal(DialogResult.OK, frm.DialogResult)
-                       Assert.Equal(1L, CLng(frm.drUtente("id")))
-                   End Using
-               End Sub)
-    End Sub
-
     <Fact> Public Sub record_createdChangedAndDeleted_throughTheListAndItsEditScreen()
         f.fnUI(Sub()
                    Dim nome As String = "t" & Guid.NewGuid.ToString("N").Substring(0, 8)

@@ -40,6 +40,9 @@ Public Class UpdaterTests
         scrivi(Path.Combine(server, "sub", "b.txt"), "b", dataServer)
         scrivi(Path.Combine(server, "app.exe"), "non copiare", dataServer)
         scrivi(Path.Combine(client, "a.txt"), "vecchio", dataServer.AddDays(-1))
+        ' a file of the same date on both sides is left as it is
+        scrivi(Path.Combine(server, "uguale.txt"), "server", dataServer)
+        scrivi(Path.Combine(client, "uguale.txt"), "locale", dataServer)
         File.Copy(GetType(clsFileSync).Assembly.Location, Path.Combine(client, "app.exe"))
         ' the application that the updater starts: a script that notes its argument
         Dim marker = Path.Combine(client, "avviato.txt")
@@ -58,19 +61,9 @@ Public Class UpdaterTests
         Assert.Equal("nuovo", File.ReadAllText(Path.Combine(client, "a.txt")))
         Assert.Equal(dataServer, File.GetLastWriteTime(Path.Combine(client, "a.txt")))
         Assert.Equal("b", File.ReadAllText(Path.Combine(client, "sub", "b.txt")))
+        Assert.Equal("locale", File.ReadAllText(Path.Combine(client, "uguale.txt")))
         Assert.NotEqual("non copiare", File.ReadAllText(Path.Combine(client, "app.exe")))
         Assert.Equal("23", File.ReadAllText(marker).Trim)
-    End Sub
-
-    <Fact> Public Sub listaFileModificati_segue_date_nomi_e_salta_il_programma_di_aggiornamento()
-        Dim d1 As New Date(2024, 1, 1), d2 As New Date(2024, 1, 2)
-        Dim fs As New clsFileSync(tempDir()) With {.listaFileOrigine = New List(Of clsFileInfo) From {
-            New clsFileInfo("uguale.dll", d1), New clsFileInfo("Diverso.dll", d2), New clsFileInfo("nuovo.dll", d1),
-            New clsFileInfo("APP.exe", d2), New clsFileInfo("sub\x.txt", d1)}}
-        Dim locali As New List(Of clsFileInfo) From {
-            New clsFileInfo("UGUALE.dll", d1), New clsFileInfo("diverso.dll", d1), New clsFileInfo("app.exe", d1),
-            New clsFileInfo("sub\x.txt", d1), New clsFileInfo("soloLocale.txt", d2)}
-        Assert.Equal({"Diverso.dll", "nuovo.dll"}, fs.fnListaFileModificati("app.exe", locali))
     End Sub
 
     <Fact> Public Sub riceviFile_rifiuta_un_percorso_fuori_dalla_cartella()

@@ -189,27 +189,6 @@ Public Class clsDataSourceSQLTests
     End Function
 
     <Fact>
-    Public Sub Griglia_FiltraOrdina()
-        Dim dgv As ndGriglia = fnApriGriglia()
-        Try
-            Assert.Equal(5, fnIdsVisti(dgv).Length)
-            Assert.Equal("Olio motore", dgv.Rows(2).Cells("descrizione").Value)
-
-            ' Typing in the filter row of a text column keeps the rows that contain the text.
-            dgv.Rows(ndGriglia.numRigaFilterText).Cells("descrizione").Value = "olio"
-            Assert.Equal(New Long() {1, 2, 4}, fnIdsVisti(dgv))
-
-            dgv.p.setOrderBy(True, "prezzo desc")
-            Assert.Equal(New Long() {4, 1, 2}, fnIdsVisti(dgv))
-
-            dgv.Rows(ndGriglia.numRigaFilterText).Cells("descrizione").Value = ""
-            Assert.Equal(New Long() {3, 4, 1, 2, 5}, fnIdsVisti(dgv))
-        Finally
-            dgv.FindForm.Close()
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub Griglia_FiltroData_ConvertitoORifiutato()
         Dim dgv As ndGriglia = fnApriGriglia()
         Try

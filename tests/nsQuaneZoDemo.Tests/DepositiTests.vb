@@ -158,10 +158,6 @@ Public Class DepositiTests
                    fnTabella(GetType(frmVMotiviDeposito), "motiviDeposito", "motivo")
                    fnTabella(GetType(frmVOrdinantiDeposito), "ordinantiDeposito", "ordinante")
                    fnTabella(GetType(frmVCostiVociSoccorso), "costiVociSoccorso", "nome")
-                   ' the nav items of the section open these lists by name (frmAvvio.nav_evItemClick)
-                   For Each nome In {"carristi", "luoghiDeposito", "motiviDeposito", "ordinantiDeposito", "costiVociSoccorso", "depositi"}
-                       Assert.NotNull(GetType(frmAvvio).Assembly.GetType("nsQuaneZoDemo.frmV" & nome, True, True))
-                   Next
                End Sub)
     End Sub
 

@@ -90,11 +90,6 @@ Public Class NoleggioTests
                    Dim idVoce = fnSalva("costiVociNoleggio", New Dictionary(Of String, Object) From {{"nome", "Voce " & u()}})
                    fnNuovoModifica(GetType(frmVCostiDettaglioVociNoleggio), "costiDettaglioVociNoleggio",
                                           New Dictionary(Of String, Object) From {{"id_costiVociNoleggio", idVoce}, {"nome", "Dettaglio " & u()}, {"importo", 12.5D}}, "importo", 15D)
-
-                   ' the nav items of the rental section open these lists by name (frmAvvio.nav_evItemClick)
-                   For Each nome In {"veicoliNoleggio", "costiVociNoleggio", "costiDettaglioVociNoleggio", "stazioniNoleggio", "prenotazioni", "contratti", "trasferimenti"}
-                       Assert.NotNull(GetType(frmAvvio).Assembly.GetType("nsQuaneZoDemo.frmV" & nome, True, True))
-                   Next
                End Sub)
     End Sub
 

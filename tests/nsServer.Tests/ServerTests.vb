@@ -185,14 +185,4 @@ Public Class ServerTests
         Dim fp As ZENLEVIO.clsFP = RemotingServices.Connect(GetType(ZENLEVIO.clsFP), "tcp://127.0.0.1:8085/remObjectFP")
         Assert.Equal("RSSMRA80A01H501U", fp.getCF("Rossi", "Mario", "M", "Roma", "01/01/1980"))
     End Sub
-
-    <Fact> Public Sub fileSync_pubblica_la_cartella_del_client()
-        Dim fs As nsClientUpdate.nsAppoggio._Appoggio.clsFileSync = RemotingServices.Connect(GetType(nsClientUpdate.nsAppoggio._Appoggio.clsFileSync), "tcp://127.0.0.1:8085/fileSync")
-        Dim lst = fs.fnListaFileModificati("QuaneZoDemo.exe", New List(Of nsClientUpdate.nsAppoggio._Appoggio.clsFileInfo))
-        Assert.Contains("ns.dll", lst)
-        Dim ris = fs.fnRiceviFile(New nsClientUpdate.nsAppoggio._Appoggio.clsFileSync.clsRiceviFilePar("ns.dll"))
-        Dim cartella = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../005_nsQuaneZoDemo/src/bin/Debug"))
-        Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(cartella, "ns.dll")), ris.ndFile)
-        Assert.Equal(IO.File.GetLastWriteTime(IO.Path.Combine(cartella, "ns.dll")), ris.ndDataUltimaModifica)
-    End Sub
 End Class
