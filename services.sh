@@ -1,6 +1,9 @@
 # Sourced by test.sh and start.sh: starts in the background the SQL Server stand-in on 127.0.0.1:14330 over
 # the SQLite file $db (made from the schema when missing), the tax-code web service stand-in on 8732 and the
 # server nsServer.exe with its shipped configuration (port 8085); logs beside $db, processes in $pids, ended on exit.
+# Everything started from here on (services, client, tests) runs in the Italian culture (Mono follows LANG).
+unset LC_ALL
+export LANG=it_IT.UTF-8
 [ -f "$db" ] || mono stubs/sqlserver/bin/Debug/sqlserver.exe --script 007_nsServer/src/db/schema.sql "$db" || return 1
 log=$(dirname "$db")
 mono stubs/sqlserver/bin/Debug/sqlserver.exe 14330 "$db" > "$log/sqlserver.log" 2>&1 &
