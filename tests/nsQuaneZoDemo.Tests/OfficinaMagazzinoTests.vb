@@ -148,7 +148,7 @@ Public Class OfficinaMagazzinoTests
                    Dim g = fnCtl(Of ndGrigliaMolti)(frm, "schede_articoli")
                    g.ndDati.newRow(frm.s.datiInfo.lstDefault)
                    g.fnResync()
-                   For Each c In {New With {.col = "quantita__A", .testo = "12.5", .valore = CObj(12.5D)}, New With {.col = "um__A", .testo = "pz", .valore = CObj("pz")}}
+                   For Each c In {New With {.col = "quantita__A", .testo = "12,5", .valore = CObj(12.5D)}, New With {.col = "um__A", .testo = "pz", .valore = CObj("pz")}}
                        g.CurrentCell = g.Rows(0).Cells(c.col)
                        Assert.True(g.BeginEdit(True))
                        Assert.Same(g.CurrentCell.EditType, g.EditingControl.GetType)
