@@ -315,9 +315,10 @@ Public Class ndTextBox
     Private Sub ndTextBox_VisibleChanged(sender As Object, e As System.EventArgs) Handles Me.VisibleChanged
         If Visible Then
             ' Copies the font to txt and then takes its new height, since the font changes that
-            ' height.
+            ' height; a multi-line txt fills the control instead (Mono's handle creation sets it back
+            ' to the height it was given first).
             txt.Font = Font
-            Height = txt.Height
+            If ndMultiLine Then txt.Height = Height Else Height = txt.Height
         End If
     End Sub
 
