@@ -20,6 +20,19 @@ Public Class ndCheckBoxFilter
         RaiseEvent evFilterChanged(Me, New System.EventArgs)
     End Sub
 
+    ''' <summary>
+    ''' Setting Checked goes through CheckState, so that CheckStateChanged fires as it does on .NET
+    ''' (Mono's CheckBox raises only CheckedChanged there).
+    ''' </summary>
+    Public Shadows Property Checked() As Boolean
+        Get
+            Return MyBase.Checked
+        End Get
+        Set(ByVal value As Boolean)
+            CheckState = If(value, CheckState.Checked, CheckState.Unchecked)
+        End Set
+    End Property
+
     Private _Custom As Boolean
     Public Property ndCustom() As Boolean Implements iCtlFilter.ndCustom
         Get
