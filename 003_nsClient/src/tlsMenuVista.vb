@@ -18,6 +18,9 @@ Public Class tlsMenuVista
 
     Public Sub New()
         MyBase.New()
+        ' Documents belong to the tables with a column in documenti: a form whose table has them
+        ' shows the button in its designer.
+        btnDocumenti.Visible = False
     End Sub
 
     Friend Shared Function fnButton(ByVal testo As String, ByVal immagine As Image) As ToolStripButton

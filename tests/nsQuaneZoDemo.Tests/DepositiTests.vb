@@ -258,6 +258,34 @@ Public Class DepositiTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Documenti is not on the customers' list, whose table has no documents; on the storages' list
+    ''' it opens the selected storage's documents, which list a file attached there.
+    ''' </summary>
+    <Fact> Public Sub documenti_soloSulleListeConDocumenti_alDepositoUnAllegato()
+        f.fnUI(Sub()
+                   Dim clienti = app.frm.fnApriFormVista(Nothing, GetType(frmVClienti), Nothing, Nothing)
+                   Assert.False(CType(clienti.Controls("mnu"), nsClient.tlsMenuVista).btnDocumenti.Available)
+                   clienti.Close()
+                   Dim id = fnSalva("depositi", New Dictionary(Of String, Object) From {{"inizioDepositoDataOra", Today.AddHours(8)}, {"targa", "DC" & u()}})
+                   Dim lista = fnLista(GetType(frmVDepositi), sqlDepositi)
+                   Dim mnu = CType(lista.Controls("mnu"), nsClient.tlsMenuVista)
+                   Assert.True(mnu.btnDocumenti.Available)
+                   fnSeleziona(lista, id)
+                   mnu.btnDocumenti.PerformClick()
+                   Dim docs = fnAperto(Of frmVDocumenti)()
+                   Dim file = IO.Path.Combine(IO.Path.GetTempPath, "verbale" & u() & ".txt")
+                   IO.File.WriteAllText(file, "verbale")
+                   docs.fnAllega(file, Nothing)
+                   Dim dgv = docs.Controls.Find("dgvControl", True).OfType(Of ndGriglia).Single.p
+                   dgv.fnRefresh()
+                   clsClientFixture.fnAttendi(Function() dgv.ndDataSource.getNumRows = 1)
+                   Assert.Equal(1, CInt(fnValore("select count(*) from documenti where cancel=0 and id_Depositi=" & id)))
+                   docs.Close()
+                   lista.Close()
+               End Sub)
+    End Sub
+
     ''' <summary>A transport from the list's Nuovo, saved with trasporto set, opened again in its own form by Modifica, then deleted.</summary>
     <Fact> Public Sub trasporto_salvato_riapertoNelSuoForm_eliminato()
         f.fnUI(Sub()
