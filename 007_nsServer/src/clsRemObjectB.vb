@@ -72,6 +72,13 @@ Public Class clsRemObjectB
         Dim ris As New clsInfoTabellaRis
         Dim op As iOpCustomTab = fnGetOpCustom(dati.nomeTabella)
         If op IsNot Nothing Then op.infoTabella(par, ris, dati)
+        ' A table without rules (_list) takes as defaults the caller's parameters that name its
+        ' columns: frmVList hands on the nameList of the list it shows.
+        If op Is Nothing Then
+            For Each kv In lstPar
+                If dati.getColumnsInfo.ContainsKey(kv.Key) Then ris.lstDefault(kv.Key) = kv.Value
+            Next
+        End If
         fnAggiungiDefaultDb(ris, dati.nomeTabella)
         For Each figlia As String In dati.lstTabelleMolti.Keys
             Dim risMolti As New clsInfoTabellaRis

@@ -165,6 +165,23 @@ Public Class OfficinaMagazzinoTests
                End Sub)
     End Sub
 
+    ''' <summary>Tabelle > Marche: a brand saved from the list's Nuovo is one of the marche, shown in that list.</summary>
+    <Fact> Public Sub marche_nuovaDallaLista_nellaLista()
+        f.fnUI(Sub()
+                   Dim lista As nsClient.frmModelloVista = app.frm.fnApriFormVista(Nothing, GetType(frmVList), "marche", Nothing, False)
+                   clsClientFixture.fnAttendi(Function() fnCtl(Of ndGriglia)(lista, "dgvControl").p IsNot Nothing)
+                   fnCtl(Of nsClient.tlsMenuVista)(lista, "mnu").btnNuovo.PerformClick()
+                   Dim frm = Application.OpenForms.OfType(Of frmMList).Single
+                   Dim marca = "Marca " & fnCodice()
+                   fnCtl(Of ndTextBox)(frm, "value").setDataValue(marca)
+                   Assert.True(frm.fnSalva().blnSalvato)
+                   frm.fnChiudiForm()
+                   Assert.Equal("marche", db.fnExeScalar("select nameList from _list where id=" & frm.s.id))
+                   clsClientFixture.fnAttendi(Function() fnColonna(lista, "value").Contains(marca))
+                   lista.Close()
+               End Sub)
+    End Sub
+
     <Fact> Public Sub magazzino_caricoMenoScheda()
         f.fnUI(Sub()
                    Dim codice = fnCodice()
