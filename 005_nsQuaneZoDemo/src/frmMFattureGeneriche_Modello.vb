@@ -69,9 +69,9 @@ Public Class frmMFattureGeneriche_Modello
     Private Sub tipoFattura_evDataValueChanged(sender As Object, e As System.EventArgs) Handles tipoFattura.evDataValueChanged
         ' When the value is null or empty, the label keeps the previous letter.
         If Not IsDBNull(tipoFattura.ndDataValue) AndAlso Not tipoFattura.getErr.tipo = enTipoErrore.Vuoto Then
-            ' The series number becomes a letter from A, using its absolute value: 0 gives "/ A",
-            ' 1 or -1 gives "/ B".
-            lblTipoFattura.Text = "/ " & Chr(65 + Math.Abs(dati.record("tipoFattura")))
+            ' The series number becomes a letter from A, using its absolute value: 1 or -1 gives
+            ' "/ A", 2 gives "/ B".
+            lblTipoFattura.Text = "/ " & Chr(65 + Math.Abs(dati.record("tipoFattura")) - 1)
         End If
 
     End Sub
