@@ -277,7 +277,7 @@ Public Class DepositiTests
                    Dim dgv = docs.Controls.Find("dgvControl", True).OfType(Of ndGriglia).Single.p
                    dgv.fnRefresh()
                    clsClientFixture.fnAttendi(Function() dgv.ndDataSource.getNumRows = 1)
-                   Assert.Equal(1, CInt(fnValore("select count(*) from documenti where cancel=0 and id_Depositi=" & id)))
+                   Assert.Equal(1, CInt(fnValore("select count(*) from documenti where cancel=0 and id_Depositi=@id", id)))
                    docs.Close()
                    lista.Close()
                End Sub)

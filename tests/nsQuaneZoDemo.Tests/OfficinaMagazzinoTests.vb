@@ -199,7 +199,7 @@ Public Class OfficinaMagazzinoTests
                    fnCtl(Of ndTextBox)(frm, "value").setDataValue(marca)
                    Assert.True(frm.fnSalva().blnSalvato)
                    frm.fnChiudiForm()
-                   Assert.Equal("marche", db.fnExeScalar("select nameList from _list where id=" & frm.s.id))
+                   Assert.Equal("marche", db.fnExeScalar(clsClientFixture.fnCmd("select nameList from _list where id=@id", frm.s.id)))
                    clsClientFixture.fnAttendi(Function() fnColonna(lista, "value").Contains(marca))
                    lista.Close()
                End Sub)
