@@ -436,8 +436,9 @@ Public Overloads Property ColumnHeadersBorderStyle() As DataGridViewHeaderBorder
             ' setNumRows clears the rows and the current cell with them, so the row and column of
             ' the current cell are saved here and restored afterwards.
             Dim idxRow As Integer = Me.CurrentCell.RowIndex
-            Me.setNumRows(Me.Rows.Count + 1)
-            Me.CurrentCell = Me.Rows(idxRow).Cells(Me.CurrentCell.ColumnIndex)
+            Dim idxCol As Integer = Me.CurrentCell.ColumnIndex
+            Me.setNumRows(Me.Rows.Count)
+            Me.CurrentCell = Me.Rows(idxRow).Cells(idxCol)
         End If
         Return rNew
     End Function
@@ -933,22 +934,23 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
     End Sub
 
     Protected Overrides Sub OnUserAddedRow(ByVal e As System.Windows.Forms.DataGridViewRowEventArgs)
-        Dim row As DataRow
         ' The grid has already added the visual row itself, so the data row is created without
         ' resizing the grid. Mono raises this as soon as the new row becomes current, adding no row
-        ' (the row is still the new one), and its base would add another: there the grid gets the
-        ' data row's here, and the current cell stays on it.
-        Dim idxRow As Integer = e.Row.Index
-        Dim senzaRiga As Boolean = idxRow = Me.NewRowIndex
-        row = fnNewRow(False)
-        If senzaRiga Then
-            Dim idxCol As Integer = Me.CurrentCell.ColumnIndex
-            Me.setNumRows(Me.Rows.Count)
-            Me.CurrentCell = Me.Rows(idxRow).Cells(idxCol)
-        End If
+        ' (the row is still the new one), and its base would add another: there the data row is
+        ' made once an edit of the row begins (OnCellBeginEdit), as Windows makes it once the user
+        ' types in the row, so a new row entered and left untouched makes none.
+        _nuovaSenzaRiga = e.Row.Index = Me.NewRowIndex
+        If _nuovaSenzaRiga Then Return
+        fnRigaAggiunta(False)
+        MyBase.OnUserAddedRow(e)
+    End Sub
+    Private _nuovaSenzaRiga As Boolean
+
+    ''' <summary>The data row of a row the user added; with blnResize the grid gets it, and the current cell stays on it.</summary>
+    Private Sub fnRigaAggiunta(ByVal blnResize As Boolean)
+        Dim row As DataRow = fnNewRow(blnResize)
         RaiseEvent evUserAddedRow(New clsUserAddedRowEventArgs(row, Me))
         RaiseEvent evRowEnter(New clsRowEnterEventArgs(Me.CurrentRow.Index, False, Me))
-        If Not senzaRiga Then MyBase.OnUserAddedRow(e)
     End Sub
 
     ''' <summary>
@@ -1006,6 +1008,14 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
             rowIndex = -1
         End If
         e.Cancel = Not p.isEditable(rowIndex, colName, descr)
+        If Not e.Cancel AndAlso rowIndex = -1 AndAlso _nuovaSenzaRiga Then
+            ' Mono's new row, edited: this edit gives way to one on the data row made here
+            _nuovaSenzaRiga = False
+            fnRigaAggiunta(True)
+            e.Cancel = True
+            Me.BeginEdit(True)
+            Return
+        End If
         MyBase.OnCellBeginEdit(e)
     End Sub
     Private _rowIndexFromMouseDown As Integer

@@ -165,10 +165,13 @@ Public Class ndTextCell
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
         ' Mono's base puts a text box of its own in the grid in place of this cell's editing control
-        ' (disposing it); there the grid itself gives the control its value and style.
+        ' (disposing it); there the grid itself gives the control its style, and its value is given here
+        ' (the grid sets the control's grid, which its text change needs, only after this).
         If Type.GetType("Mono.Runtime") Is Nothing Then MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
         Dim column As ndTextColumn = CType(Me.DataGridView.Columns(ColumnIndex), ndTextColumn)
         Dim editControl As ndTextEditingControl = CType(Me.DataGridView.EditingControl, ndTextEditingControl)
+        editControl.EditingControlDataGridView = Me.DataGridView
+        editControl.Text = CStr(initialFormattedValue)
         ' Passes the column's shared AutoComplete collection, which GetFormattedValue builds
         ' lazily.
         editControl.fnInitialize(column._list, column._listColValueName, column._listAutoComplete, column._valueInList)

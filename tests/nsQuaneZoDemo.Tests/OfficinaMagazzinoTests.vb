@@ -7,7 +7,7 @@ Imports nsQuaneZoDemo
 ''' The workshop and stock screens against the server: a job sheet invoiced through
 ''' frmMFattureOfficinaNormali.fnCreaFattura, frmMSchede's row totals against the server's check,
 ''' the filter and order of the articoli list (frmVArticoli) and the stock of frmVMagazzino after a
-''' load and a job sheet.
+''' load and a job sheet's invoice.
 ''' </summary>
 <Collection("quanezo")>
 Public Class OfficinaMagazzinoTests
@@ -146,12 +146,19 @@ Public Class OfficinaMagazzinoTests
         f.fnUI(Sub()
                    Dim frm = CType(app.frm.fnApriFormMod_Nuovo("schede", GetType(frmMSchede), Nothing, Nothing, Nothing), frmMSchede)
                    Dim g = fnCtl(Of ndGrigliaMolti)(frm, "schede_articoli")
-                   g.ndDati.newRow(frm.s.datiInfo.lstDefault)
-                   g.fnResync()
-                   For Each c In {New With {.col = "quantita__A", .testo = "12.5", .valore = CObj(12.5D)}, New With {.col = "um__A", .testo = "pz", .valore = CObj("pz")}}
+                   ' the new row entered and left untouched makes no row; its first edit makes one
+                   g.CurrentCell = g.Rows(g.NewRowIndex).Cells("quantita__A")
+                   g.CurrentCell = Nothing
+                   Assert.Empty(g.ndDati.lstRecord)
+                   For Each c In {New With {.col = "quantita__A", .testo = "12,5", .valore = CObj(12.5D)}, New With {.col = "um__A", .testo = "pz", .valore = CObj("pz")},
+                                  New With {.col = "quantita__A", .testo = "3", .valore = CObj(3D)}}
                        g.CurrentCell = g.Rows(0).Cells(c.col)
-                       Assert.True(g.BeginEdit(True))
+                       g.BeginEdit(True)
+                       Assert.True(g.IsCurrentCellInEditMode)
+                       Assert.Single(g.ndDati.lstRecord)
                        Assert.Same(g.CurrentCell.EditType, g.EditingControl.GetType)
+                       ' the editor starts from the cell's value
+                       Assert.Equal(CStr(g.CurrentCell.FormattedValue), g.EditingControl.Text)
                        g.EditingControl.Text = c.testo
                        g.NotifyCurrentCellDirty(True)
                        Assert.True(g.EndEdit())
@@ -202,7 +209,15 @@ Public Class OfficinaMagazzinoTests
                    Assert.True(frm.fnSalva().blnSalvato)
                    frm.fnChiudiForm()
                    carichi.Close()
-                   fnScheda(fnRiga(codice, 3D, 12D, 0D))
+                   Dim idS = fnScheda(fnRiga(codice, 3D, 12D, 0D))
+                   ' frmMSchede.fnSalva's warning takes the sheet's quantity from the stock: the sheet is not in it yet
+                   Assert.Equal(10D, CDec(db.fnExeScalar("select M.quantita from schede_articoli SA left join vMagazzino M on SA.codice__A=M.codice where SA.id_Padre=" & idS)))
+                   fnModali(Sub(fa)
+                                fnCtl(Of ndTextBox)(fa, "scadenza").setDataValue(Today.AddDays(30))
+                                Assert.True(fa.fnSalva().blnSalvato)
+                                fa.fnChiudiForm()
+                            End Sub,
+                            Sub() frmMFattureOfficinaNormali.fnCreaFattura(idS))
 
                    Dim lista = fnApriLista(Of frmVMagazzino)()
                    fnFiltra(lista, "codice", codice)
