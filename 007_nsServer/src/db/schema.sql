@@ -649,19 +649,17 @@ LEFT JOIN luoghiDeposito L ON L.id = D.id_luoghiDeposito
 LEFT JOIN motiviDeposito M ON M.id = D.id_motiviDeposito
 GO
 
--- each article's stock: its loads less what job sheets used and what invoices not made from a job sheet used
--- (credit notes give back)
+-- each article's stock: its loads less what invoices used (credit notes give back); a job sheet's goods leave
+-- with its invoice, so on saving a sheet (frmMSchede.fnSalva) the stock is still the one before the sheet
 CREATE VIEW vMagazzino AS
 SELECT A.id, A.codice, A.articolo, A.um, A.prezzo, A.costo,
-    isnull(C.quantita, 0) - isnull(S.quantita, 0) - isnull(F.quantita, 0) AS quantita
+    isnull(C.quantita, 0) - isnull(F.quantita, 0) AS quantita
 FROM articoli A
 LEFT JOIN (SELECT codice, sum(quantita) AS quantita FROM caricoMagazzino GROUP BY codice) C ON C.codice = A.codice
-LEFT JOIN (SELECT codice__A AS codice, sum(quantita__A) AS quantita FROM schede_articoli GROUP BY codice__A) S ON S.codice = A.codice
 LEFT JOIN (SELECT FA.codice__A AS codice,
         sum(CASE WHEN FT.tipoFattura < 0 THEN 0 - FA.quantita__A ELSE FA.quantita__A END) AS quantita
     FROM fatture_articoli FA
     INNER JOIN fatture FT ON FT.id = FA.id_Padre
-    WHERE FT.id_Schede IS NULL
     GROUP BY FA.codice__A) F ON F.codice = A.codice
 GO
 
