@@ -140,7 +140,8 @@ Public Class OfficinaMagazzinoTests
 
     ''' <summary>
     ''' A quantity and a unit typed into a row of frmMSchede's grid as a click starts them (BeginEdit):
-    ''' each cell edits with its own editing control and the value committed reaches the row.
+    ''' each cell edits with its own editing control, starting from the cell's value, and the value
+    ''' committed reaches the row.
     ''' </summary>
     <Fact> Public Sub scheda_celleDellaRigaModificateDallaGriglia()
         f.fnUI(Sub()
@@ -151,7 +152,7 @@ Public Class OfficinaMagazzinoTests
                    g.CurrentCell = Nothing
                    Assert.Empty(g.ndDati.lstRecord)
                    For Each c In {New With {.col = "quantita__A", .testo = "12,5", .valore = CObj(12.5D)}, New With {.col = "um__A", .testo = "pz", .valore = CObj("pz")},
-                                  New With {.col = "quantita__A", .testo = "3", .valore = CObj(3D)}}
+                                  New With {.col = "quantita__A", .testo = CStr(Nothing), .valore = CObj(12.5D)}}
                        g.CurrentCell = g.Rows(0).Cells(c.col)
                        g.BeginEdit(True)
                        Assert.True(g.IsCurrentCellInEditMode)
@@ -159,8 +160,11 @@ Public Class OfficinaMagazzinoTests
                        Assert.Same(g.CurrentCell.EditType, g.EditingControl.GetType)
                        ' the editor starts from the cell's value
                        Assert.Equal(CStr(g.CurrentCell.FormattedValue), g.EditingControl.Text)
-                       g.EditingControl.Text = c.testo
-                       g.NotifyCurrentCellDirty(True)
+                       ' an edit left as it was keeps the value (the editor shows 12,5 as "13")
+                       If c.testo IsNot Nothing Then
+                           g.EditingControl.Text = c.testo
+                           g.NotifyCurrentCellDirty(True)
+                       End If
                        Assert.True(g.EndEdit())
                        Assert.Equal(c.valore, g.Rows(0).Cells(c.col).Value)
                    Next
