@@ -1036,6 +1036,9 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
         End If
         RaiseEvent evMouseDown(New clsMouseDownEventArgs(colName, _rowIndexFromMouseDown, Me, e))
 
+        ' Mono: a click doesn't give back the focus lost to Escape, a modal window or Tab when the grid
+        ' is still the form's ActiveControl, so typing and F2 wouldn't edit.
+        If Not ContainsFocus Then Focus()
         MyBase.OnMouseDown(e)
     End Sub
 
