@@ -142,7 +142,14 @@ Public Class frmModelloMod
     ''' </summary>
     Public Overridable Function fnSalva() As clsSalvaRis
         Dim ris As New clsSalvaRis
-        Me.Validate()
+        If Type.GetType("Mono.Runtime") Is Nothing Then
+            Me.Validate()
+        Else
+            ' Mono doesn't implement Validate, whose validation of a grid commits the edit in progress.
+            For Each g In _lstMolti.OfType(Of DataGridView)()
+                If g.IsCurrentCellInEditMode OrElse g.IsCurrentCellDirty Then g.EndEdit()
+            Next
+        End If
         Dim errori As New List(Of String)
         For Each c As iCtlAssociato In _lstSingoli.Cast(Of iCtlAssociato).Concat(_lstMolti)
             If c.getErr.tipo = enTipoErrore.interno Then

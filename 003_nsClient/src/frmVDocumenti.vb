@@ -17,15 +17,16 @@ Public Class frmVDocumenti
         _tipoDocumento = tipoDocumento
     End Sub
 
+    ''' <summary>The documents' query; its parameter @idRiferimento is the record's id.</summary>
     Protected Overridable Function fnQuery(ByVal idRiferimento As Long, ByVal nameColRiferimento As String) As String
         Return "select D.id, D.id_doc, D.tipo, D.cartella, _D.name, _D.extension, _D.dateCreate, _D.size" &
                " from documenti D left join _doc _D on _D.id=D.id_doc" &
-               " where D.cancel=0 and D." & nameColRiferimento & "=" & idRiferimento
+               " where D.cancel=0 and D." & nameColRiferimento & "=@idRiferimento"
     End Function
 
     Protected Overrides Sub fnInitialize()
         dgv = ui.BuildUp(dgvControl).p
-        dgv.ndDataSource = New clsDataSourceSQL(db, fnQuery(_idRiferimento, _nameColRiferimento), -1)
+        dgv.ndDataSource = New clsDataSourceSQL(db, fnQuery(_idRiferimento, _nameColRiferimento), -1, New Dictionary(Of String, Object) From {{"@idRiferimento", _idRiferimento}})
         ndNomeTabella = "documenti"
         fnInitializeControls(dgv, pnl, mnu)
         dgv.fnInitialize(True)

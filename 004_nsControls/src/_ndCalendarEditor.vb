@@ -275,7 +275,7 @@ Class ndCalendarEditingControl
         Implements IDataGridViewEditingControl.PrepareEditingControlForEdit
 
         ' Mono's grid leaves the focus to the editing control, as its own text box takes it here.
-        Me.Focus()
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Me.Focus()
     End Sub
 
     ' Implements the IDataGridViewEditingControl

@@ -27,12 +27,22 @@ Public Class clsDataSourceSQL
     Public Event evDataSync As iDataSource.evDataSyncEventHandler Implements iDataSource.evDataSync
 
     ''' <summary>
-    ''' topN = -1: nessun limite di righe.
+    ''' topN = -1: nessun limite di righe. parametri: i valori dei parametri della query (@nome).
     ''' </summary>
-    Public Sub New(ByVal db As ns.nsDB.clsSqlDb, ByVal sql As String, Optional ByVal topN As Integer = -1)
+    Public Sub New(ByVal db As ns.nsDB.clsSqlDb, ByVal sql As String, Optional ByVal topN As Integer = -1, Optional ByVal parametri As Dictionary(Of String, Object) = Nothing)
         _DB = db
+        If parametri IsNot Nothing Then _parametri = parametri
         fnAssocia(sql, topN)
     End Sub
+    Private ReadOnly _parametri As New Dictionary(Of String, Object)
+
+    ''' <summary>cmd con i parametri della query di base.</summary>
+    Private Function fnConParametri(ByVal cmd As SqlCommand) As SqlCommand
+        For Each kv In _parametri
+            cmd.Parameters.AddWithValue(kv.Key, kv.Value)
+        Next
+        Return cmd
+    End Function
 
     ''' <summary>
     ''' Imposta la query di base e legge le colonne che restituisce (nessun record).
@@ -42,7 +52,7 @@ Public Class clsDataSourceSQL
         _topN = topN
         _records = New List(Of Object())
         Dim lst As New Dictionary(Of String, clsColInfo)(StringComparer.OrdinalIgnoreCase)
-        Using cn As SqlConnection = _DB.fnOpenCn, rd As SqlDataReader = New SqlCommand("select top 0 * from (" & _Sql & ") T", cn).ExecuteReader
+        Using cn As SqlConnection = _DB.fnOpenCn, rd As SqlDataReader = fnConParametri(New SqlCommand("select top 0 * from (" & _Sql & ") T", cn)).ExecuteReader
             Dim schema As DataTable = rd.GetSchemaTable
             For i As Integer = 0 To rd.FieldCount - 1
                 Dim cat As ns.enTypeCategory = fnTypeCategory(rd.GetFieldType(i))
@@ -87,7 +97,7 @@ Public Class clsDataSourceSQL
     ''' order by, perché il comando possa essere racchiuso come tabella derivata dal chiamante.
     ''' </summary>
     Public Function getSqlCommand(ByVal conFiltri As Boolean, ByVal perSubQuery As Boolean) As SqlCommand
-        Dim cmd As New SqlCommand
+        Dim cmd As SqlCommand = fnConParametri(New SqlCommand)
         Dim sql As String = "select " & If(perSubQuery OrElse _ignoreTop OrElse _topN < 0, "", "top " & _topN & " ") & "* from (" & _Sql & ") T"
         If conFiltri Then sql &= fnWhere(cmd, "")
         If Not perSubQuery AndAlso _lstOrderBy.Count > 0 Then
@@ -252,7 +262,7 @@ Public Class clsDataSourceSQL
         Dim idx As Integer = _lstColInfo("id").idx
         Dim letti As New Dictionary(Of Long, Object())
         If type <> enDataSyncType.deleted AndAlso lstId.Count > 0 Then
-            Dim cmd As New SqlCommand
+            Dim cmd As SqlCommand = fnConParametri(New SqlCommand)
             Dim lstPar As New List(Of String)
             For i As Integer = 0 To lstId.Count - 1
                 cmd.Parameters.AddWithValue("@idSync" & i, lstId(i))

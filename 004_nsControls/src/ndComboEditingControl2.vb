@@ -21,9 +21,9 @@ Public Class ndComboEditingControl2
         MyBase.New()
         AutoCompleteSource = AutoCompleteSource.ListItems
         DropDownStyle = ComboBoxStyle.DropDown
-        ' Its own, so binding the list does not make the form's: Mono's grid ends the edit (and
+        ' Under Mono its own, so binding the list does not make the form's: Mono's grid ends the edit (and
         ' disposes this control) when the form's binding context appears.
-        BindingContext = New BindingContext
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then BindingContext = New BindingContext
     End Sub
 
     ''' <summary>
@@ -208,7 +208,7 @@ Public Class ndComboEditingControl2
 
         Me.ResumeLayout()
         ' Mono's grid leaves the focus to the editing control, as its own text box takes it here.
-        Me.Focus()
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Me.Focus()
 
         _editingPreparing = False
 

@@ -935,11 +935,11 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
 
     Protected Overrides Sub OnUserAddedRow(ByVal e As System.Windows.Forms.DataGridViewRowEventArgs)
         ' The grid has already added the visual row itself, so the data row is created without
-        ' resizing the grid. Mono raises this as soon as the new row becomes current, adding no row
-        ' (the row is still the new one), and its base would add another: there the data row is
-        ' made once an edit of the row begins (OnCellBeginEdit), as Windows makes it once the user
-        ' types in the row, so a new row entered and left untouched makes none.
-        _nuovaSenzaRiga = e.Row.Index = Me.NewRowIndex
+        ' resizing the grid. Mono raises this as soon as the new row becomes current, adding no row,
+        ' and its base would add another: under Mono the data row is made once an edit of the row
+        ' begins (OnCellBeginEdit), as .NET makes it once the user types in the row, so a new row
+        ' entered and left untouched makes none.
+        _nuovaSenzaRiga = Type.GetType("Mono.Runtime") IsNot Nothing AndAlso e.Row.Index = Me.NewRowIndex
         If _nuovaSenzaRiga Then Return
         fnRigaAggiunta(False)
         MyBase.OnUserAddedRow(e)
@@ -1009,7 +1009,7 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
         End If
         e.Cancel = Not p.isEditable(rowIndex, colName, descr)
         If Not e.Cancel AndAlso rowIndex = -1 AndAlso _nuovaSenzaRiga Then
-            ' Mono's new row, edited: this edit gives way to one on the data row made here
+            ' Mono's new row (OnUserAddedRow), edited: this edit gives way to one on the data row made here
             _nuovaSenzaRiga = False
             fnRigaAggiunta(True)
             e.Cancel = True
@@ -1038,7 +1038,7 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
 
         ' Mono: a click doesn't give back the focus lost to Escape, a modal window or Tab when the grid
         ' is still the form's ActiveControl, so typing and F2 wouldn't edit.
-        If Not ContainsFocus Then Focus()
+        If Not ContainsFocus AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then Focus()
         MyBase.OnMouseDown(e)
     End Sub
 

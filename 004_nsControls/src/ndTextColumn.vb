@@ -144,8 +144,8 @@ Public Class ndTextCell
         Dim editControl As ndTextEditingControl = CType(Me.DataGridView.EditingControl, ndTextEditingControl)
         Dim column As ndTextColumn = CType(DataGridView.Columns(ColumnIndex), ndTextColumn)
         ' Mono's grid commits the editor's text though the user left it as it was, and that text is the
-        ' formatted value (12,5 shown as "13"): the cell keeps its value, as Windows commits a changed cell only.
-        If Not editControl.EditingControlValueChanged Then Return Me.Value
+        ' formatted value (12,5 shown as "13"): there the cell keeps its value, as .NET commits a changed cell only.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not editControl.EditingControlValueChanged Then Return Me.Value
         If Not IsNothing(column._list) Then
             Dim listFilterUnformat As iFilter = Nothing
             If IsNothing(editControl._filter) Then

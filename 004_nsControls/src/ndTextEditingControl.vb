@@ -163,7 +163,7 @@ Public Class ndTextEditingControl
         'you apply the _listAutoComplete list.
         Me.AutoCompleteCustomSource = _listAutoComplete
         ' Mono's grid leaves the focus to the editing control, as its own text box takes it here.
-        Me.Focus()
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Me.Focus()
         If selectAll Then
             ' Set the selection start to the first character 
             ' and set the selection length to the full length.

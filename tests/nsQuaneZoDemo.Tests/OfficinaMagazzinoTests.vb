@@ -172,6 +172,32 @@ Public Class OfficinaMagazzinoTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Salva clicked while a quantity is still being typed in frmMSchede's grid (its cell in edit):
+    ''' the typed quantity is stored and counted in the totals.
+    ''' </summary>
+    <Fact> Public Sub scheda_salvaConLaCellaInModifica_quantitaDigitataSalvata()
+        f.fnUI(Sub()
+                   Dim frm = CType(app.frm.fnApriFormMod_Nuovo("schede", GetType(frmMSchede), Nothing, Nothing, Nothing), frmMSchede)
+                   fnCtl(Of ndTextBox)(frm, "id_Clienti").setDataValue(fnCliente())
+                   fnCtl(Of ndYesNo)(frm, "collaudo").setDataValue(False)
+                   Dim g = fnCtl(Of ndGrigliaMolti)(frm, "schede_articoli")
+                   g.ndDati.newRow(frm.s.datiInfo.lstDefault)
+                   g.fnResync()
+                   g.Rows(0).Cells("um__A").Value = "pz"
+                   g.Rows(0).Cells("prezzoU__A").Value = 10D
+                   g.CurrentCell = g.Rows(0).Cells("quantita__A")
+                   g.BeginEdit(True)
+                   g.EditingControl.Text = "5"
+                   g.NotifyCurrentCellDirty(True)
+                   Assert.True(frm.fnSalva().blnSalvato)
+                   Dim id = frm.s.id
+                   frm.fnChiudiForm()
+                   Assert.Equal(5D, CDec(db.fnExeScalar(clsClientFixture.fnCmd("select quantita__A from schede_articoli where id_Padre=@id", id))))
+                   Assert.Equal(50D, CDec(db.fnExeScalar(clsClientFixture.fnCmd("select totaleImponibile from schede where id=@id", id))))
+               End Sub)
+    End Sub
+
     <Fact> Public Sub articoli_filtroEOrdineDellaLista()
         f.fnUI(Sub()
                    Dim t = fnCodice()
@@ -216,7 +242,11 @@ Public Class OfficinaMagazzinoTests
                End Sub)
     End Sub
 
-    <Fact> Public Sub magazzino_caricoMenoScheda()
+    ''' <summary>
+    ''' A job sheet saved through frmMSchede warns of an article that runs low (10 loaded, 9 on the
+    ''' sheet: 1 left); the sheet's invoice takes them from the stock that frmVMagazzino shows.
+    ''' </summary>
+    <Fact> Public Sub magazzino_schedaAvvisaDellaScortaBassa_laFatturaLaScarica()
         f.fnUI(Sub()
                    Dim codice = fnCodice()
                    fnSalvaRecord("articoli", fnD("codice", codice, "articolo", "filtro olio", "um", "pz", "prezzo", 12D))
@@ -230,9 +260,31 @@ Public Class OfficinaMagazzinoTests
                    Assert.True(frm.fnSalva().blnSalvato)
                    frm.fnChiudiForm()
                    carichi.Close()
-                   Dim idS = fnScheda(fnRiga(codice, 3D, 12D, 0D))
-                   ' frmMSchede.fnSalva's warning takes the sheet's quantity from the stock: the sheet is not in it yet
-                   Assert.Equal(10D, CDec(db.fnExeScalar("select M.quantita from schede_articoli SA left join vMagazzino M on SA.codice__A=M.codice where SA.id_Padre=" & idS)))
+
+                   Dim scheda = CType(app.frm.fnApriFormMod_Nuovo("schede", GetType(frmMSchede), Nothing, Nothing, Nothing), frmMSchede)
+                   fnCtl(Of ndTextBox)(scheda, "id_Clienti").setDataValue(fnCliente())
+                   fnCtl(Of ndYesNo)(scheda, "collaudo").setDataValue(False)
+                   Dim g = fnCtl(Of ndGrigliaMolti)(scheda, "schede_articoli")
+                   g.ndDati.newRow(scheda.s.datiInfo.lstDefault)
+                   g.fnResync()
+                   For Each c In fnRiga(codice, 9D, 12D, 0D)
+                       g.Rows(0).Cells(c.Key).Value = c.Value
+                   Next
+                   ' frmMSchede's MsgBox, its text read off Mono's message box
+                   Dim avviso As String = Nothing
+                   Using t As New Timer With {.Interval = 100}
+                       AddHandler t.Tick, Sub()
+                                              Dim msg = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(x) x.Text = "Attenzione" AndAlso x.Modal)
+                                              If msg Is Nothing Then Return
+                                              avviso = CStr(msg.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(msg))
+                                              msg.DialogResult = DialogResult.OK
+                                          End Sub
+                       t.Start()
+                       Assert.True(scheda.fnSalva().blnSalvato)
+                   End Using
+                   Assert.Contains(codice & " articolo " & codice & " rimasti: 1", avviso)
+                   Dim idS = scheda.s.id
+                   scheda.fnChiudiForm()
                    fnModali(Sub(fa)
                                 fnCtl(Of ndTextBox)(fa, "scadenza").setDataValue(Today.AddDays(30))
                                 Assert.True(fa.fnSalva().blnSalvato)
@@ -243,7 +295,7 @@ Public Class OfficinaMagazzinoTests
                    Dim lista = fnApriLista(Of frmVMagazzino)()
                    fnFiltra(lista, "codice", codice)
                    clsClientFixture.fnAttendi(Function() fnDs(lista).getNumRows = 1)
-                   Assert.Equal(7D, CDec(fnDs(lista).getValue(0, "quantita")))
+                   Assert.Equal(1D, CDec(fnDs(lista).getValue(0, "quantita")))
                    Assert.Equal("filtro olio", CStr(fnDs(lista).getValue(0, "articolo")))
                    lista.Close()
                End Sub)
