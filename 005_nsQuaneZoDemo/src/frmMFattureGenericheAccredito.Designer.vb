@@ -23,8 +23,6 @@ Partial Class frmMFattureGenericheAccredito
         '
         'frmMFattureGenericheAccredito
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.ClientSize = New System.Drawing.Size(880, 637)
         Me.Name = "frmMFattureGenericheAccredito"
         Me.Text = "Nota di accredito"
         Me.ResumeLayout(False)
