@@ -50,6 +50,14 @@ Public Class OfficinaMagazzinoTests
         Return fnD("quantita__A", quantita, "codice__A", codice, "articolo__A", "articolo " & codice, "um__A", "pz", "prezzoU__A", prezzoU, "sconto__A", sconto, "esente__A", False)
     End Function
 
+    ''' <summary>frmMSchede opened as Nuovo on a sheet of a new customer, with no entry test.</summary>
+    Private Shared Function fnNuovaScheda() As frmMSchede
+        Dim frm = CType(app.frm.fnApriFormMod_Nuovo("schede", GetType(frmMSchede), Nothing, Nothing, Nothing), frmMSchede)
+        fnCtl(Of ndTextBox)(frm, "id_Clienti").setDataValue(fnCliente())
+        fnCtl(Of ndYesNo)(frm, "collaudo").setDataValue(False)
+        Return frm
+    End Function
+
     ''' <summary>A list screen opened as frmAvvio opens it.</summary>
     Private Shared Function fnApriLista(Of T As nsClient.frmModelloVista)() As T
         Dim lista As T = app.frm.fnApriFormVista(Nothing, GetType(T), Nothing, Nothing, False)
@@ -118,9 +126,7 @@ Public Class OfficinaMagazzinoTests
     ''' </summary>
     <Fact> Public Sub scheda_totaliDelleRigheAccettatiDalServer()
         f.fnUI(Sub()
-                   Dim frm = CType(app.frm.fnApriFormMod_Nuovo("schede", GetType(frmMSchede), Nothing, Nothing, Nothing), frmMSchede)
-                   fnCtl(Of ndTextBox)(frm, "id_Clienti").setDataValue(fnCliente())
-                   fnCtl(Of ndYesNo)(frm, "collaudo").setDataValue(False)
+                   Dim frm = fnNuovaScheda()
                    Dim g = fnCtl(Of ndGrigliaMolti)(frm, "schede_articoli")
                    For Each r In {New Object() {3D, "pz", 12.35D, 15D, False}, New Object() {0.7D, "h", 35.55D, 10D, False}, New Object() {1D, "pz", 16D, 0D, True}}
                        g.ndDati.newRow(frm.s.datiInfo.lstDefault)
@@ -178,9 +184,7 @@ Public Class OfficinaMagazzinoTests
     ''' </summary>
     <Fact> Public Sub scheda_salvaConLaCellaInModifica_quantitaDigitataSalvata()
         f.fnUI(Sub()
-                   Dim frm = CType(app.frm.fnApriFormMod_Nuovo("schede", GetType(frmMSchede), Nothing, Nothing, Nothing), frmMSchede)
-                   fnCtl(Of ndTextBox)(frm, "id_Clienti").setDataValue(fnCliente())
-                   fnCtl(Of ndYesNo)(frm, "collaudo").setDataValue(False)
+                   Dim frm = fnNuovaScheda()
                    Dim g = fnCtl(Of ndGrigliaMolti)(frm, "schede_articoli")
                    g.ndDati.newRow(frm.s.datiInfo.lstDefault)
                    g.fnResync()
@@ -261,9 +265,7 @@ Public Class OfficinaMagazzinoTests
                    frm.fnChiudiForm()
                    carichi.Close()
 
-                   Dim scheda = CType(app.frm.fnApriFormMod_Nuovo("schede", GetType(frmMSchede), Nothing, Nothing, Nothing), frmMSchede)
-                   fnCtl(Of ndTextBox)(scheda, "id_Clienti").setDataValue(fnCliente())
-                   fnCtl(Of ndYesNo)(scheda, "collaudo").setDataValue(False)
+                   Dim scheda = fnNuovaScheda()
                    Dim g = fnCtl(Of ndGrigliaMolti)(scheda, "schede_articoli")
                    g.ndDati.newRow(scheda.s.datiInfo.lstDefault)
                    g.fnResync()
