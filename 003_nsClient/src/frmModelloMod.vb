@@ -1,4 +1,4 @@
-Imports nsControls
+﻿Imports nsControls
 Imports nsServer
 
 ''' <summary>
@@ -169,8 +169,12 @@ Public Class frmModelloMod
             s.id = datiRis.id
             s.operazione = enOperazione.modifica
             If ris.ris.info IsNot Nothing Then s.datiInfo = ris.ris.info
+            ' Bound again without the parameters, whose prefill is for the new record only; the
+            ' server gets them again on the next save.
+            Dim lstPar = s.lstPar : s.lstPar = Nothing
             fnAssocia()
             fnAssociaEnd()
+            s.lstPar = lstPar
             fnDataSync()
             fnMessaggio("Salvataggio eseguito")
             ris.blnSalvato = True

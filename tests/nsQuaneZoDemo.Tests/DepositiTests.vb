@@ -1,4 +1,4 @@
-Imports nsClient.modAvvio
+﻿Imports nsClient.modAvvio
 Imports nsControls
 Imports nsQuaneZoDemo
 
@@ -241,7 +241,12 @@ Public Class DepositiTests
                                fattura = fnAperto(Of frmMFattureDeposito)()
                                If fattura Is Nothing Then Return False
                                ctl(Of ndTextBox)(fattura, "scadenza").setDataValue(Today.AddDays(30))
+                               ' a row changed before the save stays changed after it
+                               Dim righe = ctl(Of ndGrigliaMolti)(fattura, "fatture_righe")
+                               righe.setValue(0, "prezzoU__R", 9D)
                                Assert.True(fattura.fnSalva().blnSalvato)
+                               Assert.Equal(9D, CDec(righe.getValue(0, "prezzoU__R")))
+                               Assert.False(fattura.isModified)
                                fattura.fnChiudiForm()
                                Return True
                            End Function)
@@ -250,7 +255,7 @@ Public Class DepositiTests
                    Assert.Equal(idC, CLng(fnValore("select id_Clienti from fatture where id=@id", idF)))
                    ' two storage rows, the towing item and the km
                    Assert.Equal(4, CInt(fnValore("select count(*) from fatture_righe where id_Padre=@id", idF)))
-                   Assert.Equal(80D + 27.5D + 80D + 15D, CDec(fnValore("select sum(round(quantita__R*prezzoU__R,2)) from fatture_righe where id_Padre=@id", idF)))
+                   Assert.Equal(90D + 27.5D + 80D + 15D, CDec(fnValore("select sum(round(quantita__R*prezzoU__R,2)) from fatture_righe where id_Padre=@id", idF)))
                    lista.Close()
                End Sub)
     End Sub
