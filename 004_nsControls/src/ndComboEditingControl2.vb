@@ -240,6 +240,18 @@ Public Class ndComboEditingControl2
 
     End Sub
 
+    ''' <summary>
+    ''' Under Mono the autocomplete list of the combo's inner text box stays on screen when the
+    ''' cell's edit ends, and a click on it then ends the program; it is closed here (the inner
+    ''' text box is gone by LostFocus).
+    ''' </summary>
+    Protected Overrides Sub OnLeave(e As System.EventArgs)
+        MyBase.OnLeave(e)
+        If Type.GetType("Mono.Runtime") Is Nothing Then Return
+        Dim testo = GetType(ComboBox).GetField("textbox_ctrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Me)
+        If testo IsNot Nothing Then GetType(TextBox).GetMethod("HideAutoCompleteList", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(testo, Nothing)
+    End Sub
+
     Private Sub ndComboEditingControl_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         ' Typing closes the drop-down list. Suggestions while typing come from AutoComplete.
         MyBase.DroppedDown = False

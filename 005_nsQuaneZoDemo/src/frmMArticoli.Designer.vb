@@ -127,7 +127,7 @@ Partial Class frmMArticoli
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(440, 200)
+        Me.ClientSize = New System.Drawing.Size(440, 255)
         Me.Controls.Add(Me.id_Users__modify)
         Me.Controls.Add(Me.dataModify)
         Me.Controls.Add(Me.costo)

@@ -84,7 +84,7 @@ Partial Class frmMCaricoMagazzino
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(440, 130)
+        Me.ClientSize = New System.Drawing.Size(440, 177)
         Me.Controls.Add(Me.flgInventario)
         Me.Controls.Add(Me.quantita)
         Me.Controls.Add(Me.codice)

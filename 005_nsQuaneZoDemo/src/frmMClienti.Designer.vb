@@ -393,7 +393,7 @@ Partial Class frmMClienti
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(872, 417)
+        Me.ClientSize = New System.Drawing.Size(872, 472)
         Me.Controls.Add(Me.note)
         Me.Controls.Add(Me.recapitoLocale)
         Me.Controls.Add(Me.dataScadenza)

@@ -365,7 +365,7 @@ Partial Class frmMContratti
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1248, 540)
+        Me.ClientSize = New System.Drawing.Size(1248, 561)
         Me.Controls.Add(Me.numero)
         Me.Controls.Add(Me.data)
         Me.Controls.Add(Me.chiuso)

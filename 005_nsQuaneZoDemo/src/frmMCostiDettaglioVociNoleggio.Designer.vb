@@ -66,7 +66,7 @@ Partial Class frmMCostiDettaglioVociNoleggio
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(454, 131)
+        Me.ClientSize = New System.Drawing.Size(454, 152)
         Me.Controls.Add(Me.id_costiVociNoleggio)
         Me.Controls.Add(Me.nome)
         Me.Controls.Add(Me.importo)

@@ -41,7 +41,7 @@ Partial Class frmMCostiVociNoleggio
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(454, 78)
+        Me.ClientSize = New System.Drawing.Size(454, 99)
         Me.Controls.Add(Me.nome)
         Me.Name = "frmMCostiVociNoleggio"
         Me.Text = "Voci di noleggio"

@@ -612,7 +612,7 @@ Partial Class frmMDepositi
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AutoScroll = True
-        Me.ClientSize = New System.Drawing.Size(922, 754)
+        Me.ClientSize = New System.Drawing.Size(922, 815)
         Me.Controls.Add(Me.numero)
         Me.Controls.Add(Me.inizioDepositoDataOra)
         Me.Controls.Add(Me.id_Veicoli)

@@ -20,6 +20,9 @@ Public Class frmMFattureOfficinaNormali
         fatture_articoli.fnAddColumnEmpty("prezzo", enTypeCategory.number, "Prezzo")
         fatture_articoli.fnAddColumn("esente__A", "E")
 
+        ' The computed price column gets two decimals with grouping, as on the sheet.
+        fatture_articoli.Columns.Item("prezzo").DefaultCellStyle.Format = "#,0.00"
+
         id_Schede.setList(l.schede, True, "numero", Nothing, Nothing, False)
         id_Veicoli.setList(l.veicoli, True, "targa", Nothing, Nothing, False)
         tipoFattura.setList(ndLineeFatt, True, "value", Nothing, Nothing, "", False, False)

@@ -98,8 +98,6 @@ Partial Class frmMFatturePagamentiOfficina
         '
         'frmMFatturePagamentiOfficina
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.ClientSize = New System.Drawing.Size(825, 402)
         Me.Name = "frmMFatturePagamentiOfficina"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)

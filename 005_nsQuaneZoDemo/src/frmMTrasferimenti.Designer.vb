@@ -223,7 +223,7 @@ Partial Class frmMTrasferimenti
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(896, 303)
+        Me.ClientSize = New System.Drawing.Size(896, 324)
         Me.Controls.Add(Me.numero)
         Me.Controls.Add(Me.data)
         Me.Controls.Add(Me.chiuso)
