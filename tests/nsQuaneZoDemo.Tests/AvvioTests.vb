@@ -1,5 +1,6 @@
 Imports nsClient.modAvvio
 Imports nsControls
+Imports nsQuaneZoDemo
 
 ''' <summary>
 ''' The program's start as frmAvvio runs it when shown (frmAvvioQuaneZoProva only records the
@@ -51,6 +52,26 @@ Public Class AvvioTests
                    Finally
                        frm.Close()
                    End Try
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The edit screens that open as dialogs (a search list's Nuovo, the new button beside a box)
+    ''' at their designed size: no field reaches into the Salva bar.
+    ''' </summary>
+    <Fact> Public Sub schermateInDialogo_campiSopraLaBarraDiSalva()
+        f.fnUI(Sub()
+                   For Each tipo In {GetType(frmMArticoli), GetType(frmMCaricoMagazzino), GetType(frmMClienti), GetType(frmMContratti), GetType(frmMCostiDettaglioVociNoleggio),
+                                     GetType(frmMCostiVociNoleggio), GetType(frmMDepositi), GetType(frmMPrenotazioni), GetType(frmMStazioniNoleggio), GetType(frmMTrasferimenti)}
+                       Dim campi As Integer, barra As Integer
+                       fnModali(Sub(frm)
+                                    barra = frm.Controls("tlsMenu").Top
+                                    campi = frm.Controls.Cast(Of Control).Where(Function(c) c.Dock = DockStyle.None AndAlso c.Visible).Max(Function(c) c.Bottom)
+                                    frm.fnChiudiForm()
+                                End Sub,
+                                Sub() app.frm.fnApriFormMod_Nuovo(tipo.Name.Substring("frmM".Length), tipo, Nothing, Nothing, Nothing, True))
+                       Assert.True(campi <= barra, tipo.Name & ": " & campi & " > " & barra)
+                   Next
                End Sub)
     End Sub
 End Class
