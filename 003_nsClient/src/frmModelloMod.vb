@@ -1,4 +1,4 @@
-﻿Imports nsControls
+Imports nsControls
 Imports nsServer
 
 ''' <summary>

@@ -1,4 +1,4 @@
-﻿Imports nsClient.modAvvio
+Imports nsClient.modAvvio
 Imports nsControls
 Imports nsQuaneZoDemo
 
