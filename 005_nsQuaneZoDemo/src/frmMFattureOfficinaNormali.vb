@@ -40,9 +40,8 @@ Public Class frmMFattureOfficinaNormali
     Protected Overrides Sub fnAssociaEnd()
         MyBase.fnAssociaEnd()
 
-        ' A new invoice opened by fnCreaFattura receives the job sheet and is filled from it (once:
-        ' this runs again after each save).
-        If s.operazione = enOperazione.nuovo AndAlso Not IsNothing(s.lstPar) Then
+        ' A new invoice opened by fnCreaFattura receives the job sheet and is filled from it.
+        If Not IsNothing(s.lstPar) Then
             If s.lstPar.ContainsKey("id_Schede") Then
                 id_Schede.setDataValue(s.lstPar.Item("id_Schede"))
                 fnCaricaDatiScheda()
