@@ -27,6 +27,14 @@ Public Class ndCalendarCell
         End If
     End Sub
 
+    Protected Overrides Sub OnDataGridViewChanged()
+        MyBase.OnDataGridViewChanged()
+        ' The same grids as Paint draws the glyph in.
+        If TypeOf DataGridView Is ndGrigliaW OrElse TypeOf DataGridView Is ndGrigliaMolti Then
+            Style.Padding = New Padding(0, 0, 20, 0)
+        End If
+    End Sub
+
     Protected Overrides Sub OnLeave(ByVal rowIndex As Integer, ByVal throughMouseClick As Boolean)
         ' Leaving the cell resets it to the text box, so the next edit starts by typing unless the
         ' glyph strip is clicked.
