@@ -63,7 +63,7 @@ Public Class ndComboColumn
         Set(ByVal value As System.Windows.Forms.DataGridViewCell)
             ' Nothing passes. Any other template must pass the IsAssignableFrom check, or
             ' InvalidCastException is raised.
-            If value IsNot Nothing AndAlso Not value.[GetType]().IsAssignableFrom(GetType(ndComboCell2)) Then Throw New InvalidCastException("Must be a ndComboCell")
+            If value IsNot Nothing AndAlso Not GetType(ndComboCell2).IsAssignableFrom(value.[GetType]()) Then Throw New InvalidCastException("Must be a ndComboCell")
             MyBase.CellTemplate = value
         End Set
     End Property
