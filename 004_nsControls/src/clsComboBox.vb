@@ -21,6 +21,8 @@ Public Class clsComboBox
 
     Private Declare Auto Function CreateSolidBrush Lib "gdi32.dll" Alias "CreateSolidBrush" (ByVal color As Int32) As IntPtr
 
+    Private Declare Auto Function DeleteObject Lib "gdi32.dll" Alias "DeleteObject" (ByVal hObject As IntPtr) As Boolean
+
 #End Region
 
     Private _ReadOnly As Boolean
@@ -30,6 +32,7 @@ Public Class clsComboBox
     ''' Style restored when read-only is turned off.
     ''' </summary>
     Private _DropDownStyle As ComboBoxStyle = ComboBoxStyle.DropDown
+    Private _WhiteBrush As IntPtr = IntPtr.Zero
 
     <Browsable(True), DefaultValue(False)> _
     Public Shadows Property [ReadOnly]() As Boolean
@@ -39,13 +42,13 @@ Public Class clsComboBox
         Set(ByVal value As Boolean)
             ' Read-only forces the DropDown style, because the read-only message goes to the edit
             ' child, which only that style has. The previous style is saved and restored.
-            _ReadOnly = value
-            If _ReadOnly Then
+            If value AndAlso Not _ReadOnly Then
                 _DropDownStyle = Me.DropDownStyle
                 Me.DropDownStyle = ComboBoxStyle.DropDown
-            Else
+            ElseIf Not value AndAlso _ReadOnly Then
                 Me.DropDownStyle = _DropDownStyle
             End If
+            _ReadOnly = value
             ' The first child window is the edit part. Reading Handle creates the control's handle
             ' if it does not exist yet.
             ' Mono has no user32 window of the edit part: there the keys and the commit below keep it read-only.
@@ -84,7 +87,10 @@ Public Class clsComboBox
     Protected Overrides Sub WndProc(ByRef m As Message)
         ' This message is answered with a white brush and never reaches the base procedure.
         If m.Msg = &H138 Then
-            m.Result = CreateSolidBrush(&HFFFFFF)
+            If _WhiteBrush = IntPtr.Zero Then
+                _WhiteBrush = CreateSolidBrush(&HFFFFFF)
+            End If
+            m.Result = _WhiteBrush
         Else
             ' While read-only with the list open, the next &H111 closes the list and is swallowed,
             ' so picking an item does not change the selection.
@@ -127,5 +133,13 @@ Public Class clsComboBox
         ' No commit event is raised while read-only.
         If _ReadOnly Then Exit Sub
         MyBase.OnSelectionChangeCommitted(e)
+    End Sub
+
+    Protected Overrides Sub OnHandleDestroyed(ByVal e As EventArgs)
+        MyBase.OnHandleDestroyed(e)
+        If _WhiteBrush <> IntPtr.Zero Then
+            DeleteObject(_WhiteBrush)
+            _WhiteBrush = IntPtr.Zero
+        End If
     End Sub
 End Class
