@@ -41,9 +41,14 @@ Public Class clsDataSourceWSQL
             Return New clsEsitoQry(enEsito.erroreQuery, ex.Message)
         End Try
 
-        ' This runs outside the Try. If the reload throws, the caller gets the exception even
-        ' though the update is already written.
-        Me._records(row) = readRecord(CType(values("id"), Long))
+        ' The update is already written. If the reload fails, for example because the source query
+        ' no longer returns the row, the row leaves the cache and the result stays ok.
+        Try
+            Me._records(row) = readRecord(CType(values("id"), Long))
+        Catch ex As Exception
+            Me._records.RemoveAt(row)
+            Return New clsEsitoQry(enEsito.ok, ex.Message)
+        End Try
 
         Return New clsEsitoQry(enEsito.ok, "")
 
@@ -91,7 +96,13 @@ Public Class clsDataSourceWSQL
         End Try
 
         ' The new record is appended at the end of the cache, not at its sorted position.
-        Me._records.Add(readRecord(id))
+        ' The insert is already committed. If the reload fails, for example because the source query
+        ' filters the new row out, nothing is added to the cache and the result stays ok.
+        Try
+            Me._records.Add(readRecord(id))
+        Catch ex As Exception
+            Return New clsEsitoQry(enEsito.ok, ex.Message)
+        End Try
 
 
         Return New clsEsitoQry(enEsito.ok, "")
