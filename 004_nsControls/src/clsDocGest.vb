@@ -135,6 +135,7 @@ Public MustInherit Class clsDocGest
         End Function
 
         Private Sub fnOpenDoc()
+            Dim processApertura As System.Diagnostics.Process = Nothing
             Try
                 ' The file must be free before launch, or the unlock polling below would track a
                 ' lock held by someone else.
@@ -146,7 +147,7 @@ Public MustInherit Class clsDocGest
                     Dim fi As New IO.FileInfo(_fileName)
                     fi.IsReadOnly = True
                 End If
-                Dim processApertura As System.Diagnostics.Process = System.Diagnostics.Process.Start(_fileName)
+                processApertura = System.Diagnostics.Process.Start(_fileName)
 
                 ' Process.Start may return Nothing, and the main window may not exist yet.
                 ' Failures are ignored and the fields keep their last values, which are shown only
@@ -213,6 +214,7 @@ Public MustInherit Class clsDocGest
                 If _threadControl.Created Then _threadControl.Invoke(New delClosed(AddressOf onClosed), True)
                 If Not IsNothing(processApertura) Then processApertura.Close()
             Catch ex As Exception
+                If Not IsNothing(processApertura) Then processApertura.Close()
                 If _threadControl.Created Then
                     _threadControl.Invoke(New delThrowException(AddressOf onThrowException), ex)
                 Else
@@ -365,6 +367,7 @@ Public MustInherit Class clsDocGest
 
                 If _threadControl.Created Then _threadControl.Invoke(New delClosed(AddressOf onClosed), True)
             Catch ex As Exception
+                _openFailed = True
                 If _threadControl.Created Then
                     _threadControl.Invoke(New delThrowException(AddressOf onThrowException), ex)
                 Else
@@ -373,6 +376,8 @@ Public MustInherit Class clsDocGest
             End Try
         End Sub
 
+        Private _openFailed As Boolean = False
+
         ''' <summary>
         ''' Starts True so ndWordDoc waits for the worker's lock check instead of reading too early.
         ''' </summary>
@@ -380,13 +385,14 @@ Public MustInherit Class clsDocGest
         Public ReadOnly Property ndWordDoc As nsO.clsWordDoc
             Get
                 ' Up to 100 tries of 100 ms, about ten seconds, for the lock check to pass. After
-                ' that the wait for _WordDoc has no limit.
+                ' that it waits for _WordDoc until the worker sets it or fails.
                 Dim i As Integer = 1
                 Do
                     If Not _inUse Then
-                        Do While IsNothing(_WordDoc)
+                        Do While IsNothing(_WordDoc) AndAlso Not _openFailed
                             System.Threading.Thread.Sleep(200)
                         Loop
+                        If IsNothing(_WordDoc) Then Throw New Exception("Impossibile aprire il documento Word nella sub fnOpenDoc")
                         Return _WordDoc
                     Else
                         Threading.Thread.Sleep(100)
