@@ -556,7 +556,9 @@ Public Class clsGriglia
             Else
                 _view.setTopFilterActive(False)
             End If
-            CType(_view, Control).Invoke(New delDataChanged(AddressOf onDataChanged), New EventArgs)
+            If CType(_view, Control).IsHandleCreated Then
+                CType(_view, Control).Invoke(New delDataChanged(AddressOf onDataChanged), New EventArgs)
+            End If
         End If
     End Sub
     Private Sub onDataChanged(ByVal e As EventArgs)
@@ -1112,7 +1114,7 @@ Public Class clsGriglia
         s.orderBy.lstOrderBy.Clear()
         For Each colName As String In colNameSort
             If colName.EndsWith(" desc", StringComparison.OrdinalIgnoreCase) Then
-                Dim sep As String = colName.Substring(0, colName.IndexOf(" desc"))
+                Dim sep As String = colName.Substring(0, colName.Length - " desc".Length)
                 s.orderBy.lstOrderBy.Add(New clsOrderBy(sep, False))
             Else
                 s.orderBy.lstOrderBy.Add(New clsOrderBy(colName, True))
