@@ -1091,16 +1091,18 @@ Public Class clsGrigliaMolti
         For Each nCol2 In arr
             col = _view.columns(nCol2)
             sw.fnScrivi(col.Name)
+            Dim prg As clsPrgColSettings = Nothing
+            Me.lstPrgColSettings.TryGetValue(col.Name, prg)
 
             'width
-            If col.Width = Me.lstPrgColSettings(col.Name).width Then
+            If prg IsNot Nothing AndAlso col.Width = prg.width Then
                 sw.fnScrivi(-1)
             Else
                 sw.fnScrivi(col.Width)
             End If
 
             'Visible
-            If col.Visible = Me.lstPrgColSettings(col.Name).visible Then
+            If prg IsNot Nothing AndAlso col.Visible = prg.visible Then
                 'Niente
                 sw.fnScrivi(CByte(128)) '0b10000000
             Else
@@ -1109,7 +1111,7 @@ Public Class clsGrigliaMolti
             End If
 
             'Allineamento
-            If CByte(col.DefaultCellStyle.Alignment) = Me.lstPrgColSettings(col.Name).alignment Then
+            If prg IsNot Nothing AndAlso CByte(col.DefaultCellStyle.Alignment) = prg.alignment Then
                 'Niente
                 sw.fnScrivi(CByte(255)) '0b11111111
             Else
@@ -1148,7 +1150,8 @@ Public Class clsGrigliaMolti
                     ic = New clsImpostazioniColonna
                     sr.fnLeggi(ic.nome)
                     sr.fnLeggi(ic.width)
-                    sr.fnLeggi(ic.visibile)
+                    Dim vis As Byte
+                    sr.fnLeggi(vis)
                     sr.fnLeggi(ic.allineamento)
                     If _view.columns.Contains(ic.nome) Then
                         col = _view.columns(ic.nome)
@@ -1156,22 +1159,21 @@ Public Class clsGrigliaMolti
                         ' in the grid.
                         col.DisplayIndex = i
                         i += 1
-                        ' Width -1 means the admin width is used, which again requires a baseline
-                        ' entry for the column.
+                        ' Width -1 means the admin width is used, when a baseline entry exists
+                        ' for the column.
                         If ic.width = -1 Then
-                            col.Width = Me.lstPrgColSettings(col.Name).width
+                            If Me.lstPrgColSettings.ContainsKey(col.Name) Then col.Width = Me.lstPrgColSettings(col.Name).width
                         Else
                             col.Width = ic.width
                         End If
-                        Select Case ic.visibile
-                            Case False
-                                col.Visible = False
-                            Case True
-                                col.Visible = True
-                        End Select
+                        If vis = CByte(128) Then
+                            If Me.lstPrgColSettings.ContainsKey(col.Name) Then col.Visible = Me.lstPrgColSettings(col.Name).visible
+                        Else
+                            col.Visible = (vis <> 0)
+                        End If
                         ' Alignment 255 means the admin alignment is used.
                         If ic.allineamento = CByte(255) Then
-                            col.DefaultCellStyle.Alignment = CType(Me.lstPrgColSettings(col.Name).alignment, DataGridViewContentAlignment)
+                            If Me.lstPrgColSettings.ContainsKey(col.Name) Then col.DefaultCellStyle.Alignment = CType(Me.lstPrgColSettings(col.Name).alignment, DataGridViewContentAlignment)
                         Else
                             col.DefaultCellStyle.Alignment = CType(ic.allineamento, DataGridViewContentAlignment)
                         End If
