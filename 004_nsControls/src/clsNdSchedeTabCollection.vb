@@ -58,6 +58,7 @@ Public Class clsNdSchedeTabCollection
     ''' </summary>
     Private Function Add1(ByVal value As Object) As Integer Implements System.Collections.IList.Add
         Me.Add(CType(value, clsNdSchedeTab))
+        Return myList.Count - 1
     End Function
 
     Private Sub Clear1() Implements System.Collections.IList.Clear
