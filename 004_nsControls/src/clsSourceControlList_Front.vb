@@ -65,6 +65,7 @@ Public MustInherit Class clsSourceControlList
         With ndDt
             If IsNothing(filter) Then
                 For i = 0 To .Rows.Count - 1
+                    If IsDBNull(.Rows(i).Item(colValueName)) Then Continue For
                     curValue = .Rows(i).Item(colValueName)
                     If Not getHashSet.Contains(curValue) Then
                         getHashSet.Add(curValue)
@@ -73,6 +74,7 @@ Public MustInherit Class clsSourceControlList
             Else
                 Dim dr() As DataRow = .Select(filter.ndToDT)
                 For i = 0 To dr.Length - 1
+                    If IsDBNull(dr(i).Item(colValueName)) Then Continue For
                     curValue = dr(i).Item(colValueName)
                     If Not getHashSet.Contains(curValue) Then
                         getHashSet.Add(curValue)
@@ -263,7 +265,7 @@ Public MustInherit Class clsSourceControlList_OnlyValue
             ' column give A, B. The resulting view is detached from ndDt, so later reloads do not
             ' reach it.
             For i = 0 To dr.Length - 1
-                curValue = dr(i).Item(colValueName)
+                curValue = If(IsDBNull(dr(i).Item(colValueName)), Nothing, dr(i).Item(colValueName))
                 If Not hshSet.Contains(curValue) Then
                     hshSet.Add(curValue)
                     myDt.Rows.Add(New Object() {curValue})
@@ -278,6 +280,7 @@ Public MustInherit Class clsSourceControlList_OnlyValue
         With ndDt
             If IsNothing(filter) Then
                 For i = 0 To .Rows.Count - 1
+                    If IsDBNull(.Rows(i).Item(colValueName)) Then Continue For
                     curValue = .Rows(i).Item(colValueName)
                     If Not getHashSet.Contains(curValue) Then
                         getHashSet.Add(curValue)
@@ -286,6 +289,7 @@ Public MustInherit Class clsSourceControlList_OnlyValue
             Else
                 Dim dr() As DataRow = .Select(filter.ndToDT)
                 For i = 0 To dr.Length - 1
+                    If IsDBNull(dr(i).Item(colValueName)) Then Continue For
                     curValue = dr(i).Item(colValueName)
                     If Not getHashSet.Contains(curValue) Then
                         getHashSet.Add(curValue)
