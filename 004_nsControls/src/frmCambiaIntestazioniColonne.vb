@@ -44,7 +44,7 @@ Public Class frmCambiaIntestazioniColonne
         ' they were.
         For i As Integer = 0 To dgv.Rows.Count - 1
             Dim colname As String = CStr(dgv.Rows(i).Cells("Nome Colonna").Value)
-            _columns.Item(colname).HeaderText = CStr(dgv.Rows(i).Cells("Nuova Intestazione").Value)
+            _columns.Item(colname).HeaderText = Convert.ToString(dgv.Rows(i).Cells("Nuova Intestazione").Value)
         Next
         Me.Close()
     End Sub
