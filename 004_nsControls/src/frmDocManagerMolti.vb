@@ -160,6 +160,7 @@ Public Class frmDocManagerMolti
 
     Private Sub frmDocManagerMolti_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         ' fnDragDrop only adds rows to the data, so the grid has to be resynced here.
+        If Not bttNuovo.Enabled Then Exit Sub
         fnDragDrop(Me, e, idFiltroColName, idFiltro, docGest, dgvDoc.ndDati)
         dgvDoc.fnResync()
     End Sub
