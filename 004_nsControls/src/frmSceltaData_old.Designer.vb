@@ -94,7 +94,7 @@ Partial Class frmSceltaData_old
         Me.mc.Header.TextColor = System.Drawing.Color.White
         Me.mc.ImageList = Nothing
         Me.mc.Location = New System.Drawing.Point(0, 0)
-        Me.mc.MaxDate = New Date(2017, 9, 12, 10, 51, 42, 243)
+        Me.mc.MaxDate = Date.Now.AddYears(10)
         Me.mc.MinDate = New Date(1997, 9, 12, 10, 51, 42, 243)
         Me.mc.Month.BackgroundImage = Nothing
         Me.mc.Month.DateFont = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
