@@ -127,11 +127,13 @@ Imports ns
     Public Overrides Sub fnAggiornaAspetto(ByVal motivo As nsControls.enAggiornaAspetto)
         'Aggiorna lo stato del checkbox in base a:
         'digitazioneConsentita, blocco, obbligatorio
+        Dim vecchioFont As Font = ndPar.lblFont
         If ndStato.flag.obbligatorio Then
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Bold)
         Else
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Regular)
         End If
+        If vecchioFont IsNot Nothing AndAlso vecchioFont IsNot ndStato.lblFont Then vecchioFont.Dispose()
         ndStato.lblPuntini = puntiniLabel()
 
         ' Leaves room for the icon. With Width 416 and lblWidth 104 the box is 289 wide.
@@ -159,7 +161,7 @@ Imports ns
             chk.Cursor = Cursors.Default
             ndStato.icona = getIco("sfoglia")
         Else
-            chk.ReadOnly = False
+            chk.ReadOnly = Not ndStato.flag.digitazioneConsentita
             chk.Cursor = Cursors.Default
             ndStato.icona = Nothing
         End If
