@@ -31,7 +31,7 @@ Public Class ndCalendarColumn
             ' Ensure that the cell used for the template is a CalendarCell.
 
             If Not value Is Nothing AndAlso _
-                Not value.GetType().IsAssignableFrom(GetType(ndCalendarCell)) Then
+                Not GetType(ndCalendarCell).IsAssignableFrom(value.GetType()) Then
 
                 Throw New InvalidCastException("Must be a CalendarCell")
             End If
