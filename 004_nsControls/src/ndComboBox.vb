@@ -189,14 +189,19 @@ Public Class ndComboBox
     'Overrides Private e Protected
     '*************************************************************************
 
+    Private _lblFontCreato As Font
+
     Public Overrides Sub fnAggiornaAspetto(ByVal motivo As enAggiornaAspetto)
 
         'Aggiona i valori di larghezza e highlight che posso aver cambiato a runtime.
+        Dim fontPrec As Font = _lblFontCreato
         If ndStato.flag.obbligatorio Then
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Bold)
         Else
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Regular)
         End If
+        _lblFontCreato = ndPar.lblFont
+        If Not IsNothing(fontPrec) Then fontPrec.Dispose()
 
         ndStato.lblPuntini = puntiniLabel()
 
@@ -280,6 +285,7 @@ Public Class ndComboBox
         ' base bind are not flagged as changed.
         Dim arm As ndControlloSingolo.clsNdStato.enOpInCorso = ndStato.operazioneInCorso
         ndStato.operazioneInCorso = clsNdStato.enOpInCorso.associa
+        Try
 
         'Cerco la tabella.
         'se non la trovo devo lanciare un errore: 
@@ -291,7 +297,9 @@ Public Class ndComboBox
 
         MyBase.fnAssocia(dati, tabella, numRecord, id)
 
-        ndStato.operazioneInCorso = arm
+        Finally
+            ndStato.operazioneInCorso = arm
+        End Try
     End Sub
 
     Private WithEvents _list As iSourceControlList
@@ -307,7 +315,7 @@ Public Class ndComboBox
 
         ' If an internal error is already set, the list lookup is skipped, but the base class
         ' still runs.
-        If Not (Not IsNothing(err) AndAlso err.tipo = enTipoErrore.interno) Then
+        If Not IsNothing(_list) AndAlso Not (Not IsNothing(err) AndAlso err.tipo = enTipoErrore.interno) Then
 
             ' A result of Nothing means the text matched no list entry. Empty text is never an
             ' error, and when valueInList is False the typed text is kept as the value.
@@ -369,9 +377,12 @@ Public Class ndComboBox
             ' raises is ignored. The previous state is restored afterwards rather than reset, so a
             ' load inside fnAssocia stays in binding mode.
             ndStato.operazioneInCorso = clsNdStato.enOpInCorso.associa
-            Dim rowSource As DataView = _list.getDataview(_listFilterAutoComplete, _listColValueName, _listColSortName, _listDistinct)
-            cmb.DataSource = rowSource
-            ndStato.operazioneInCorso = arm
+            Try
+                Dim rowSource As DataView = _list.getDataview(_listFilterAutoComplete, _listColValueName, _listColSortName, _listDistinct)
+                cmb.DataSource = rowSource
+            Finally
+                ndStato.operazioneInCorso = arm
+            End Try
         End If
     End Sub
 
