@@ -149,7 +149,7 @@ Partial Public Class ndComboBox_OLD
         ElseIf Not ndStato.flag.digitazioneConsentita AndAlso ndStato.flag.sfoglia Then
             cmb.ReadOnly = True
             cmb.Cursor = Cursors.No
-            ndStato.icona = getIco("digitazioneConsentita")
+            ndStato.icona = getIco("cercaobbligatorio")
         ElseIf ndStato.flag.sfoglia Then
             cmb.ReadOnly = False
             cmb.Cursor = Cursors.Default
