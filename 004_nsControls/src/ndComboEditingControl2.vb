@@ -262,8 +262,10 @@ Public Class ndComboEditingControl2
         ' Fare notificare alla griglia dello stato modificato ogni cambiamento
         ' del testo generi una risposta nella griglia invece che attende fino alla
         ' perdita di focus. 
-        _valueIsChanged = True
-        Me.EditingControlDataGridView.NotifyCurrentCellDirty(True)
+        If Me.Text <> _valoreIniziale Then
+            _valueIsChanged = True
+            Me.EditingControlDataGridView.NotifyCurrentCellDirty(True)
+        End If
         ' Runs the same comparison with the initial text for a selection made from the list.
         OnTextChanged(e)
     End Sub
