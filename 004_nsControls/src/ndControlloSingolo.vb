@@ -231,6 +231,7 @@ Partial Public Class ndControlloSingolo
         ' here and an enclosing operation keeps its own state.
         Dim svOpInCorso As clsNdStato.enOpInCorso = ndStato.operazioneInCorso
         ndStato.operazioneInCorso = clsNdStato.enOpInCorso.associa
+        Try
         ' Reads ndUserInfo, which is marked as a Unity Dependency, so it has to be assigned
         ' before association.
         If ndUserInfo.isPrg Then
@@ -261,7 +262,9 @@ Partial Public Class ndControlloSingolo
         Me.valueInternal = valore
         ' Hook for subclasses, called after the bound value is already shown.
         fnAssociaEnd()
-        ndStato.operazioneInCorso = svOpInCorso
+        Finally
+            ndStato.operazioneInCorso = svOpInCorso
+        End Try
     End Sub
     Private Sub iCtlAssociatoSingoloCampo_fnAssocia(ByVal dati As nsDB.clsDati, ByVal nomeTabella As String, Optional ByVal numRecord As Integer = 0, Optional ByVal id As Long = -1) Implements iCtlAssociatoSingoloCampo.fnAssocia
         Me.fnAssocia(dati, nomeTabella, numRecord, id)
@@ -545,6 +548,7 @@ Partial Public Class ndControlloSingolo
         ' Set before formatting so isVisualFormat picks the edit format for an editable
         ' control.
         Me.ndStato.focused = True
+        If IsNothing(ndStato.origineDati.dr) Then Return
         ' Keeps the erroneous text visible, as on Leave.
         If Me.getErr.tipo = enTipoErrore.interno Then Return
 
