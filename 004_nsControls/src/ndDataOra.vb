@@ -44,10 +44,10 @@
 
     Private Sub txtData_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtData.KeyDown
         If ndStato.lstBlocchi.Count = 0 AndAlso (ndDigitazioneConsentita OrElse ndStato.flag.sfoglia) Then
-            If e.KeyCode = Keys.Escape Then setDataValue(ndStato.origineDati.valoreIniziale)
+            If e.KeyCode = Keys.Escape AndAlso Not IsNothing(ndStato.origineDati.dr) Then setDataValue(ndStato.origineDati.valoreIniziale)
         End If
-        ' Reads the bound column through dr, so the control must already be bound to a row.
-        If ndStato.origineDati.dr.Table.Columns(ndNomeCampo).DataType Is GetType(Date) Then
+        ' Reads the bound column through dr, and is skipped while no row is bound.
+        If Not IsNothing(ndStato.origineDati.dr) AndAlso ndStato.origineDati.dr.Table.Columns(ndNomeCampo).DataType Is GetType(Date) Then
             ' Down moves forward one day and Up moves back one day. With an empty or invalid
             ' value, or an internal error, either key sets today's date without shifting it.
             ' Handled stops the caret from moving.
@@ -157,13 +157,13 @@
                         frm.ShowDialog()
                         If frm.ndDataScelta.HasValue Then
                             Dim dat As Date = frm.ndDataScelta.Value
-                            If IsDBNull(ndDataValue) Then
+                            If IsDBNull(ndDataValue) OrElse Not IsDate(ndDataValue) Then
                                 setDataValue(dat)
                             Else
                                 Dim dat2 As Date = ndDataValue
                                 ' Keeps the time of day of the current value and takes only the
-                                ' date from the calendar. An empty value takes the chosen date as
-                                ' it is.
+                                ' date from the calendar. An empty or invalid value takes the
+                                ' chosen date as it is.
                                 dat = New Date(dat.Year, dat.Month, dat.Day, dat2.Hour, dat2.Minute, dat2.Second)
                                 setDataValue(dat)
                             End If
@@ -172,6 +172,7 @@
                             ' listeners as evIcoSfogliaClick.
                             onEvIcoSfogliaClick(Me, New EventArgs)
                         End If
+                        frm.Dispose()
                     End If
                 End If
                 Me.Cursor = Cursors.Hand
@@ -266,11 +267,13 @@
 
     Public Overrides Sub fnAggiornaAspetto(ByVal motivo As enAggiornaAspetto)
         'setta le caratteristiche del carattere in base agli stati
+        Dim vecchioFont As Font = ndPar.lblFont
         If ndStato.flag.obbligatorio Then
             ndPar.lblFont = New Font(ndStato.lblFont, Drawing.FontStyle.Bold)
         Else
             ndPar.lblFont = New Font(ndStato.lblFont, Drawing.FontStyle.Regular)
         End If
+        If vecchioFont IsNot Nothing AndAlso vecchioFont IsNot ndStato.lblFont Then vecchioFont.Dispose()
 
         'setta i puntini per allineare eventuale label posta a sinistra
         ndStato.lblPuntini = puntiniLabel()
@@ -397,7 +400,7 @@
 
                     Select Case d
                         Case "oggi"
-                            value = Now.Date
+                            d = Now.Date.ToShortDateString()
                     End Select
 
 
@@ -408,19 +411,19 @@
                     ' Only the first three letters are compared.
                     Select Case Mid(d, 1, 3)
                         Case "lun"
-                            value = datTmp.AddDays(1)
+                            d = datTmp.AddDays(1).ToShortDateString()
                         Case "mar"
-                            value = datTmp.AddDays(2)
+                            d = datTmp.AddDays(2).ToShortDateString()
                         Case "mer"
-                            value = datTmp.AddDays(3)
+                            d = datTmp.AddDays(3).ToShortDateString()
                         Case "gio"
-                            value = datTmp.AddDays(4)
+                            d = datTmp.AddDays(4).ToShortDateString()
                         Case "ven"
-                            value = datTmp.AddDays(5)
+                            d = datTmp.AddDays(5).ToShortDateString()
                         Case "sab"
-                            value = datTmp.AddDays(6)
+                            d = datTmp.AddDays(6).ToShortDateString()
                         Case "dom"
-                            value = datTmp.AddDays(7)
+                            d = datTmp.AddDays(7).ToShortDateString()
                     End Select
 
                     If isOnlyNumber(d) Then
