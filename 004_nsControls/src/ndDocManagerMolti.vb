@@ -287,8 +287,9 @@ Public Class ndDocManagerMolti
                 ' The grid's placeholder row for new entries opens no window.
                 If Not _dgv.Rows(_dgv.CurrentRow.Index).IsNewRow Then
                     ' The window is read-only if either the grid or this manager is read-only.
-                    Dim frmAlle As New frmDocManagerMolti(_man, _dgv, _dgv.ReadOnly Or _man.ndReadOnly)
-                    frmAlle.ShowDialog()
+                    Using frmAlle As New frmDocManagerMolti(_man, _dgv, _dgv.ReadOnly Or _man.ndReadOnly)
+                        frmAlle.ShowDialog()
+                    End Using
                 End If
             End If
         End Sub
