@@ -636,7 +636,7 @@ Public Class ndGriglia
                 ' display 1, clicked column at 4. Moving to the end shifts the clicked column to
                 ' 3, so the second assignment puts the shown column at 4, right after it. Setting
                 ' 5 directly would leave a gap.
-                col.DisplayIndex = Me.Columns(cmsOpeningInfo.ColumnIndex).DisplayIndex + 1
+                If cmsOpeningInfo.ColumnIndex > -1 Then col.DisplayIndex = Me.Columns(cmsOpeningInfo.ColumnIndex).DisplayIndex + 1
                 col.Visible = True
                 p.setColVisibility(col.Name, enColVisibility.show)
             End If
