@@ -117,7 +117,8 @@ Public Class ndGrigliaW
     Protected Overrides Sub OnUserDeletingRow(e As System.Windows.Forms.DataGridViewRowCancelEventArgs)
 
         ' Same offset as the other handlers, so grid row 4 is logic row 2.
-        p.fnUserDeletingRow(e.Row.Index - 2, e.Cancel)
+        ' The filter rows above have no logic row and are not deleted.
+        If e.Row.Index < numRigheFiltro Then e.Cancel = True Else p.fnUserDeletingRow(e.Row.Index - 2, e.Cancel)
         MyBase.OnUserDeletingRow(e)
     End Sub
 
