@@ -90,11 +90,13 @@ Public Class ndLabel
 #End Region
 
     Public Sub fnAggiornaAspetto()
+        Dim fontPrecedente As Font = s.ndFont
         If s.obbligatorio Then
-            s.ndFont = New Font(s.ndFont, FontStyle.Bold)
+            s.ndFont = New Font(fontPrecedente, FontStyle.Bold)
         Else
-            s.ndFont = New Font(s.ndFont, FontStyle.Regular)
+            s.ndFont = New Font(fontPrecedente, FontStyle.Regular)
         End If
+        fontPrecedente.Dispose()
         s.ndPuntini = puntiniLabel()
         Me.Invalidate()
     End Sub
