@@ -39,6 +39,8 @@ Public Class ndSchede
   Private WithEvents myTabs As New clsNdSchedeTabCollection
   Private WithEvents tabVis As clsNdSchedeTab = Nothing
   Private ndStato As New clsNdStatoSchede
+  Private fntNodoSelezionato As Font = Nothing
+  Private fntNodoNormale As Font = Nothing
 
   ''' <summary>
   ''' Content serialization makes the designer save the tree's nodes.
@@ -58,9 +60,13 @@ Public Property Tabs() As clsNdSchedeTabCollection
     End Get
     Set(ByVal value As clsNdSchedeTabCollection)
       lblTitolo.Text = Now.ToString
+      If value Is myTabs Then Return
       ' The old collection is emptied before it is replaced.
       myTabs.Clear()
       myTabs = value
+      For A As Integer = 0 To myTabs.Count - 1 Step 1
+        myTabs_evAdd(myTabs(A))
+      Next A
     End Set
   End Property
 
@@ -223,11 +229,16 @@ Public Property Tabs() As clsNdSchedeTabCollection
     Dim OK As Boolean
 
     ' Only top-level nodes get the bold italic or regular font; child nodes keep their font.
+    ' The two fonts are made once and shared by every top-level node, also by hidden ones.
+    If IsNothing(fntNodoSelezionato) Then
+      fntNodoSelezionato = New Font(Me.menu.Font, FontStyle.Bold Or FontStyle.Italic)
+      fntNodoNormale = New Font(Me.menu.Font, FontStyle.Regular)
+    End If
     For A As Integer = 0 To Me.menu.Nodes.Count - 1 Step 1
       If Me.menu.Nodes.Item(A) Is Me.menu.SelectedNode Then
-        Me.menu.Nodes.Item(A).NodeFont = New Font(Me.menu.Font, FontStyle.Bold Or FontStyle.Italic)
+        Me.menu.Nodes.Item(A).NodeFont = fntNodoSelezionato
       Else
-        Me.menu.Nodes.Item(A).NodeFont = New Font(Me.menu.Font, FontStyle.Regular)
+        Me.menu.Nodes.Item(A).NodeFont = fntNodoNormale
       End If
     Next A
 
