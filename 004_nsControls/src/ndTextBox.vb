@@ -103,11 +103,13 @@ Public Class ndTextBox
     End Property
 
     Public Overrides Sub fnAggiornaAspetto(motivo As enAggiornaAspetto)
+        Dim vecchioFont As Font = ndPar.lblFont
         If ndStato.flag.obbligatorio Then
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Bold)
         Else
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Regular)
         End If
+        If vecchioFont IsNot Nothing AndAlso vecchioFont IsNot ndStato.lblFont Then vecchioFont.Dispose()
 
         ndStato.lblPuntini = puntiniLabel()
 
@@ -200,7 +202,7 @@ Public Class ndTextBox
         End If
 
         If Not IsNothing(_list) Then
-            If CStr(value) = "" OrElse IsDBNull(value) Then
+            If IsDBNull(value) OrElse CStr(value) = "" Then
                 'nessuna selezione
             Else
                 ' When free text is allowed, a value missing from the list is kept as typed. When
@@ -338,7 +340,11 @@ Public Class ndTextBox
         System.Threading.Thread.Sleep(300)
         If Not Me.IsDisposed Then
             Dim del As New delLoadList(AddressOf fnLoadList)
-            Me.Invoke(del)
+            Try
+                Me.Invoke(del)
+            Catch ex As InvalidOperationException When Me.IsDisposed OrElse Not Me.IsHandleCreated
+                ' Control closed while waiting; nothing to load.
+            End Try
         End If
     End Sub
     Private Sub fnLoadList()
@@ -370,10 +376,10 @@ Public Class ndTextBox
     Private Sub txt_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt.KeyDown
         If ndStato.lstBlocchi.Count = 0 AndAlso (ndDigitazioneConsentita OrElse ndStato.flag.sfoglia) Then
             ' Escape restores the value the field was loaded with.
-            If e.KeyCode = Keys.Escape Then setDataValue(ndStato.origineDati.valoreIniziale)
+            If e.KeyCode = Keys.Escape AndAlso Not IsNothing(ndStato.origineDati.dr) Then setDataValue(ndStato.origineDati.valoreIniziale)
 
             ' freccia su/giu, incremento/decremento data
-            If ndStato.origineDati.dr.Table.Columns(ndNomeCampo).DataType Is GetType(Date) AndAlso _
+            If Not IsNothing(ndStato.origineDati.dr) AndAlso ndStato.origineDati.dr.Table.Columns(ndNomeCampo).DataType Is GetType(Date) AndAlso _
                     (e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) Then
                 Dim newData As Date
                 ' With an error, an empty value or a non-date, the arrows reset the value to
@@ -479,6 +485,7 @@ Public Class ndTextBox
                         If frm.ndDataScelta.HasValue Then
                             setDataValue(frm.ndDataScelta.Value)
                         End If
+                        frm.Dispose()
 
                     Else
                         onEvIcoSfogliaClick(Me, New EventArgs())
