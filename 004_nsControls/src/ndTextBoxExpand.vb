@@ -28,7 +28,7 @@ Public Class ndTextBoxExpand
 
         ' The extra "a" makes a trailing newline count as a line and gives empty text one line of
         ' height. 8 px are added for the border, e.g. 13 px text gives a height of 21.
-        size = TextRenderer.MeasureText(Me.Text & "a", Me.Font)
+        size = TextRenderer.MeasureText(Me.Text & "a", Me.Font, New Size(txt.ClientSize.Width, Integer.MaxValue), TextFormatFlags.WordBreak Or TextFormatFlags.TextBoxControl)
         sNewHeight = size.Height + 8
 
         If Me.Height <> sNewHeight Then
