@@ -56,7 +56,7 @@ Public Class ndTextColumn
         End Get
         Set(ByVal value As DataGridViewCell)
             If (value IsNot Nothing) AndAlso _
-               Not value.GetType().IsAssignableFrom(GetType(ndTextCell)) Then
+               Not GetType(ndTextCell).IsAssignableFrom(value.GetType()) Then
                 Throw New InvalidCastException("Must be a ndTextCell")
             End If
             MyBase.CellTemplate = value
@@ -204,18 +204,18 @@ Public Class ndTextCell
     Private Function allowIcoSfoglia(ByVal rowIndex As Integer) As Boolean
         ' A negative index is a header row.
         If rowIndex < 0 Then Return False
-        If Me.ReadOnly Then Return False
+        If Me.DataGridView.ReadOnly OrElse (Me.GetInheritedState(rowIndex) And DataGridViewElementStates.ReadOnly) <> 0 Then Return False
         Dim column As ndTextColumn = CType(Me.DataGridView.Columns(Me.ColumnIndex), ndTextColumn)
         If Not column.ndIcoSfoglia Then Return False
         If TypeOf column.DataGridView Is ndGrigliaMolti Then
             Dim dgv As ndGrigliaMolti = CType(column.DataGridView, ndGrigliaMolti)
             ' The new row is checked with -1 in place of a row index.
-            If Me.RowIndex = dgv.NewRowIndex Then
+            If rowIndex = dgv.NewRowIndex Then
                 Return dgv.isEditable(-1, _
                                  column.Name, _
                                  "")
             Else
-                Return dgv.isEditable(Me.RowIndex, _
+                Return dgv.isEditable(rowIndex, _
                                  column.Name, _
                                  "")
             End If
@@ -256,12 +256,12 @@ Public Class ndTextCell
               value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts)
         ' The icon is drawn after the base paint so it sits over the text. It shows on the
         ' current cell or the cell under the mouse.
-        If allowIcoSfoglia(Me.RowIndex) Then
+        If allowIcoSfoglia(rowIndex) Then
             Dim dgv As DataGridView = DataGridView
             Dim pos As Point = Me.DataGridView.PointToClient(Cursor.Position)
             Dim hti As DataGridView.HitTestInfo = dgv.HitTest(pos.X, pos.Y)
-            Dim isCurrentCell As Boolean = dgv.CurrentCellAddress.X = ColumnIndex And dgv.CurrentCellAddress.Y = RowIndex
-            Dim isToBeShown As Boolean = hti.ColumnIndex = ColumnIndex And hti.RowIndex = RowIndex
+            Dim isCurrentCell As Boolean = dgv.CurrentCellAddress.X = ColumnIndex And dgv.CurrentCellAddress.Y = rowIndex
+            Dim isToBeShown As Boolean = hti.ColumnIndex = ColumnIndex And hti.RowIndex = rowIndex
             If isCurrentCell Or isToBeShown Then
                 Dim ico As Icon = getIco("sfoglia2")
                 Dim r As Rectangle
