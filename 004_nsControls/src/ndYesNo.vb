@@ -167,14 +167,19 @@ Public Class ndYesNo
 
 #Region "private"
 
+    Private _fontCreato As Font
+
     Public Overrides Sub fnAggiornaAspetto(ByVal motivo As enAggiornaAspetto)
 
+        Dim fontPrecedente As Font = _fontCreato
 
         If ndStato.flag.obbligatorio Then
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Bold)
         Else
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Regular)
         End If
+        _fontCreato = ndPar.lblFont
+        If fontPrecedente IsNot Nothing Then fontPrecedente.Dispose()
 
         ndStato.lblPuntini = Me.puntiniLabel
 
@@ -204,8 +209,8 @@ Public Class ndYesNo
             ndStato.icona = modulo.getIco("sfoglia")
 
         Else
-            chk1.ReadOnly = False
-            chk2.ReadOnly = False
+            chk1.ReadOnly = Not ndStato.flag.digitazioneConsentita
+            chk2.ReadOnly = Not ndStato.flag.digitazioneConsentita
             chk1.Cursor = Cursors.Default
             chk2.Cursor = Cursors.Default
 
