@@ -146,7 +146,7 @@ Public Class clsStampaDocumentoGest
             '### So già che la print meterrà dirty il documento
             '### Se ho agganciato un evento devo salvare preventivamente il fatto che stampo così che in fnSalva
             '### trovo già la flag ed il doc viene eventualmente marcato come stampato
-            If IsNothing(_printPar) = False Then
+            If _printPar.Key IsNot Nothing Then
                 ' The dictionary is case-insensitive, so the key matches entries that differ only
                 ' in letter case.
                 If IsNothing(_frmMod.s.lstPar) Then _frmMod.s.lstPar = New Dictionary(Of String, Object)(New ns.ndGen.clsCaseInsensitiveEqualityComparer)
@@ -163,7 +163,7 @@ Public Class clsStampaDocumentoGest
             sr = _frmMod.fnSalva
             ' The key is dropped right after the save, so later saves of the same form do not see
             ' the print flag again.
-            _frmMod.s.lstPar.Remove(_printPar.Key)
+            If _printPar.Key IsNot Nothing Then _frmMod.s.lstPar.Remove(_printPar.Key)
 
             '### Se la scheda non è stata salvata esco
             If sr.blnSalvato = False Then Exit Sub
@@ -213,7 +213,7 @@ Public Class clsStampaDocumentoGest
             '### So già che la cancel meterrà dirty il documento
             '### Se ho agganciato un evento devo salvare preventivamente il fatto che annulo così che in fnSalva
             '### trovo già la flag ed il doc viene eventualmente marcato come annullato
-            If IsNothing(_cancelPar) = False Then
+            If _cancelPar.Key IsNot Nothing Then
                 ' Same case-insensitive insert as for printing. The key is added if missing, then
                 ' overwritten with _cancelPar.Value.
                 If IsNothing(_frmMod.s.lstPar) Then _frmMod.s.lstPar = New Dictionary(Of String, Object)(New ns.ndGen.clsCaseInsensitiveEqualityComparer)
@@ -224,7 +224,7 @@ Public Class clsStampaDocumentoGest
             Dim sr As nsClient.frmModelloMod.clsSalvaRis
             sr = _frmMod.fnSalva
             ' The cancel flag is removed after fnSalva, whether or not the save succeeded.
-            _frmMod.s.lstPar.Remove(_cancelPar.Key)
+            If _cancelPar.Key IsNot Nothing Then _frmMod.s.lstPar.Remove(_cancelPar.Key)
 
             '### Se la scheda non è stata salvata esco
             If sr.blnSalvato = False Then Exit Sub
