@@ -115,7 +115,7 @@ Public Class clsStampaFatturaDeposito
         If dr_Dep("verbale") <> "" Then
             fraseSequestro = "Veicolo oggetto di " & dr_Dep("motivoDeposito") & " con verbale " & dr_Dep("verbale") & " di data "
             If Not IsDBNull(dr_Dep("verbaleDataOra")) Then fraseSequestro &= CDate(dr_Dep("verbaleDataOra")).ToString("dd/MM/yyyy")
-            fraseSequestro &= " (data prelievo " & CDate(dr_Dep("InizioDepositoDataOra")).ToString("dd/MM/yyyy") & ")"
+            If Not IsDBNull(dr_Dep("InizioDepositoDataOra")) Then fraseSequestro &= " (data prelievo " & CDate(dr_Dep("InizioDepositoDataOra")).ToString("dd/MM/yyyy") & ")"
             ' Only a quote document that is not cancelled and belongs to this deposit counts;
             ' 1/1/1900 marks that none was found.
             Dim dPreventivo As Date = ns._object.nvl(nsClient.modAvvio.db.fnExeScalar("Select _D.dateCreate from documenti D left join _doc _D on D.id_doc=_D.id where D.cancel=0 and D.tipo='preventivoDeposito' and D.id_Depositi=" & dr_Dep("id")), #1/1/1900#)
