@@ -33,10 +33,10 @@ Public Class clsStampaFatturaOfficina
         dr = drF
 
         'Recupero dati cliente
-        Dim drC = db.fnExeDR("Select C.* from clienti C where C.id=" & drF("id_Clienti"))
+        Dim drC = db.fnExeDR("Select C.* from clienti C where C.id=" & If(IsDBNull(drF("id_Clienti")), "NULL", drF("id_Clienti")))
 
         'recupero dati veicolo
-        Dim drV = db.fnExeDR("Select V.* from veicoli V where V.id=" & drF("id_Veicoli"))
+        Dim drV = db.fnExeDR("Select V.* from veicoli V where V.id=" & If(IsDBNull(drF("id_Veicoli")), "NULL", drF("id_Veicoli")))
 
         '===COMPILAZIONE TEMPLATE===
         Dim doc_rp As New clsWordDoc.clsReplacePar
