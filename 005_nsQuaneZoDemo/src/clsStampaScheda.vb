@@ -48,7 +48,7 @@ Public Class clsStampaScheda
         '### Parametri che vanno fissati
         doc.fnReplace("$iva$", 22D.ToString("0.##"))
         ' ### Sistema indirizzo cliente
-        doc.fnReplace("$capComune$", drCliente("comune") & " (" & drCliente("provincia") & ")")
+        doc.fnReplace("$capComune$", drCliente("cap") & " " & drCliente("comune") & " (" & drCliente("provincia") & ")")
 
         '################################################################################################################################################
         '### Campi di testo su più righe
