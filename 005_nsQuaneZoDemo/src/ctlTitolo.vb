@@ -21,6 +21,7 @@ Friend Class ctlTitolo
 #Region " Constructor"
   Public Sub New()
     MyBase.New()
+    InitializeComponent()
   End Sub
 #End Region
 
@@ -31,12 +32,13 @@ Friend Class ctlTitolo
   Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
     ' The width is reduced by 1 so the right border line falls inside the control, e.g. width 221
     ' draws x 0 to 220.
-    Dim rc As New Rectangle(0, 0, Me.Width - 1, Me.Height)
-    Dim brush As New Drawing2D.LinearGradientBrush(rc, System.Drawing.Color.Lavender, System.Drawing.Color.DarkBlue, Drawing2D.LinearGradientMode.Vertical)
-    e.Graphics.FillRectangle(brush, rc)
+    Dim rc As New Rectangle(0, 0, Me.Width - 1, Me.Height - 1)
+    Using brush As New Drawing2D.LinearGradientBrush(rc, System.Drawing.Color.Lavender, System.Drawing.Color.DarkBlue, Drawing2D.LinearGradientMode.Vertical)
+      e.Graphics.FillRectangle(brush, rc)
+    End Using
     e.Graphics.DrawRectangle(Pens.Black, rc)
 
-    Dim sf As New StringFormat
+    Using sf As New StringFormat, fntFrecce As New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold, GraphicsUnit.Point)
     ' The arrows are placed at the right edge and centred vertically, while the title is drawn at
     ' a fixed offset of 3, 5.
     sf.Alignment = StringAlignment.Far
@@ -44,11 +46,12 @@ Friend Class ctlTitolo
 
     ' When collapsed, only ">>" is drawn, not the title.
     If blnRidotto Then
-      e.Graphics.DrawString(">>", New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold, GraphicsUnit.Point), Brushes.White, rc, sf)
+      e.Graphics.DrawString(">>", fntFrecce, Brushes.White, rc, sf)
     Else
       e.Graphics.DrawString(Me.Text, Me.Font, Brushes.White, 3.0, 5.0)
-      e.Graphics.DrawString("<<", New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold, GraphicsUnit.Point), Brushes.White, rc, sf)
+      e.Graphics.DrawString("<<", fntFrecce, Brushes.White, rc, sf)
     End If
+    End Using
   End Sub
 #End Region
 
