@@ -4,17 +4,24 @@ Imports nsClient
 
 Public Class frmImportMagazzino
 
+    Private mImportInCorso As Boolean
+
     Private Sub btnSfoglia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSfoglia.Click
         If ofd.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
         txtFile.Text = ofd.FileName
     End Sub
 
     Private Sub btnImporta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImporta.Click
+        If mImportInCorso Then Exit Sub
+        mImportInCorso = True
+        Try
         'importo gli articoli
         Dim ConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtFile.Text
-        Dim cn As New OleDb.OleDbConnection(ConnectionString)
-        cn.Open()
-        Dim dt As DataTable = ns._DbConnection.ndExeDT(cn, "Select * from tab_magazzino")
+        Dim dt As DataTable
+        Using cn As New OleDb.OleDbConnection(ConnectionString)
+            cn.Open()
+            dt = ns._DbConnection.ndExeDT(cn, "Select * from tab_magazzino")
+        End Using
 
         Using cnW As SqlClient.SqlConnection = db.fnOpenCn
             ' Every insert and update runs in this one transaction. Nothing is committed unless
@@ -53,6 +60,9 @@ Public Class frmImportMagazzino
         End Using
 
         MsgBox("Importazione eseguita")
+        Finally
+            mImportInCorso = False
+        End Try
     End Sub
 
     ''' <summary>
