@@ -28,7 +28,11 @@ Public Class frmImportNoleggio
         cn = New OleDb.OleDbConnection(conString)
         cn.Open()
 
-        dti = _DbConnection.ndExeDT(cn, "Select * from tab_anagrafica")
+        Try
+            dti = _DbConnection.ndExeDT(cn, "Select * from tab_anagrafica")
+        Finally
+            cn.Dispose()
+        End Try
 
         Using cnt As SqlClient.SqlConnection = db.fnOpenCn
             Dim tnr As SqlClient.SqlTransaction
@@ -164,7 +168,7 @@ Public Class frmImportNoleggio
         ind = Trim(nvl(dr.Item("indirizzo"), ""))
         ' The incoming address replaces the stored one only when it is longer after trimming. For
         ' example, "Via Roma 12" (11 chars) replaces "Via Roma" (8 chars).
-        If CType(drOld.Item("indirizzo"), String).Trim.Length < ind.Length Then
+        If CType(nvl(drOld.Item("indirizzo"), ""), String).Trim.Length < ind.Length Then
             upsert.set_par("indirizzo", ind)
         End If
         upsert.set_par("comune", Trim(nvlV(dr.Item("citta"), drOld.Item("comune"))))
@@ -193,7 +197,7 @@ Public Class frmImportNoleggio
             Note = calcolaNote(dr)
             ' Uses the same longer-wins rule as the address. The company branch instead takes any
             ' non-empty incoming note.
-            If CType(drOld.Item("note"), String).Trim.Length < Note.Length Then
+            If CType(nvl(drOld.Item("note"), ""), String).Trim.Length < Note.Length Then
                 upsert.set_par("note", Note)
             End If
 
@@ -218,7 +222,7 @@ Public Class frmImportNoleggio
     ''' </summary>
     Private Function nvlV(ByVal item As Object, ByVal nvlVItem As Object) As Object
         If IsNothing(item) OrElse IsDBNull(item) OrElse CType(item, String) = "" Then
-            Return CType(nvlVItem, String)
+            Return CType(nvl(nvlVItem, ""), String)
         Else
             Return CType(item, String)
         End If
