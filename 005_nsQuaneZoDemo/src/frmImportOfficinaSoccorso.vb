@@ -15,9 +15,11 @@ Public Class frmImportOfficinaSoccorso
     Private Sub btnImporta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImporta.Click
         ' The Jet 4.0 provider is available only to 32-bit processes.
         Dim strConn As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtFile.Text
-        Dim cnOle As New OleDbConnection(strConn)
-        cnOle.Open()
-        Dim Dt As DataTable = ns._DbConnection.ndExeDT(cnOle, "Select * from anagrafiche")
+        Dim Dt As DataTable
+        Using cnOle As New OleDbConnection(strConn)
+            cnOle.Open()
+            Dt = ns._DbConnection.ndExeDT(cnOle, "Select * from anagrafiche")
+        End Using
         Dim cn As SqlConnection = db.fnOpenCn
         Dim tn As SqlTransaction
 
@@ -138,7 +140,7 @@ Public Class frmImportOfficinaSoccorso
         indir = Trim(creaIndirizzo(nvl(dr!cn_d_via, ""), nvl(dr!cn_c_numciv, ""), nvl(dr!cn_d_localit, "")))
         ' The stored address is replaced only by a longer one, e.g. a stored "Via Roma 1" (10
         ' chars) gives way to "Via Roma 1, Centro" (18).
-        If CStr(drOld!indirizzo).Trim.Length < indir.Length Then
+        If CStr(nvl(drOld!indirizzo, "")).Trim.Length < indir.Length Then
             upsert.set_par("indirizzo", indir)
         End If
         upsert.set_par("comune", Trim(nvlV(dr!cn_d_comune, drOld!comune)))
