@@ -149,13 +149,13 @@ Public Class frmMFattureNoleggio
             Dim note As String = ""
             ' When both notes are present they are joined on two lines. Otherwise only the
             ' non-empty one is used.
-            If dr("note") <> "" AndAlso dr("noteChiusura") <> "" Then
+            If nvl(dr("note"), "") <> "" AndAlso nvl(dr("noteChiusura"), "") <> "" Then
                 note = dr("note") & vbCrLf & dr("noteChiusura")
             Else
-                If dr("note") <> "" Then
+                If nvl(dr("note"), "") <> "" Then
                     note = dr("note")
                 Else
-                    note = dr("noteChiusura")
+                    note = nvl(dr("noteChiusura"), "")
                 End If
             End If
 
