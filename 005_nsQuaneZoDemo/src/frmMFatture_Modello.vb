@@ -126,6 +126,7 @@ Public Class frmMFatture_Modello
         If _calculating Then Return
 
         _calculating = True
+        Try
 
         totImponibile = 0
         totEsente = 0
@@ -222,7 +223,9 @@ Public Class frmMFatture_Modello
 
         Me.totaleFattura.setDataValue(totDocumento)
 
-        _calculating = False
+        Finally
+            _calculating = False
+        End Try
 
     End Sub
 
