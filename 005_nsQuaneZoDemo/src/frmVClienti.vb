@@ -65,8 +65,10 @@ Public Class frmVClienti
             Case frmScegliStampaClienti.enScelta.situazioneContabile
                 Dim frm = New frmStampaElencoFatturePagamenti(fid_clienti)
                 frm.ShowDialog()
+                frm.Dispose()
 
         End Select
+        frmSceliStampa.Dispose()
 
     End Sub
 
