@@ -91,7 +91,7 @@ Partial Public Class frmVDocumenti
             If trv.SelectedNode.Level > 0 Then
                 full = trv.SelectedNode.FullPath.Substring(trv.Nodes("nRoot").Text.Length + 1) & "\" & value
             End If
-            If lstCartelle.ContainsKey(full) Then
+            If lstCartelle.ContainsKey(full) OrElse trv.SelectedNode.Nodes.ContainsKey(value) Then
                 MsgBox("Cartella già esistente", , "Attenzione")
             Else
                 lstCartelle.Add(full, DBNull.Value)
