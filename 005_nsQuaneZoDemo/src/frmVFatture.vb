@@ -63,6 +63,10 @@ Public Class frmVFatture
 
         ' Maps the selected line letter to its invoice type, A=1 through G=7; for "E" that is 69 -
         ' 65 + 1 = 5. A line must be selected, because Asc cannot take an empty string.
+        If filterLineaFatt.SelectedItem = "" Then
+            MsgBox("Selezionare una linea fattura.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Attenzione")
+            Exit Sub
+        End If
         Dim tipoFattura As Short = Asc(filterLineaFatt.SelectedItem) - Asc("A") + 1
 
         ns._dictionary.ndAddOrSet(Of String, Object)(lstPar, "tipoFattura", tipoFattura)
@@ -111,6 +115,10 @@ Public Class frmVFatture
 
         Dim frm As frmScegliStampaNuovaAccreditoE
 
+        If filterLineaFatt.SelectedItem = "" Then
+            MsgBox("Selezionare una linea fattura.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Attenzione")
+            Exit Sub
+        End If
         Dim tipoFattura As Short = Asc(filterLineaFatt.SelectedItem) - Asc("A") + 1
         ' Credit notes use the negated type of their line, so line E gives -5. The edit, print and
         ' payment code tells credit notes from invoices by this sign.
@@ -220,8 +228,8 @@ Public Class frmVFatture
         Dim id As Long = dgv.getSelectedId
         Dim tipoFattura As Short
 
-        ' Only -1 is treated as no selection here.
-        If Not id = -1 Then
+        ' An id of 0 or less is treated as no selection here.
+        If id > 0 Then
             tipoFattura = dgv.getValue(dgv.getSelectedRowIndex, "tipoFattura")
             Select Case tipoFattura
                 ' Line E invoices and their credit notes use the Officina payment form; all others
