@@ -32,6 +32,8 @@ Module ls
         tipoDeposito.fnClear()
         tipoVeicolo.fnClear()
         periodiCostiDeposito.fnClear()
+        lineeFatt.fnClear()
+        lineeFattAccredito.fnClear()
         lineeFattDeposito.fnClear()
         aliquote.fnClear()
         tipoCliente.fnClear()
