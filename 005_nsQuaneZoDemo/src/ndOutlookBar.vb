@@ -141,25 +141,34 @@ Public Class ndOutlookBar
     If (e.State And DrawItemState.Selected) <> 0 Then
       Dim c As New Drawing2D.LinearGradientBrush(e.Bounds, Color.Orange, Color.White, Drawing2D.LinearGradientMode.Horizontal)
       e.Graphics.FillRectangle(c, e.Bounds)
+      c.Dispose()
       e.Graphics.DrawRectangle(Pens.Black, e.Bounds)
 
       ' lP insets the text 5 pixels from the row's top-left corner.
-      e.Graphics.DrawString(txt, New Font(lst.Font, lst.Font.Style Or Drawing.FontStyle.Italic), Brushes.Black, x + lP, y + lP)
+      Using f As New Font(lst.Font, lst.Font.Style Or Drawing.FontStyle.Italic)
+        e.Graphics.DrawString(txt, f, Brushes.Black, x + lP, y + lP)
+      End Using
 
     ElseIf e.Index = idxMove Then
       Dim c As New Drawing2D.LinearGradientBrush(e.Bounds, Color.Aqua, Color.White, Drawing2D.LinearGradientMode.Horizontal)
       e.Graphics.FillRectangle(c, e.Bounds)
+      c.Dispose()
       e.Graphics.DrawRectangle(Pens.Black, e.Bounds)
 
       If (e.State And DrawItemState.Selected) <> 0 Then
-        e.Graphics.DrawString(txt, New Font(lst.Font, lst.Font.Style Or Drawing.FontStyle.Bold), Brushes.Black, x + lP, y + lP)
+        Using f As New Font(lst.Font, lst.Font.Style Or Drawing.FontStyle.Bold)
+          e.Graphics.DrawString(txt, f, Brushes.Black, x + lP, y + lP)
+        End Using
       Else
-        e.Graphics.DrawString(txt, New Font(lst.Font, lst.Font.Style), Brushes.Black, x + lP, y + lP)
+        Using f As New Font(lst.Font, lst.Font.Style)
+          e.Graphics.DrawString(txt, f, Brushes.Black, x + lP, y + lP)
+        End Using
       End If
 
     Else
       Dim c As New Drawing2D.LinearGradientBrush(e.Bounds, Color.Lavender, Color.White, Drawing2D.LinearGradientMode.Horizontal)
       e.Graphics.FillRectangle(c, e.Bounds)
+      c.Dispose()
       e.Graphics.DrawRectangle(Pens.Black, e.Bounds)
       e.Graphics.DrawString(txt, lst.Font, Brushes.Black, x + lP, y + lP)
     End If
@@ -174,8 +183,9 @@ Public Class ndOutlookBar
     Dim idx As Double
 
     If e.Y > 0 Then
-      ' The row is the truncated quotient, e.g. Y 50 with ItemHeight 24 gives 2.08, so row 2.
-      idx = Fix(e.Y / lst.ItemHeight)
+      ' The row is the truncated quotient, e.g. Y 50 with ItemHeight 24 gives 2.08, so row 2,
+      ' offset by the first visible entry.
+      idx = Fix(e.Y / lst.ItemHeight) + lst.TopIndex
 
       ' A point below the last entry counts as no row, -1.
       If lst.Items.Count > idx Then
