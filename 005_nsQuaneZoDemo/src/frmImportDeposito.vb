@@ -29,7 +29,11 @@ Public Class frmImportDeposito
         cn = New OleDbConnection(sConn)
         cn.Open()
 
-        dt = _DbConnection.ndExeDT(cn, "Select N.*,C.condizioni,C.banca,C.abi,C.cab,C.conto,C.cin from nomi N left join pn_clienti C on N.cod=C.riferimento")
+        Try
+            dt = _DbConnection.ndExeDT(cn, "Select N.*,C.condizioni,C.banca,C.abi,C.cab,C.conto,C.cin from nomi N left join pn_clienti C on N.cod=C.riferimento")
+        Finally
+            cn.Dispose()
+        End Try
 
         Using sqlCn As SqlClient.SqlConnection = nsClient.modAvvio.db.fnOpenCn()
 
@@ -178,7 +182,7 @@ Public Class frmImportDeposito
         indirizzo = Trim(creaIndirizzo(nvl(dr("indirizzo"), ""), nvl(dr("n"), ""), ""))
         ' The stored address is replaced only by a longer one. For example, "Via Roma" becomes
         ' "Via Roma 12", but not the other way round.
-        If (CStr(drOld("indirizzo")).Trim.Length < indirizzo.Length) Then
+        If (CStr(nvl(drOld("indirizzo"), "")).Trim.Length < indirizzo.Length) Then
             upsert.set_par("indirizzo", indirizzo)
         End If
 
@@ -215,7 +219,7 @@ Public Class frmImportDeposito
     ''' </summary>
     Private Function nvlV(ByVal item As Object, ByVal nvlVItem As Object) As Object
         If IsNothing(item) OrElse IsDBNull(item) OrElse CStr(item) = "" Then
-            Return CStr(nvlVItem)
+            Return CStr(nvl(nvlVItem, ""))
         Else
             Return CStr(item)
         End If
