@@ -6,6 +6,9 @@ Imports ns
 Imports nsClient
 
 Public Class frmImportDeposito
+
+    Private mImportInCorso As Boolean
+
     Private n As Integer = 0
 
     Private Sub btnSfoglia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSfoglia.Click
@@ -14,6 +17,9 @@ Public Class frmImportDeposito
     End Sub
 
     Private Sub btnImporta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImporta.Click
+        If mImportInCorso Then Exit Sub
+        mImportInCorso = True
+        Try
         Dim cn As OleDbConnection
 
         Dim dr As DataRow
@@ -149,6 +155,9 @@ Public Class frmImportDeposito
         End Using
 
         MsgBox("Importazione eseguita")
+        Finally
+            mImportInCorso = False
+        End Try
     End Sub
 
     ''' <summary>

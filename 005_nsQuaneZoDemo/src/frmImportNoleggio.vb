@@ -6,6 +6,7 @@ Imports nsClient
 ''' existing customer before choosing between update and insert.
 ''' </summary>
 Public Class frmImportNoleggio
+    Private mImportInCorso As Boolean
     ''' <summary>
     ''' Counts updates to customers that have neither old_id_officina nor old_id_deposito. It is
     ''' kept at form level, so it keeps growing across repeated imports.
@@ -18,6 +19,9 @@ Public Class frmImportNoleggio
         txtFile.Text = ofd.FileName
     End Sub
     Private Sub btnImporta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImporta.Click
+        If mImportInCorso Then Exit Sub
+        mImportInCorso = True
+        Try
         Dim conString As String
         Dim cn As OleDb.OleDbConnection
         Dim dti As DataTable
@@ -146,6 +150,9 @@ Public Class frmImportNoleggio
             tnr.Commit()
         End Using
         MsgBox("Importazione eseguita")
+        Finally
+            mImportInCorso = False
+        End Try
 
 
     End Sub

@@ -6,6 +6,9 @@ Imports nsClient
 
 Public Class frmImportOfficinaSoccorso
 
+    Private mImportInCorso As Boolean
+
+
     Private Sub btnSfoglia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSfoglia.Click
         If Not (ofd.ShowDialog = Windows.Forms.DialogResult.OK) Then
             Exit Sub
@@ -13,6 +16,9 @@ Public Class frmImportOfficinaSoccorso
         txtFile.Text = ofd.FileName
     End Sub
     Private Sub btnImporta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImporta.Click
+        If mImportInCorso Then Exit Sub
+        mImportInCorso = True
+        Try
         ' The Jet 4.0 provider is available only to 32-bit processes.
         Dim strConn As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtFile.Text
         Dim Dt As DataTable
@@ -126,6 +132,9 @@ Public Class frmImportOfficinaSoccorso
             End If
         End Try
         MsgBox("Importazione eseguita")
+        Finally
+            mImportInCorso = False
+        End Try
     End Sub
     Private Sub updateDati(ByVal upsert As IRowUpsert(Of Long), ByVal dr As DataRow, ByVal drOld As DataRow)
         Dim tipoCliente = calcolaTipoCliente(dr)
