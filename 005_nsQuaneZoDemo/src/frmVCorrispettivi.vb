@@ -40,5 +40,6 @@ Public Class frmVCorrispettivi
         ' The printed list gets the grid's rows, filters included.
         Dim s As New frmStampaElencoCorrispettivi(CType(dgv.ndDataSource, clsDataSourceSQL).getSqlCommand(True, True))
         s.ShowDialog()
+        s.Dispose()
     End Sub
 End Class

@@ -284,6 +284,7 @@ Public Class frmVDepositi
         Dim cmd As SqlClient.SqlCommand = CType(dgv.ndDataSource, clsDataSourceSQL).getSqlCommand(True, True)
         Dim f As New frmStampaElencoDepositiNew(cmd)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Public WithEvents dgv As clsGriglia

@@ -256,28 +256,34 @@ Public Class frmVFatture
                 Dim frmStampa As New frmStampaElencoFattureDettaglio(sql)
 
                 frmStampa.ShowDialog()
+                frmStampa.Dispose()
 
             Case frmScegliStampaElencoFatture.enScelta.dettaglioMateriale
                 Dim frmStampa As New frmStampaDettaglioMateriale(sql)
 
                 frmStampa.ShowDialog()
+                frmStampa.Dispose()
 
             Case frmScegliStampaElencoFatture.enScelta.dettaglioOre
                 Dim frmStampa As New frmStampaOreLavoroFord(sql)
 
                 frmStampa.ShowDialog()
+                frmStampa.Dispose()
 
             Case frmScegliStampaElencoFatture.enScelta.situazionePagamenti
                 Dim frmStampa As New frmStampaElencoFatturePagamenti(sql)
 
                 frmStampa.ShowDialog()
+                frmStampa.Dispose()
 
             Case frmScegliStampaElencoFatture.enScelta.passaggiNonFord
                 Dim frmStampa As New frmStampaPassaggiNonFord(sql)
 
                 frmStampa.ShowDialog()
+                frmStampa.Dispose()
 
         End Select
+        frm.Dispose()
 
     End Sub
 

@@ -87,6 +87,7 @@ Public Class frmVPrimaNota
         ' The printout gets the same period and noleggio flag as the totals shown on screen.
         Dim frmStampa As New frmStampaElencoPrimaNota(periodo.dataI, periodo.dataF, filterNoleggio.Checked)
         frmStampa.ShowDialog()
+        frmStampa.Dispose()
     End Sub
 
     Partial Private Class clsDataIeF

@@ -81,6 +81,7 @@ Public Class frmVSchede
         ' The printed list starts from the grid's own SQL command, filters included.
         Dim s As New frmStampaElencoSchede(CType(dgv.ndDataSource, clsDataSourceSQL).getSqlCommand(True, True))
         s.ShowDialog()
+        s.Dispose()
     End Sub
 
     Private Sub btnBusta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBusta.Click
