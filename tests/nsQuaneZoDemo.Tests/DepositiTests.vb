@@ -297,7 +297,11 @@ Public Class DepositiTests
                    Dim frm = fnAperto(Of frmMDepositiTipoTrasporto)()
                    Assert.NotNull(frm)
                    Assert.False(ctl(Of Control)(frm, "depositi_costiDeposito").Visible)
-                   ctl(Of ndDataOra)(frm, "inizioDepositoDataOra").setDataValue(Today.AddHours(22.25))
+                   ' Typed as a user does: the keyword "oggi" in the date box stands for today's date.
+                   Dim inizio = ctl(Of ndDataOra)(frm, "inizioDepositoDataOra")
+                   inizio.Controls("txtData").Text = "oggi"
+                   inizio.Controls("txtOra").Text = "22.15"
+                   Assert.Equal(Today.AddHours(22.25), inizio.ndDataValue)
                    ctl(Of ndTextBox)(frm, "targa").setDataValue("TR" & u())
                    ctl(Of ndTextBox)(frm, "prelievoComune").setDataValue("Asti")
                    Assert.True(frm.fnSalva().blnSalvato)

@@ -165,6 +165,10 @@ Public Class NoleggioTests
         f.fnUI(Sub()
                    Dim frm = fnNuovo(Of frmMPrenotazioni)(GetType(frmVPrenotazioni))
                    ctl(Of ndComboBox)(frm, "id_VeicoliNoleggio").setDataValue(fnVeicolo(10))
+                   ' Chiusa is not typed in: a click on its box leaves it as it is, only Chiusura closes.
+                   Dim chiuso = ctl(Of ndCheckBox)(frm, "chiuso")
+                   GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(chiuso.Controls("chk"), {EventArgs.Empty})
+                   Assert.False(CBool(chiuso.ndDataValue))
                    fnPulsante(frm, "Chiusura").PerformClick()
                    Dim id As Long = frm.s.id
                    Dim dove As String = " from prenotazioni where id=@id"

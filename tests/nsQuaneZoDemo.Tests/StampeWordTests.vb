@@ -143,6 +143,16 @@ Public Class StampeWordTests
                End Sub)
     End Sub
 
+    ''' <summary>A job sheet printed to PDF as frmVSchede does it: the customer's address with its postal code.</summary>
+    <Fact> Public Sub scheda_pdf_indirizzoDelClienteConCap()
+        f.fnUI(Sub()
+                   Dim idV = fnSalva("veicoli", New Dictionary(Of String, Object) From {{"targa", "SC" & Guid.NewGuid.ToString("N").Substring(0, 5)}, {"marca", "Fiat"}, {"modello", "Panda"}})
+                   Dim id = fnSalva("schede", fnCon(New Dictionary(Of String, Object) From {{"data", Today}, {"collaudo", False}, {"id_Veicoli", idV}}))
+                   frmVSchede.fnStampaScheda(id, True)
+                   Assert.Contains("Via Roma 1 - 20100 Milano (MI)", fnDocumento("scheda", "id_Schede", id))
+               End Sub)
+    End Sub
+
     ''' <summary>The envelope shown filled with the customer's address, nothing stored.</summary>
     <Fact> Public Sub busta_mostrataConIndirizzoDelCliente()
         f.fnUI(Sub()
