@@ -180,6 +180,25 @@ Public Class NoleggioTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The user's own look of an edit screen's grid: taken with no administrator's look, and put back
+    ''' over one where the administrator hid a column, which stays hidden.
+    ''' </summary>
+    <Fact> Public Sub prenotazione_aspettoUtenteDellaGriglia()
+        f.fnUI(Sub()
+                   Dim frm = fnNuovo(Of frmMPrenotazioni)(GetType(frmVPrenotazioni))
+                   Dim dgv = ctl(Of ndGrigliaMolti)(frm, "prenotazioni_costi")
+                   Dim aspetto = CType(dgv.p, nsControls.iSettings)
+                   Assert.NotNull(aspetto.settings(False))
+                   Dim col = dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible)
+                   col.Visible = False
+                   aspetto.settings(True) = aspetto.settings(True)
+                   aspetto.settings(False) = aspetto.settings(False)
+                   Assert.False(col.Visible)
+                   frm.fnChiudiForm()
+               End Sub)
+    End Sub
+
     <Fact> Public Sub trasferimento_chiuso_kmDelVeicolo()
         f.fnUI(Sub()
                    Dim idV = fnVeicolo(500)
