@@ -4,7 +4,7 @@
 # Everything started from here on (services, client, tests) runs in the Italian culture (Mono follows LANG).
 unset LC_ALL
 export LANG=it_IT.UTF-8
-[ -f "$db" ] || mono stubs/sqlserver/bin/Debug/sqlserver.exe --script 007_nsServer/src/db/schema.sql "$db" || return 1
+[ -f "$db" ] || mono stubs/sqlserver/bin/Debug/sqlserver.exe --script nsServer/src/db/schema.sql "$db" || return 1
 log=$(dirname "$db")
 mono stubs/sqlserver/bin/Debug/sqlserver.exe 14330 "$db" > "$log/sqlserver.log" 2>&1 &
 pids=$!
@@ -13,7 +13,7 @@ pids="$pids $!"
 trap 'kill $pids 2>/dev/null' EXIT
 for i in $(seq 50); do (echo > /dev/tcp/127.0.0.1/14330) 2>/dev/null && (echo > /dev/tcp/127.0.0.1/8732) 2>/dev/null && break; sleep 0.2; done
 # the server's client folder is the client program's build folder
-mkdir -p 005_nsQuaneZoDemo/src/bin/Debug
-mono 007_nsServer/src/bin/Debug/nsServer.exe > "$log/nsServer.log" 2>&1 &
+mkdir -p nsQuaneZoDemo/src/bin/Debug
+mono nsServer/src/bin/Debug/nsServer.exe > "$log/nsServer.log" 2>&1 &
 pids="$pids $!"
 for i in $(seq 100); do (echo > /dev/tcp/127.0.0.1/8085) 2>/dev/null && break; sleep 0.2; done

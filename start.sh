@@ -17,10 +17,10 @@ mkdir -p "$(dirname "$db")"
 db=$(realpath "$(dirname "$db")")/$(basename "$db")
 . ./services.sh || exit 1
 if [ -z "$upd" ]; then
-  mono 005_nsQuaneZoDemo/src/bin/Debug/ndQuaneZoDemo.exe
+  mono nsQuaneZoDemo/src/bin/Debug/ndQuaneZoDemo.exe
 else
-  mkdir -p "$upd" && cp 001_nsClientUpdate/src/bin/Debug/nsClientUpdate.exe "$upd/QuaneZoDemo.exe"
-  cp -n 005_nsQuaneZoDemo/src/_configClient.txt "$upd/"
+  mkdir -p "$upd" && cp nsClientUpdate/src/bin/Debug/nsClientUpdate.exe "$upd/QuaneZoDemo.exe"
+  cp -n nsQuaneZoDemo/src/_configClient.txt "$upd/"
   (cd "$upd" && mono QuaneZoDemo.exe)
   # the updater ends once it has started the client: wait for the client
   while pgrep -f "$upd.ndQuaneZoDemo.exe" > /dev/null; do sleep 1; done

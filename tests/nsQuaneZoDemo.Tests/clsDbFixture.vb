@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The program's database: NS_SQL_CONN, the SQL Server stand-in that ./test.sh starts on a database
-''' made from 007_nsServer/src/db/schema.sql. nsClient.modAvvio.db points at it.
+''' made from nsServer/src/db/schema.sql. nsClient.modAvvio.db points at it.
 ''' </summary>
 Public Class clsDbFixture
     Public Sub New()
