@@ -105,8 +105,7 @@ Public Class ndCalendarCell
 
         MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, cellState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts)
         ' The drop-down glyph is painted only in ndGrigliaW or ndGrigliaMolti grids.
-        Dim xx As Integer = If(TypeOf Me.DataGridView Is ndGrigliaW OrElse TypeOf Me.DataGridView Is ndGrigliaMolti, 1, 0)
-        If xx <> 0 Then
+        If TypeOf Me.DataGridView Is ndGrigliaW OrElse TypeOf Me.DataGridView Is ndGrigliaMolti Then
 
             ' The glyph is 17x19 and starts 20 px left of the right edge, the same strip the
             ' padding reserves and OnMouseClick tests. For example, with cellBounds.Right = 120 it

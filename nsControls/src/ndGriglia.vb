@@ -337,13 +337,13 @@ Public Class ndGriglia
 
     End Sub
     ''' <summary>
-    ''' rowindex is a record index. The +2 skips the filter rows. -1 repaints the whole grid.
+    ''' rowindex is a record index, shifted past the filter rows. -1 repaints the whole grid.
     ''' </summary>
     Public Sub fnInvalidate(Optional ByVal rowindex As Integer = -1) Implements IGriglia.fnInvalidate
         If rowindex = -1 Then
             Me.Invalidate()
         Else
-            Me.InvalidateRow(rowindex + 2)
+            Me.InvalidateRow(rowindex + numRigheFiltro)
         End If
 
     End Sub
@@ -531,8 +531,8 @@ Public Class ndGriglia
         'determina la riga selezionata nella griglia
         If vb.IsNothing(Me.CurrentRow) Then Return -1 ' nessuna selezione
         ' Rows 0 and 1 are filter rows, so a current cell there counts as no selection.
-        If CurrentRow.Index < 2 Then Return -1  '--nessuna selezione -1 or 0 or 1
-        Return CurrentRow.Index - 2
+        If CurrentRow.Index < numRigheFiltro Then Return -1  '--nessuna selezione -1 or 0 or 1
+        Return CurrentRow.Index - numRigheFiltro
     End Function
 
     Public Sub setSelectedRow(ByVal id As Long) Implements IGriglia.setSelectedRow
@@ -544,14 +544,14 @@ Public Class ndGriglia
             ' displayed column is used so the horizontal scroll stays put.
             Dim indexToSet As Integer = p.ndDataSource.getRowIndex(id)
             If indexToSet > -1 Then
-                Me.CurrentCell = Me.Rows(indexToSet + 2).Cells(Me.FirstDisplayedScrollingColumnIndex)
+                Me.CurrentCell = Me.Rows(indexToSet + numRigheFiltro).Cells(Me.FirstDisplayedScrollingColumnIndex)
             End If
         End If
     End Sub
 
     Protected Overridable Sub setInitialPosition()
         ' The initial position is the filter text row, ready for typing a filter.
-        Me.CurrentCell = Rows(1).Cells(Me.FirstDisplayedScrollingColumnIndex)
+        Me.CurrentCell = Rows(numRigaFilterText).Cells(Me.FirstDisplayedScrollingColumnIndex)
     End Sub
     Public Sub setInitialPosition_vecchio() Implements IGriglia.setInitialPosition
         '--in virtual mode after query seleziona la cella nella prima riga
@@ -559,7 +559,7 @@ Public Class ndGriglia
     End Sub
 
     Friend Function getRowState(ByVal rowIndex As Integer) As enRowState Implements IGriglia.getRowState
-        Dim row As Integer = rowIndex + 2
+        Dim row As Integer = rowIndex + numRigheFiltro
         ' editRow is returned only when the current row has uncommitted changes.
         If row = NewRowIndex Then Return enRowState.newRow
         If Me.IsCurrentRowDirty AndAlso row = Me.CurrentRow.Index Then
@@ -720,9 +720,9 @@ Public Class ndGriglia
         Dim colName As String = Me.Columns(e.ColumnIndex).Name
         ' Only the two filter rows push values to p. The value p returns replaces e.Value.
         Select Case e.RowIndex
-            Case 0
+            Case numRigaFilterSymbol
                 e.Value = p.setFilterSymbol(colName, e.RowIndex - numRigheFiltro, e.Value)
-            Case 1
+            Case numRigaFilterText
                 e.Value = p.setFilterText(colName, e.RowIndex - numRigheFiltro, e.Value)
         End Select
         MyBase.OnCellValuePushed(e)

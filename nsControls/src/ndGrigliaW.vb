@@ -71,8 +71,8 @@ Public Class ndGrigliaW
         Dim colName As String = Me.Columns(e.ColumnIndex).Name
         Dim value As Object = e.Value
         ' The first two grid rows have no logic row, so grid row 5 is logic row 3.
-        If rowIndex >= 2 Then
-            p.setEditRowValue(colName, e.RowIndex - 2, e.Value)
+        If rowIndex >= numRigheFiltro Then
+            p.setEditRowValue(colName, e.RowIndex - numRigheFiltro, e.Value)
 
         End If
 
@@ -81,7 +81,7 @@ Public Class ndGrigliaW
 
     Protected Overrides Sub OnRowValidating(e As System.Windows.Forms.DataGridViewCellCancelEventArgs)
 
-        If e.RowIndex >= 2 Then p.fnRowValidating(e.Cancel, e.RowIndex - 2)
+        If e.RowIndex >= numRigheFiltro Then p.fnRowValidating(e.Cancel, e.RowIndex - numRigheFiltro)
 
         MyBase.OnRowValidating(e)
 
@@ -89,7 +89,7 @@ Public Class ndGrigliaW
 
     Protected Overrides Sub OnRowValidated(e As System.Windows.Forms.DataGridViewCellEventArgs)
 
-        If e.RowIndex >= 2 Then p.fnRowValidated()
+        If e.RowIndex >= numRigheFiltro Then p.fnRowValidated()
 
         MyBase.OnRowValidated(e)
 
@@ -118,7 +118,7 @@ Public Class ndGrigliaW
 
         ' Same offset as the other handlers, so grid row 4 is logic row 2.
         ' The filter rows above have no logic row and are not deleted.
-        If e.Row.Index < numRigheFiltro Then e.Cancel = True Else p.fnUserDeletingRow(e.Row.Index - 2, e.Cancel)
+        If e.Row.Index < numRigheFiltro Then e.Cancel = True Else p.fnUserDeletingRow(e.Row.Index - numRigheFiltro, e.Cancel)
         MyBase.OnUserDeletingRow(e)
     End Sub
 
