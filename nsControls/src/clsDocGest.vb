@@ -209,8 +209,7 @@ Public MustInherit Class clsDocGest
                     Loop
 
                 End If
-                ' If the control's handle no longer exists, no event is raised and the process
-                ' object is left open.
+                ' If the control's handle no longer exists, no event is raised.
                 If _threadControl.Created Then _threadControl.Invoke(New delClosed(AddressOf onClosed), True)
                 If Not IsNothing(processApertura) Then processApertura.Close()
             Catch ex As Exception

@@ -2,7 +2,7 @@ Public Enum enTipoErrore
     nessuno
     interno
     esterno
-    ' The names 005 uses for the control's own error that blocks the save (a required field left
+    ' The names nsQuaneZoDemo uses for the control's own error that blocks the save (a required field left
     ' empty included).
     Bloccante = interno
     Vuoto = interno

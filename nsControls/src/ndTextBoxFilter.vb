@@ -68,7 +68,7 @@ Public Class ndTextBoxFilter
         ''' starts at contiene.
         ''' </summary>
         contiene = 1
-        ' The other kinds the forms of 005 set; those on ndCustom filters only name the kind.
+        ' The other kinds the forms of nsQuaneZoDemo set; those on ndCustom filters only name the kind.
         testo
         testoLike
         uguale

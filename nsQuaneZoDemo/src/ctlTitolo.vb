@@ -30,8 +30,8 @@ Friend Class ctlTitolo
 
 #Region " Paint "
   Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-    ' The width is reduced by 1 so the right border line falls inside the control, e.g. width 221
-    ' draws x 0 to 220.
+    ' Width and height are reduced by 1 so the right and bottom border lines fall inside the
+    ' control, e.g. width 221 draws x 0 to 220.
     Dim rc As New Rectangle(0, 0, Me.Width - 1, Me.Height - 1)
     Using brush As New Drawing2D.LinearGradientBrush(rc, System.Drawing.Color.Lavender, System.Drawing.Color.DarkBlue, Drawing2D.LinearGradientMode.Vertical)
       e.Graphics.FillRectangle(brush, rc)

@@ -1,5 +1,5 @@
 ' Stand-in for Pabo.Calendar: a month calendar built over the Windows Forms MonthCalendar, with
-' the members that 004's frmSceltaData and its designer file use. A day clicked by the user
+' the members that nsControls' frmSceltaData and its designer file use. A day clicked by the user
 ' raises DayClick; SelectDate selects a day from code without raising it.
 Imports System.Drawing
 Imports System.Globalization
