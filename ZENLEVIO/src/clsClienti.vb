@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports nsServer.Estensioni
 Imports ns.nsDB
 Imports ns
 Imports nsServer
@@ -25,7 +24,7 @@ Public Class clsClienti
 
 	Public Sub infoTabella(par As nsServer.clsFunzioniCustom.clsInfoTabellaPar, ris As nsServer.clsFunzioniCustom.clsInfoTabellaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.infoTabella
 		ris.lstCampiObbligatori.Add("nome")
-		CType(ris, nsDB.clsDatiInfo).lstDefault.Add("tipoCliente", 0)
+		ris.lstDefault.Add("tipoCliente", 0)
 	End Sub
 
 	Public Sub salva(par As nsServer.clsFunzioniCustom.clsSalvaPar, ris As nsServer.clsFunzioniCustom.clsSalvaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.salva

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports nsServer.Estensioni
 Imports ns.nsDB
 Imports ns
 Imports nsServer
@@ -25,8 +24,8 @@ Public Class clsCorrispettivi
 
 	Public Sub infoTabella(par As nsServer.clsFunzioniCustom.clsInfoTabellaPar, ris As nsServer.clsFunzioniCustom.clsInfoTabellaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.infoTabella
 		ris.lstCampiObbligatori.Add("data")
-		CType(ris, nsDB.clsDatiInfo).lstDefault.Add("data", Now.Date)
-		CType(ris, nsDB.clsDatiInfo).lstDefault.Add("aliquota", 22.00D)
+		ris.lstDefault.Add("data", Now.Date)
+		ris.lstDefault.Add("aliquota", 22.00D)
 	End Sub
 
 	Public Sub salva(par As nsServer.clsFunzioniCustom.clsSalvaPar, ris As nsServer.clsFunzioniCustom.clsSalvaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.salva

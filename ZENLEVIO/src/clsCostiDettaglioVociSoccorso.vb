@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports nsServer.Estensioni
 Imports ns.nsDB
 Imports ns
 Imports nsServer

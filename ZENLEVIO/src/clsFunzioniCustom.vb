@@ -35,7 +35,7 @@ Public Class clsSchede
             .lstCampiObbligatori.Add("id_Clienti")
             .lstDefault.Add("data", Now.Date)
             ' The default mechanic is the user whose ticket made the request.
-            .lstDefault.Add("id_Users__Meccanico", CType(app.lstUser(par.ticket), clsUserInfo).id)
+            .lstDefault.Add("id_Users__Meccanico", app.lstUser(par.ticket).id)
         End With
     End Sub
 

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports nsServer.Estensioni
 Imports ns.nsDB
 Imports ns
 Imports nsServer
@@ -25,7 +24,7 @@ Public Class clsPagamenti
 
 	Public Sub infoTabella(par As nsServer.clsFunzioniCustom.clsInfoTabellaPar, ris As nsServer.clsFunzioniCustom.clsInfoTabellaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.infoTabella
 		ris.lstCampiObbligatori.Add("pagamento")
-		CType(ris, nsDB.clsDatiInfo).lstDefault.Add("spese", False)
+		ris.lstDefault.Add("spese", False)
 	End Sub
 
 	Public Sub salva(par As nsServer.clsFunzioniCustom.clsSalvaPar, ris As nsServer.clsFunzioniCustom.clsSalvaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.salva

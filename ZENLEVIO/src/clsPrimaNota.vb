@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports nsServer.Estensioni
 Imports ns.nsDB
 Imports ns
 Imports nsServer
@@ -25,13 +24,13 @@ Public Class clsPrimaNota
 
 	Public Sub infoTabella(par As nsServer.clsFunzioniCustom.clsInfoTabellaPar, ris As nsServer.clsFunzioniCustom.clsInfoTabellaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.infoTabella
 		ris.lstCampiObbligatori.Add("data")
-		CType(ris, nsDB.clsDatiInfo).lstDefault.Add("data", Now.Date)
+		ris.lstDefault.Add("data", Now.Date)
 		' The caller's lstPar("noleggio") picks the default. Any value other than True gives
 		' False.
 		If par.lstPar("noleggio") = True Then
-			CType(ris, nsDB.clsDatiInfo).lstDefault.Add("noleggio", True)
+			ris.lstDefault.Add("noleggio", True)
 		Else
-			CType(ris, nsDB.clsDatiInfo).lstDefault.Add("noleggio", False)
+			ris.lstDefault.Add("noleggio", False)
 		End If
 	End Sub
 

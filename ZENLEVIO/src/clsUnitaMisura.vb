@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports nsServer.Estensioni
 Imports ns.nsDB
 Imports ns
 Imports nsServer
@@ -24,7 +23,7 @@ Public Class clsUnitaMisura
 
 	Public Sub infoTabella(par As nsServer.clsFunzioniCustom.clsInfoTabellaPar, ris As nsServer.clsFunzioniCustom.clsInfoTabellaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.infoTabella
 		ris.lstCampiObbligatori.Add("um")
-		CType(ris, nsDB.clsDatiInfo).lstDefault.Add("manodopera", False)
+		ris.lstDefault.Add("manodopera", False)
 	End Sub
 
 	Public Sub salva(par As nsServer.clsFunzioniCustom.clsSalvaPar, ris As nsServer.clsFunzioniCustom.clsSalvaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.salva

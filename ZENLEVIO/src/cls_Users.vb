@@ -23,9 +23,9 @@ Public Class cls_Users
 	Public Sub infoTabella(par As nsServer.clsFunzioniCustom.clsInfoTabellaPar, ris As nsServer.clsFunzioniCustom.clsInfoTabellaRis, dati As nsDB.clsDati) Implements nsServer.iOpCustomTabUno.infoTabella
 		
 		' New users start with flgSegreteria, flgMedico and flgTecnico all set to False.
-		CType(ris, nsDB.clsDatiInfo).lstDefault.Add("flgSegreteria", False)
-		CType(ris, nsDB.clsDatiInfo).lstDefault.Add("flgMedico", False)
-		CType(ris, nsDB.clsDatiInfo).lstDefault.Add("flgTecnico", False)
+		ris.lstDefault.Add("flgSegreteria", False)
+		ris.lstDefault.Add("flgMedico", False)
+		ris.lstDefault.Add("flgTecnico", False)
 
 	End Sub
 
