@@ -71,17 +71,17 @@ Public Class frmVFatture
 
         ns._dictionary.ndAddOrSet(Of String, Object)(lstPar, "tipoFattura", tipoFattura)
 
-        ' Lines C and F open the generic form directly. In the other cases, a dialog choice other
-        ' than 1 or 2 opens nothing.
+        ' Lines C and F open the generic form directly. In the other cases, annulla in the dialog
+        ' opens nothing.
         Select Case lstPar("tipoFattura")
             Case 1
                 frm = New frmScegliStampaNuovaFatturaA
                 frm.ShowDialog()
 
                 Select Case frm.ndScelta
-                    Case 1 'Noleggio
+                    Case frmScegliStampaNuovaFatturaA.enScelta.FatturaContratto 'Noleggio
                         app.frm.fnApriFormMod_Nuovo(ndNomeTabella, GetType(frmMFattureNoleggio), lstPar, dgv.ndDataSource, Me)
-                    Case 2
+                    Case frmScegliStampaNuovaFatturaA.enScelta.FatturaGenerica
                         app.frm.fnApriFormMod_Nuovo(ndNomeTabella, GetType(frmMFattureGenericheNormali), lstPar, dgv.ndDataSource, Me)
                 End Select
             Case 5
@@ -89,9 +89,9 @@ Public Class frmVFatture
                 frmE.ShowDialog()
 
                 Select Case frmE.ndScelta
-                    Case 1 'Officina
+                    Case frmScegliStampaNuovaFatturaE.enScelta.FatturaScheda 'Officina
                         app.frm.fnApriFormMod_Nuovo(ndNomeTabella, GetType(frmMFattureOfficinaNormali), lstPar, dgv.ndDataSource, Me)
-                    Case 2
+                    Case frmScegliStampaNuovaFatturaE.enScelta.FatturaGenerica
                         app.frm.fnApriFormMod_Nuovo(ndNomeTabella, GetType(frmMFattureGenericheNormali), lstPar, dgv.ndDataSource, Me)
                 End Select
             Case 2, 4, 7
@@ -99,9 +99,9 @@ Public Class frmVFatture
                 frmBDG.ShowDialog()
 
                 Select Case frmBDG.ndScelta
-                    Case 1 'Deposito
+                    Case frmScegliStampaNuovaFatturaBDG.enScelta.FatturaDeposito 'Deposito
                         app.frm.fnApriFormMod_Nuovo(ndNomeTabella, GetType(frmMFattureDeposito), lstPar, dgv.ndDataSource, Me)
-                    Case 2
+                    Case frmScegliStampaNuovaFatturaBDG.enScelta.FatturaGenerica
                         app.frm.fnApriFormMod_Nuovo(ndNomeTabella, GetType(frmMFattureGenericheNormali), lstPar, dgv.ndDataSource, Me)
                 End Select
             Case 3, 6
@@ -134,9 +134,9 @@ Public Class frmVFatture
                 frm.ShowDialog()
 
                 Select Case frm.ndScelta
-                    Case 1 'Officina
+                    Case frmScegliStampaNuovaAccreditoE.enScelta.AccreditoConArticoli 'Officina
                         app.frm.fnApriFormMod_Nuovo(ndNomeTabella, GetType(frmMFattureOfficinaAccredito), lstPar, dgv.ndDataSource, Me)
-                    Case 2
+                    Case frmScegliStampaNuovaAccreditoE.enScelta.AccreditoGenerica
                         app.frm.fnApriFormMod_Nuovo(ndNomeTabella, GetType(frmMFattureGenericheAccredito), lstPar, dgv.ndDataSource, Me)
                 End Select
 
@@ -166,17 +166,17 @@ Public Class frmVFatture
                 Exit Sub
             End If
 
-            ' The arithmetic gives 1 for Noleggio, -1, 5 for Officina, -5 for the Officina credit
-            ' note, and 2, 4 or 7 for Deposito. A value of -1 opens no form.
+            ' 1 is Noleggio, 5 Officina, -5 the Officina credit note and 2, 4 or 7 Deposito. A value
+            ' of -1 opens no form.
             Select Case tipoFattura
-                Case -5 + 6 'Noleggio
+                Case 1 'Noleggio
                     app.frm.fnApriFormMod_Modifica(ndNomeTabella, id, GetType(frmMFattureNoleggio), False, lstPar, dgv.ndDataSource, Me)
-                Case -5 + 4
-                Case -5 + 10 'Officina
+                Case -1
+                Case 5 'Officina
                     app.frm.fnApriFormMod_Modifica(ndNomeTabella, id, GetType(frmMFattureOfficinaNormali), False, lstPar, dgv.ndDataSource, Me)
-                Case -5 + 0 'Officina Accredito
+                Case -5 'Officina Accredito
                     app.frm.fnApriFormMod_Modifica(ndNomeTabella, id, GetType(frmMFattureOfficinaAccredito), False, lstPar, dgv.ndDataSource, Me)
-                Case -5 + 7, -5 + 9, -5 + 12 'Deposito
+                Case 2, 4, 7 'Deposito
                     app.frm.fnApriFormMod_Modifica(ndNomeTabella, id, GetType(frmMFattureDeposito), False, lstPar, dgv.ndDataSource, Me)
             End Select
 
@@ -395,7 +395,7 @@ Public Class frmVFatture
     Public Shared Sub fnStampaFattura(ByVal idFatture As Long, ByVal tipoFattura As Short, ByVal generica As Boolean, ByVal pdf As Boolean)
 
         Dim dr As DataRow
-        Dim err As Boolean = True
+        Dim creaNuovo As Boolean = True
 
         ' Only documents with cancel=0 count, and only the first match is used.
         dr = nsClient.modAvvio.db.fnExeDR("select id, id_doc from documenti where cancel=0 and tipo='fattura' and id_Fatture=" & idFatture)
@@ -410,12 +410,12 @@ Public Class frmVFatture
                     nsClient.modAvvio.db.fnExeNonQuery("Update documenti set cancel=1 where id=" & dr("id"))
                 End If
             Else
-                ' err=False means reopen the archived document instead of generating a new one.
-                err = False
+                ' The archived document is reopened instead of generating a new one.
+                creaNuovo = False
             End If
         End If
 
-        If err Then
+        If creaNuovo Then
 
             If generica Then
                 Dim sto As New clsStampaFatturaGenerica(idFatture)
@@ -429,7 +429,7 @@ Public Class frmVFatture
             Else
 
                 Select Case tipoFattura
-                    Case -5 + 0, -5 + 10 'Officina
+                    Case -5, 5 'Officina
                         Dim sto As New clsStampaFatturaOfficina(idFatture)
                         If Not pdf Then
                             app.doc.fnPrintPublishViewWordDoc(frmAvvio, "FatturaOfficina.doc", sto, Nothing)
@@ -437,7 +437,7 @@ Public Class frmVFatture
                             app.doc.fnPublishPrintPDF(frmAvvio, "FatturaOfficina.doc", sto)
                         End If
 
-                    Case -5 + 6 'Noleggio
+                    Case 1 'Noleggio
                         Dim sto As New clsStampaFatturaNoleggio(idFatture)
                         If Not pdf Then
                             app.doc.fnPrintPublishViewWordDoc(frmAvvio, "FatturaNoleggio.doc", sto, Nothing)
@@ -445,7 +445,7 @@ Public Class frmVFatture
                             app.doc.fnPublishPrintPDF(frmAvvio, "FatturaNoleggio.doc", sto)
                         End If
 
-                    Case -5 + 7, -5 + 9, -5 + 12 'Deposito
+                    Case 2, 4, 7 'Deposito
                         Dim sto As New clsStampaFatturaDeposito(idFatture)
                         If Not pdf Then
                             app.doc.fnPrintPublishViewWordDoc(frmAvvio, "FatturaDeposito.doc", sto, Nothing)
