@@ -52,10 +52,10 @@ Public Class frmVClienti
             Return
         End If
 
-        Dim frmSceliStampa = New frmScegliStampaClienti
-        frmSceliStampa.ShowDialog()
+        Dim frmScegliStampa = New frmScegliStampaClienti
+        frmScegliStampa.ShowDialog()
 
-        Select Case frmSceliStampa.ndScelta
+        Select Case frmScegliStampa.ndScelta
             Case frmScegliStampaClienti.enScelta.annulla
 
             Case frmScegliStampaClienti.enScelta.busta
@@ -68,7 +68,7 @@ Public Class frmVClienti
                 frm.Dispose()
 
         End Select
-        frmSceliStampa.Dispose()
+        frmScegliStampa.Dispose()
 
     End Sub
 

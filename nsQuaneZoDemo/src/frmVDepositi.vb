@@ -212,23 +212,23 @@ Public Class frmVDepositi
 
         ' The archive count appears only when there is search text and the archive is not already
         ' on screen. It tells staff that matching rows are hidden in the archive.
-        Dim sintrovato As Integer = If(Trim(fltTesto.Text) = "" OrElse filterArchivio.Checked, 0, 1)
+        Dim mostraConteggio As Boolean = Not (Trim(fltTesto.Text) = "" OrElse filterArchivio.Checked)
 
-        If sintrovato Then
+        If mostraConteggio Then
 
             Dim filtro As ns.iFilter = ndCalcolaFiltroCerca()
-            Dim filtro2 = New ns.clsFilter(ns.ndEnum.enFilterType.fieldEquals, "archiviato", 1)
-            Dim FiltroThatDoesntWorksBad = New ns.clsFilterAnd(filtro, filtro2)
-            Dim sqlfilter = FiltroThatDoesntWorksBad.ndToSQL()
+            Dim filtroArchiviati = New ns.clsFilter(ns.ndEnum.enFilterType.fieldEquals, "archiviato", 1)
+            Dim filtroArchivio = New ns.clsFilterAnd(filtro, filtroArchiviati)
+            Dim sqlfilter = filtroArchivio.ndToSQL()
             Dim cmd As New SqlCommand("Select count(*) from depositi where " & sqlfilter.ndStrSql)
             cmd.Parameters.AddRange(sqlfilter.ndParameters.ToArray())
 
-            Dim row = db.fnExeScalar(cmd)
+            Dim nTrovati = db.fnExeScalar(cmd)
             Dim s As String = ""
             ' 0 matches reads "0 risultati trovati in archivio", and only exactly 1 uses the
             ' singular.
-            If row <> 1 Then
-                s = row & " risultati trovati "
+            If nTrovati <> 1 Then
+                s = nTrovati & " risultati trovati "
             Else
                 s = "1 risultato trovato "
             End If

@@ -216,19 +216,19 @@ Public Class ndOutlookBar
       Exit Sub
     End If
 
-    Dim len As clsOutlookBarButton.clsItem = lst.SelectedItem
+    Dim voce As clsOutlookBarButton.clsItem = lst.SelectedItem
 
     ' The selection is kept only while the active form's name matches the selected entry's nome.
-    If len.nome.Equals(formName, System.StringComparison.OrdinalIgnoreCase) = False Then
+    If voce.nome.Equals(formName, System.StringComparison.OrdinalIgnoreCase) = False Then
       lst.SelectedItem = Nothing
     End If
   End Sub
 #End Region
 #Region "Constrat events CtlTitolo"
   Private Sub titolo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles titolo.Click
-    If CType(titolo, ctlTitolo).blnRidotto Then
+    If titolo.blnRidotto Then
       '-- ridotto
-      CType(titolo, ctlTitolo).blnRidotto = False
+      titolo.blnRidotto = False
       Me.Width = ndMaxLarg
       RaiseEvent evBarEspandi()
 
@@ -236,7 +236,7 @@ Public Class ndOutlookBar
 
     Else
       '-- espanso
-      CType(titolo, ctlTitolo).blnRidotto = True
+      titolo.blnRidotto = True
       ' The width is saved here so that expanding restores it. ndMaxLarg stays 0 until the first
       ' shrink.
       ndMaxLarg = Me.Width
