@@ -1114,8 +1114,8 @@ Public Class clsGriglia
         s.orderBy.lstOrderBy.Clear()
         For Each colName As String In colNameSort
             If colName.EndsWith(" desc", StringComparison.OrdinalIgnoreCase) Then
-                Dim sep As String = colName.Substring(0, colName.Length - " desc".Length)
-                s.orderBy.lstOrderBy.Add(New clsOrderBy(sep, False))
+                Dim nomeColonna As String = colName.Substring(0, colName.Length - " desc".Length)
+                s.orderBy.lstOrderBy.Add(New clsOrderBy(nomeColonna, False))
             Else
                 s.orderBy.lstOrderBy.Add(New clsOrderBy(colName, True))
             End If

@@ -103,7 +103,7 @@
 
 #Region "Gestione aspetto clsTextBox"
 
-    Private Sub ndTextBox_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtData.MouseEnter, txtOra.MouseEnter, Me.MouseEnter
+    Private Sub ndDataOra_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtData.MouseEnter, txtOra.MouseEnter, Me.MouseEnter
         Dim msg As String
         ' Tooltip priority is error, then lock, then the read-only hint. RemoveAll runs first so
         ' that a tip from an earlier state does not linger.
@@ -132,7 +132,7 @@
         End If
     End Sub
 
-    Private Sub ndTextBox_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub ndDataOra_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If e.X > Me.Width - 20 Then
             If Not IsNothing(ndStato.icona) Then
                 Me.Cursor = Cursors.Hand
@@ -142,7 +142,7 @@
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub ndTextBox_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseClick
+    Private Sub ndDataOra_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseClick
         ' The rightmost 20 px are the icon area, matching where Paint draws the icon.
         If e.X > Me.Width - 20 Then
             If Not IsNothing(ndStato.icona) Then
@@ -180,7 +180,7 @@
         End If
     End Sub
 
-    Private Sub ndTextBox_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub ndDataOra_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         e.Graphics.DrawString(ndStato.lblText, ndPar.lblFont, ndPar.lblBrush, 0, 5)
         e.Graphics.DrawString(ndStato.lblPuntini, ndPar.lblFont, ndPar.lblBrush, ndStato.lblWidth - 4, 5, ndPar.lblPuntiniFormat)
         If Not IsNothing(ndStato.icona) Then
@@ -405,25 +405,25 @@
 
 
                     'formattazione data
-                    Dim datTmp As Date = Now.Date.AddDays(0 - Now.Date.DayOfWeek)
-                    ' datTmp is the Sunday that starts the current week, because DayOfWeek counts
+                    Dim domenica As Date = Now.Date.AddDays(0 - Now.Date.DayOfWeek)
+                    ' It is the Sunday that starts the current week, because DayOfWeek counts
                     ' Sunday as 0. So "lun" gives +1 and "dom" gives the following Sunday, +7.
                     ' Only the first three letters are compared.
                     Select Case Mid(d, 1, 3)
                         Case "lun"
-                            d = datTmp.AddDays(1).ToShortDateString()
+                            d = domenica.AddDays(1).ToShortDateString()
                         Case "mar"
-                            d = datTmp.AddDays(2).ToShortDateString()
+                            d = domenica.AddDays(2).ToShortDateString()
                         Case "mer"
-                            d = datTmp.AddDays(3).ToShortDateString()
+                            d = domenica.AddDays(3).ToShortDateString()
                         Case "gio"
-                            d = datTmp.AddDays(4).ToShortDateString()
+                            d = domenica.AddDays(4).ToShortDateString()
                         Case "ven"
-                            d = datTmp.AddDays(5).ToShortDateString()
+                            d = domenica.AddDays(5).ToShortDateString()
                         Case "sab"
-                            d = datTmp.AddDays(6).ToShortDateString()
+                            d = domenica.AddDays(6).ToShortDateString()
                         Case "dom"
-                            d = datTmp.AddDays(7).ToShortDateString()
+                            d = domenica.AddDays(7).ToShortDateString()
                     End Select
 
                     If isOnlyNumber(d) Then
@@ -515,17 +515,17 @@
     End Sub
     Public Sub fnIcoSfogliaClick()
         ' Simulates a left click 10 px from the right edge, inside the 20 px icon area.
-        ndTextBox_MouseClick(Me, New System.Windows.Forms.MouseEventArgs(Windows.Forms.MouseButtons.Left, 1, Me.Width - 10, 1, 0))
+        ndDataOra_MouseClick(Me, New System.Windows.Forms.MouseEventArgs(Windows.Forms.MouseButtons.Left, 1, Me.Width - 10, 1, 0))
     End Sub
 
 #End Region
 
-    Private Sub ndTextBox_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub ndDataOra_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' The control height is pinned to the date box height.
         Me.Height = txtData.Height
     End Sub
 
-    Private Sub ndTextBox_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+    Private Sub ndDataOra_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible Then
             txtData.Font = Me.Font
             txtOra.Font = Me.Font

@@ -54,7 +54,7 @@ Public Class ndRadioButton
         End If
 
     End Sub
-    Private Sub ndCheckBox_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
+    Private Sub ndRadioButton_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
         If Not IsNothing(ndStato.icona) Then e.Graphics.DrawIcon(ndStato.icona, Me.Width - 20, 0)
     End Sub
     ''' <summary>

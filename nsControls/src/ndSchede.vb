@@ -189,7 +189,7 @@ Public Property Tabs() As clsNdSchedeTabCollection
   End Sub
 
 
-  Private Sub UserControl1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+  Private Sub ndSchede_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
     lblTitolo.Top = 0
     ' The title starts where the page panel starts; the 3 pixels match the padding of the control.
     lblTitolo.Left = pnlTab.Left - 3

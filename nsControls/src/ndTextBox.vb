@@ -232,18 +232,18 @@ Public Class ndTextBox
                 ' DayOfWeek counts from Sunday = 0, so this is the Sunday that starts the current
                 ' week. On a Wednesday (3) it is three days back, "lun" gives the Monday two days
                 ' ago, and "dom" gives the Sunday four days ahead.
-                Dim dLun As Date = Now.Date.AddDays(0 - Now.Date.DayOfWeek)
+                Dim domenica As Date = Now.Date.AddDays(0 - Now.Date.DayOfWeek)
 
                 ' Only the first three characters are compared, so any text starting with a
                 ' weekday prefix becomes that day of the current week.
                 Select Case Mid(sValue, 1, 3)
-                    Case "lun" : value = dLun.AddDays(1)
-                    Case "mar" : value = dLun.AddDays(2)
-                    Case "mer" : value = dLun.AddDays(3)
-                    Case "gio" : value = dLun.AddDays(4)
-                    Case "ven" : value = dLun.AddDays(5)
-                    Case "sab" : value = dLun.AddDays(6)
-                    Case "dom" : value = dLun.AddDays(7)
+                    Case "lun" : value = domenica.AddDays(1)
+                    Case "mar" : value = domenica.AddDays(2)
+                    Case "mer" : value = domenica.AddDays(3)
+                    Case "gio" : value = domenica.AddDays(4)
+                    Case "ven" : value = domenica.AddDays(5)
+                    Case "sab" : value = domenica.AddDays(6)
+                    Case "dom" : value = domenica.AddDays(7)
                 End Select
 
                 ' Bare digits become space-separated day, month and year. "15" becomes "15 " plus

@@ -13,7 +13,7 @@ Public Class ndYesNo
     ''' Tooltip priority: the error text wins, then the first lock's description, then the reason
     ''' typing is not allowed. With none of these, all tooltips are cleared.
     ''' </summary>
-    Private Sub ndCheckBox_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk1.MouseEnter, chk2.MouseEnter, tlp.MouseEnter
+    Private Sub ndYesNo_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk1.MouseEnter, chk2.MouseEnter, tlp.MouseEnter
 
         tlt.RemoveAll()
         If GetErr.tipo <> enTipoErrore.nessuno Then
@@ -45,7 +45,7 @@ Public Class ndYesNo
 
     End Sub
 
-    Private Sub ndCheckBox_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub ndYesNo_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         ' The last 20 px match where Paint draws the icon. The hand cursor shows only when an icon
         ' is set.
         If e.X > Me.Width - 20 Then
@@ -79,7 +79,7 @@ Public Class ndYesNo
 
     End Sub
 
-    Private Sub ndCheckBox_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub ndYesNo_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 
         e.Graphics.DrawString(ndStato.lblText, ndPar.lblFont, ndPar.lblBrush, 0, 2)
 
