@@ -379,10 +379,10 @@ Public Class clsGriglia
                 Dim value As Object = Me.getValue(rowIndexDS - 1, colName)
                 Dim colType As enTypeCategory = ndDataSource.lstColInfo.Item(colName).typeCategory
                 Dim formattingArg As clsExcelFormattingEventArgs
-                ' Export type 1 means "export as formatted text". Handlers of
+                ' The formatted export type means "export as formatted text". Handlers of
                 ' evExcelFormatting may replace the value. If they leave formatApplied False,
                 ' the column's own format from lstFormat is then applied.
-                If s.lstColExpExcelType.Item(colName) = 1 Then
+                If s.lstColExpExcelType.Item(colName) = enExpExcelType.formatted Then
                     formattingArg = New clsExcelFormattingEventArgs(Me, rowIndexDS - 1, colName, value, False)
                     RaiseEvent evExcelFormatting(Me, formattingArg)
                     value = formattingArg.value
@@ -391,12 +391,12 @@ Public Class clsGriglia
                 End If
                 If Not IsNothing(formattingArg) AndAlso formattingArg.formatApplied = False Then
                     'Formatto il valore 
-                    If s.lstColExpExcelType.Item(colName) = 1 AndAlso s.lstFormat.ContainsKey(colName) Then
+                    If s.lstColExpExcelType.Item(colName) = enExpExcelType.formatted AndAlso s.lstFormat.ContainsKey(colName) Then
                         value = ndFormatGest.fnFormatValue(s.lstFormat.Item(colName), value)
                     End If
                 End If
-                ' Any type-1 column goes out as text, whatever its data type.
-                If s.lstColExpExcelType.Item(colName) = 1 Then
+                ' Any formatted-type column goes out as text, whatever its data type.
+                If s.lstColExpExcelType.Item(colName) = enExpExcelType.formatted Then
                     colType = enTypeCategory.stringa
                 End If
                 Select Case colType
@@ -808,11 +808,11 @@ Public Class clsGriglia
             If Not s.lstColExpExcelType.ContainsKey(col.Name) Then
                 Select Case ndDataSource.lstColInfo.Item(col.Name).typeCategory
                     Case enTypeCategory.boolean, enTypeCategory.stringa
-                        s.lstColExpExcelType.Add(col.Name, 1)
-                        lstPrgColSettings.Add(col.Name, New clsPrgColSettings(True, 150, 1))
+                        s.lstColExpExcelType.Add(col.Name, enExpExcelType.formatted)
+                        lstPrgColSettings.Add(col.Name, New clsPrgColSettings(True, 150, enExpExcelType.formatted))
                     Case Else
-                        s.lstColExpExcelType.Add(col.Name, 0)
-                        lstPrgColSettings.Add(col.Name, New clsPrgColSettings(True, 150, 0))
+                        s.lstColExpExcelType.Add(col.Name, enExpExcelType.original)
+                        lstPrgColSettings.Add(col.Name, New clsPrgColSettings(True, 150, enExpExcelType.original))
                 End Select
             End If
         Next

@@ -177,7 +177,7 @@ Public Class clsGrigliaMolti
     ''' la form di gestione
     ''' </param>
     ''' <param name="digitazioneConsentita">
-    ''' Se vero vuol dire che la colonna è sicuramente NonEditable
+    ''' Se falso la colonna non è modificabile scrivendo nella cella
     ''' </param>
     ''' <param name="headerText">Nome da visualizzare nell'intestazione della colonna</param>
     Public Sub fnAddColumn(ByVal colName As String, ByVal icoSfoglia As Boolean, ByVal digitazioneConsentita As Boolean, headerText As String)
@@ -519,7 +519,7 @@ Public Class clsGrigliaMolti
     ''' </summary>
     ''' <remarks>utilizzare solo per easter eggs</remarks>
     Public Function ndExpExcel(Optional ByVal blnApriExcel As Boolean = True) As Excel.Worksheet
-        Dim nRiga, i As Integer
+        Dim nColonna, i As Integer
         Dim arr(,) As Object
         ' The dictionary is keyed by DisplayIndex, so the export follows the on-screen column
         ' order and skips hidden columns.
@@ -547,16 +547,16 @@ Public Class clsGrigliaMolti
         ' nRighe + 1 entries.
         ReDim arr(nRighe - 1 + 1, nCols - 1)
         'inserisco le intestazioni
-        nRiga = 0
+        nColonna = 0
         For Each col In cols.Values
             ' The leading apostrophe makes Excel store the header as text.
-            arr(0, nRiga) = "'" + _view.columns(col).HeaderText
-            nRiga += 1
+            arr(0, nColonna) = "'" + _view.columns(col).HeaderText
+            nColonna += 1
         Next
 
         For riga = 0 To nRighe - 1
             'intestazione colonne
-            nRiga = 0
+            nColonna = 0
             For Each col In cols.Values
                 fieldName = _view.columns(col).Name
                 dr = _gest.ndDati.lstRecord(_gest.getRowIndex(riga))
@@ -564,8 +564,8 @@ Public Class clsGrigliaMolti
                 ' rather than the raw field values.
                 value = _view.getFormattedValue(dr("id"), fieldName)
                 'inserisco il valore della cella nell'array
-                arr(riga + 1, nRiga) = value
-                nRiga += 1
+                arr(riga + 1, nColonna) = value
+                nColonna += 1
             Next
         Next
 
@@ -578,12 +578,12 @@ Public Class clsGrigliaMolti
         fnCopiaArray(arr, 1, 1, xlSheet)
         'formattazione
         xlSheet.Range(String.Format("A:{0}", fnColumnLetter(cols.Count))).VerticalAlignment = Excel.Constants.xlTop
-        nRiga = 0
+        nColonna = 0
         '   allineamento colonne
         For Each col In cols.Values
             ' Spreadsheet columns follow the export order, so the n-th exported column gets letter
             ' n and not the grid index.
-            colLetter = fnColumnLetter(nRiga + 1)
+            colLetter = fnColumnLetter(nColonna + 1)
             alignment = _view.columns(col).DefaultCellStyle.Alignment
             Select Case alignment
                 Case DataGridViewContentAlignment.BottomLeft, DataGridViewContentAlignment.MiddleLeft, DataGridViewContentAlignment.TopLeft
@@ -597,7 +597,7 @@ Public Class clsGrigliaMolti
 
             End Select
 
-            nRiga += 1
+            nColonna += 1
         Next
         '   grassetto intestazione
         xlSheet.Range("1:1").HorizontalAlignment = Excel.Constants.xlCenter

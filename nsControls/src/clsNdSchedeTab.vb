@@ -69,13 +69,10 @@ Public Class clsNdSchedeTab
             Dim ctl As iCtlAssociatoSingoloCampo = CType(e.Control, iCtlAssociatoSingoloCampo)
             RemoveHandler ctl.evModifiedChanged, AddressOf ctl_cambiatoChanged
             RemoveHandler ctl.evErrChanged, AddressOf ctl_erroreChanged
-            Dim ctlAss As iCtlAssociato = TryCast(e.Control, iCtlAssociato)
-            If ctlAss IsNot Nothing Then
-                ndStato.lstCambiato.Remove(ctlAss)
-                ndStato.infoErrori.lstCampiErrori.Remove(ctlAss)
-                verificaCambiatoChanged()
-                verificaErroreChanged()
-            End If
+            ndStato.lstCambiato.Remove(ctl)
+            ndStato.infoErrori.lstCampiErrori.Remove(ctl)
+            verificaCambiatoChanged()
+            verificaErroreChanged()
         End If
         MyBase.OnControlRemoved(e)
     End Sub
