@@ -231,7 +231,7 @@ Public Class DepositiTests
                    fnPassi(Sub() ctl(Of ToolStrip)(lista, "mnu").Items("btnScansiona").PerformClick(),
                            Function() fnClic(Of frmScanner)("Scansiona"), Function() fnClic(Of frmScanner)("Archivia"))
                    Dim idDoc = CLng(fnValore("select id_doc from documenti where cancel=0 and tipo='allegato' and id_Depositi=@id", id))
-                   Dim pagina = CType(app.doc, nsClient.clsDocGest).fnRetrieveDoc(idDoc).data
+                   Dim pagina = app.doc.fnRetrieveDoc(idDoc).data
                    Assert.Equal({&HFF, &HD8}, pagina.Take(2).Select(Function(b) CInt(b)).ToArray)
 
                    ' the invoice: created from the storage, its rows taken from the storage's costs

@@ -76,7 +76,7 @@ Public Class OfficinaMagazzinoTests
     ''' <summary>What the user types in the filter row of a column (the grid pushes it, in virtual mode).</summary>
     Private Shared Sub fnFiltra(ByVal lista As nsClient.frmModelloVista, ByVal colonna As String, ByVal testo As String)
         Dim g = fnCtl(Of ndGriglia)(lista, "dgvControl")
-        g.Rows(ndGriglia.numRigheFiltro - 1).Cells(colonna).Value = testo
+        g.Rows(ndGriglia.numRigaFilterText).Cells(colonna).Value = testo
     End Sub
 
     ''' <summary>A left click on a column header.</summary>
