@@ -1079,17 +1079,13 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
         MyBase.OnMouseMove(e)
     End Sub
 
-    ''' <summary>
-    ''' The local p shadows the property p here, in DragDrop and in cms_Opening, so the helper must
-    ''' be reached as Me.p.
-    ''' </summary>
     Private Sub ndGrigliaMolti_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
-        Dim p As System.Drawing.Point
+        Dim pos As System.Drawing.Point
         Dim info As System.Windows.Forms.DataGridView.HitTestInfo
         Dim rowViewIndex As Integer
 
-        p = PointToClient(New Point(e.X, e.Y))
-        info = HitTest(p.X, p.Y)
+        pos = PointToClient(New Point(e.X, e.Y))
+        info = HitTest(pos.X, pos.Y)
         rowViewIndex = info.RowIndex
         ' A drop is accepted only when a grid row is dragged over an existing data row.
         If rowViewIndex > -1 And rowViewIndex <> Me.NewRowIndex Then
@@ -1104,14 +1100,14 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
     End Sub
 
     Private Sub ndGrigliaMolti_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
-        Dim p As System.Drawing.Point
+        Dim pos As System.Drawing.Point
         Dim info As System.Windows.Forms.DataGridView.HitTestInfo
         Dim rowViewIndexTo As Integer
         Dim rowE As clsRowEnterEventArgs
         Dim row As DataGridViewRow
 
-        p = PointToClient(New Point(e.X, e.Y))
-        info = HitTest(p.X, p.Y)
+        pos = PointToClient(New Point(e.X, e.Y))
+        info = HitTest(pos.X, pos.Y)
         rowViewIndexTo = info.RowIndex
 
         ' The move uses the dragged row's view index and the row under the pointer. evRowEnter is
@@ -1187,13 +1183,13 @@ Public ReadOnly Property ndDati() As ns.nsDB.clsDati Implements iCtlAssociato.nd
     ''' column it found. p.fnCmsOpening may cancel the opening through blnCancel.
     ''' </summary>
     Private Sub cms_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cms.Opening
-        Dim p As System.Drawing.Point
+        Dim pos As System.Drawing.Point
         Dim blnCancel As Boolean
         Dim colName As String
 
         blnCancel = False
-        p = Me.PointToClient(Windows.Forms.Control.MousePosition)
-        cmsOpeningInfo = Me.HitTest(p.X, p.Y)
+        pos = Me.PointToClient(Windows.Forms.Control.MousePosition)
+        cmsOpeningInfo = Me.HitTest(pos.X, pos.Y)
         colName = ""
         If cmsOpeningInfo.ColumnIndex >= 0 Then
             colName = Me.Columns(cmsOpeningInfo.ColumnIndex).Name

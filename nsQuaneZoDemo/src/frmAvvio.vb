@@ -376,14 +376,14 @@ Public Class frmAvvio
 
 #Region " Eventi nav "
     ''' <summary>
-    ''' The panel follows the bar, so its width is ndMaxLarg when expanded and 20 pixels when
+    ''' The panel follows the bar, so its width is ndMaxLarg when expanded and ndMinLarg when
     ''' reduced, leaving only a strip to expand it again.
     ''' </summary>
     Private Sub nav_evBarEspandi() Handles nav.evBarEspandi
         pnNav.Width = nav.ndMaxLarg
     End Sub
     Private Sub nav_evBarRiduci() Handles nav.evBarRiduci
-        pnNav.Width = 20
+        pnNav.Width = ndOutlookBar.ndMinLarg
     End Sub
     Private Sub nav_evItemClick(ByVal itemName As String) Handles nav.evItemClick
         ' Both sides are lowered, so nav item names match here whatever their case. Names that

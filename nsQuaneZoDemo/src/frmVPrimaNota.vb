@@ -143,7 +143,7 @@ Public Class frmVPrimaNota
 
             ' An aggregate with no GROUP BY always returns exactly one row, even when no entries
             ' match, but then every SUM is NULL.
-            Dim r As DataRow = _DbCommand.ndExeDR(CType(cmd, Common.DbCommand))
+            Dim r As DataRow = _DbCommand.ndExeDR(cmd)
             'cassa
             Dim cassaAvere As Decimal = _object.nvl(r("cassaEntrate"), 0)
             Dim cassaDare As Decimal = _object.nvl(r("cassaUscite"), 0)

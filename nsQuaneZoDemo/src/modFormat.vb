@@ -3,7 +3,6 @@ Module modFormat
     ''' Returns a fixed company name; nothing here reads it from settings.
     ''' </summary>
     Public Function getDatiAzienda() As String
-        Dim str As String = "Azienda Esempio Sas"
-        Return str
+        Return "Azienda Esempio Sas"
     End Function
 End Module
