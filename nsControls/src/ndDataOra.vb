@@ -43,8 +43,8 @@
     End Sub
 
     Private Sub txtData_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtData.KeyDown
-        If ndStato.lstBlocchi.Count = 0 AndAlso (ndDigitazioneConsentita OrElse ndStato.flag.sfoglia) Then
-            If e.KeyCode = Keys.Escape AndAlso Not IsNothing(ndStato.origineDati.dr) Then setDataValue(ndStato.origineDati.valoreIniziale)
+        If Not IsNothing(ndStato.origineDati.dr) AndAlso ndStato.lstBlocchi.Count = 0 AndAlso (ndDigitazioneConsentita OrElse ndStato.flag.sfoglia) Then
+            If e.KeyCode = Keys.Escape Then setDataValue(ndStato.origineDati.valoreIniziale)
         End If
         ' Reads the bound column through dr, and is skipped while no row is bound.
         If Not IsNothing(ndStato.origineDati.dr) AndAlso ndStato.origineDati.dr.Table.Columns(ndNomeCampo).DataType Is GetType(Date) Then
@@ -72,7 +72,7 @@
     End Sub
 
     Private Sub txtOra_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOra.KeyDown
-        If ndStato.lstBlocchi.Count = 0 AndAlso (ndDigitazioneConsentita OrElse ndStato.flag.sfoglia) Then
+        If Not IsNothing(ndStato.origineDati.dr) AndAlso ndStato.lstBlocchi.Count = 0 AndAlso (ndDigitazioneConsentita OrElse ndStato.flag.sfoglia) Then
             If e.KeyCode = Keys.Escape Then setDataValue(ndStato.origineDati.valoreIniziale)
         End If
         Me.OnKeyDown(e)

@@ -374,12 +374,12 @@ Public Class ndTextBox
     End Sub
 
     Private Sub txt_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt.KeyDown
-        If ndStato.lstBlocchi.Count = 0 AndAlso (ndDigitazioneConsentita OrElse ndStato.flag.sfoglia) Then
+        If Not IsNothing(ndStato.origineDati.dr) AndAlso ndStato.lstBlocchi.Count = 0 AndAlso (ndDigitazioneConsentita OrElse ndStato.flag.sfoglia) Then
             ' Escape restores the value the field was loaded with.
-            If e.KeyCode = Keys.Escape AndAlso Not IsNothing(ndStato.origineDati.dr) Then setDataValue(ndStato.origineDati.valoreIniziale)
+            If e.KeyCode = Keys.Escape Then setDataValue(ndStato.origineDati.valoreIniziale)
 
             ' freccia su/giu, incremento/decremento data
-            If Not IsNothing(ndStato.origineDati.dr) AndAlso ndStato.origineDati.dr.Table.Columns(ndNomeCampo).DataType Is GetType(Date) AndAlso _
+            If ndStato.origineDati.dr.Table.Columns(ndNomeCampo).DataType Is GetType(Date) AndAlso _
                     (e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) Then
                 Dim newData As Date
                 ' With an error, an empty value or a non-date, the arrows reset the value to
