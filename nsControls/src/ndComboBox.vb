@@ -189,19 +189,16 @@ Public Class ndComboBox
     'Overrides Private e Protected
     '*************************************************************************
 
-    Private _lblFontCreato As Font
-
     Public Overrides Sub fnAggiornaAspetto(ByVal motivo As enAggiornaAspetto)
 
         'Aggiona i valori di larghezza e highlight che posso aver cambiato a runtime.
-        Dim fontPrec As Font = _lblFontCreato
+        Dim vecchioFont As Font = ndPar.lblFont
         If ndStato.flag.obbligatorio Then
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Bold)
         Else
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Regular)
         End If
-        _lblFontCreato = ndPar.lblFont
-        If Not IsNothing(fontPrec) Then fontPrec.Dispose()
+        If vecchioFont IsNot Nothing AndAlso vecchioFont IsNot ndStato.lblFont Then vecchioFont.Dispose()
 
         ndStato.lblPuntini = puntiniLabel()
 

@@ -167,19 +167,16 @@ Public Class ndYesNo
 
 #Region "private"
 
-    Private _fontCreato As Font
-
     Public Overrides Sub fnAggiornaAspetto(ByVal motivo As enAggiornaAspetto)
 
-        Dim fontPrecedente As Font = _fontCreato
+        Dim vecchioFont As Font = ndPar.lblFont
 
         If ndStato.flag.obbligatorio Then
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Bold)
         Else
             ndPar.lblFont = New Font(ndStato.lblFont, FontStyle.Regular)
         End If
-        _fontCreato = ndPar.lblFont
-        If fontPrecedente IsNot Nothing Then fontPrecedente.Dispose()
+        If vecchioFont IsNot Nothing AndAlso vecchioFont IsNot ndStato.lblFont Then vecchioFont.Dispose()
 
         ndStato.lblPuntini = Me.puntiniLabel
 
