@@ -1159,21 +1159,23 @@ Public Class clsGrigliaMolti
                         ' in the grid.
                         col.DisplayIndex = i
                         i += 1
+                        Dim prg As clsPrgColSettings = Nothing
+                        Me.lstPrgColSettings.TryGetValue(col.Name, prg)
                         ' Width -1 means the admin width is used, when a baseline entry exists
                         ' for the column.
                         If ic.width = -1 Then
-                            If Me.lstPrgColSettings.ContainsKey(col.Name) Then col.Width = Me.lstPrgColSettings(col.Name).width
+                            If prg IsNot Nothing Then col.Width = prg.width
                         Else
                             col.Width = ic.width
                         End If
                         If vis = CByte(128) Then
-                            If Me.lstPrgColSettings.ContainsKey(col.Name) Then col.Visible = Me.lstPrgColSettings(col.Name).visible
+                            If prg IsNot Nothing Then col.Visible = prg.visible
                         Else
                             col.Visible = (vis <> 0)
                         End If
                         ' Alignment 255 means the admin alignment is used.
                         If ic.allineamento = CByte(255) Then
-                            If Me.lstPrgColSettings.ContainsKey(col.Name) Then col.DefaultCellStyle.Alignment = CType(Me.lstPrgColSettings(col.Name).alignment, DataGridViewContentAlignment)
+                            If prg IsNot Nothing Then col.DefaultCellStyle.Alignment = CType(prg.alignment, DataGridViewContentAlignment)
                         Else
                             col.DefaultCellStyle.Alignment = CType(ic.allineamento, DataGridViewContentAlignment)
                         End If
