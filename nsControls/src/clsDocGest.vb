@@ -211,9 +211,7 @@ Public MustInherit Class clsDocGest
                 End If
                 ' If the control's handle no longer exists, no event is raised.
                 If _threadControl.Created Then _threadControl.Invoke(New delClosed(AddressOf onClosed), True)
-                If Not IsNothing(processApertura) Then processApertura.Close()
             Catch ex As Exception
-                If Not IsNothing(processApertura) Then processApertura.Close()
                 If _threadControl.Created Then
                     _threadControl.Invoke(New delThrowException(AddressOf onThrowException), ex)
                 Else
@@ -221,6 +219,8 @@ Public MustInherit Class clsDocGest
                     ' process.
                     Throw ex
                 End If
+            Finally
+                If Not IsNothing(processApertura) Then processApertura.Close()
             End Try
         End Sub
 
