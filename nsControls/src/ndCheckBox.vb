@@ -196,12 +196,11 @@ Imports ns
     End Sub
 
     ''' <summary>
-    ''' Typed as CheckState. A value set here goes through CBool, so Indeterminate (2) becomes
-    ''' Checked.
+    ''' Typed as CheckState. Indeterminate stands for DBNull in the row.
     ''' </summary>
     Public Shadows Property value() As CheckState
         Get
-            Return Me.valueInternal
+            Return chk.CheckState
         End Get
         Set(ByVal value As CheckState)
             Me.valueInternal = value
@@ -210,12 +209,13 @@ Imports ns
 
     Protected Overrides Property valueInternal() As Object
         Get
+            If chk.CheckState = CheckState.Indeterminate Then Return DBNull.Value
             Return chk.CheckState
         End Get
         Set(ByVal Value As Object)
-            ' Only DBNull maps to Indeterminate. Otherwise CBool applies, and it throws for text
-            ' that cannot be converted.
-            If IsDBNull(Value) Then
+            ' DBNull and Indeterminate map to Indeterminate. Otherwise CBool applies, and it throws
+            ' for text that cannot be converted.
+            If IsDBNull(Value) OrElse (TypeOf Value Is CheckState AndAlso CType(Value, CheckState) = CheckState.Indeterminate) Then
                 chk.CheckState = CheckState.Indeterminate
             Else
                 If CBool(Value) Then

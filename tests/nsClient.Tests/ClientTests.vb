@@ -49,6 +49,11 @@ Public Class ClientTests
                    Assert.True(lista.dgv.ndDataSource.getRowIndex(id) >= 0)
 
                    frm.um.setDataValue(nome & "x")
+                   ' Indeterminate set on the box, or read from it and written back, stays so and leaves the field empty
+                   frm.manodopera.value = CheckState.Indeterminate
+                   frm.manodopera.value = frm.manodopera.value
+                   Assert.Equal(CheckState.Indeterminate, frm.manodopera.value)
+                   Assert.True(IsDBNull(frm.manodopera.ndDataValue))
                    frm.manodopera.setDataValue(True)
                    Assert.True(frm.isModified)
                    Assert.True(frm.fnSalva().blnSalvato)
