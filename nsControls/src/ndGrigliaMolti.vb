@@ -353,7 +353,7 @@ Public Overloads Property ColumnHeadersBorderStyle() As DataGridViewHeaderBorder
         Me.p.fnResetOrderBy()
         Me.p.OnColumnHeaderMouseClick(MouseButtons.Left, colName)
         Dim rowE As clsRowEnterEventArgs
-        If RowCount > 0 Then
+        If RowCount > 0 AndAlso Me.CurrentRow IsNot Nothing Then
             Me.p.setLastEnteredRow(Me.CurrentRow.Index)
             rowE = New clsRowEnterEventArgs(Me.CurrentRow.Index, Me.CurrentRow.Index = Me.NewRowIndex, Me)
             RaiseEvent evRowEnter(rowE)

@@ -174,6 +174,10 @@ Public Class OfficinaMagazzinoTests
                        Assert.True(g.EndEdit())
                        Assert.Equal(c.valore, g.Rows(0).Cells(c.col).Value)
                    Next
+                   ' sorted by a column while no row is current
+                   g.CurrentCell = Nothing
+                   g.fnOrderBy("um__A")
+                   Assert.Equal("pz", g.Rows(0).Cells("um__A").Value)
                    frm.fnChiudiForm()
                End Sub)
     End Sub
