@@ -203,7 +203,7 @@ Imports ns
             Return chk.CheckState
         End Get
         Set(ByVal value As CheckState)
-            Me.valueInternal = value
+            Me.valueInternal = If(value = CheckState.Indeterminate, CObj(DBNull.Value), value)
         End Set
     End Property
 
@@ -213,9 +213,9 @@ Imports ns
             Return chk.CheckState
         End Get
         Set(ByVal Value As Object)
-            ' DBNull and Indeterminate map to Indeterminate. Otherwise CBool applies, and it throws
-            ' for text that cannot be converted.
-            If IsDBNull(Value) OrElse (TypeOf Value Is CheckState AndAlso CType(Value, CheckState) = CheckState.Indeterminate) Then
+            ' Only DBNull maps to Indeterminate. Otherwise CBool applies, and it throws for text
+            ' that cannot be converted.
+            If IsDBNull(Value) Then
                 chk.CheckState = CheckState.Indeterminate
             Else
                 If CBool(Value) Then
